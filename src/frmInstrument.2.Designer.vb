@@ -1,0 +1,49 @@
+Partial Class frmInstrument
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblX As System.Windows.Forms.Label
+    Public WithEvents lblCaption As System.Windows.Forms.Label
+    Public WithEvents imgControlHelp As System.Windows.Forms.PictureBox
+    Public WithEvents cmdActuatorStop As System.Windows.Forms.Button
+    Public WithEvents cmdSurfaceApproach As System.Windows.Forms.Button
+    Public WithEvents txtSetForce As System.Windows.Forms.TextBox
+    Public WithEvents cmdSetForce As System.Windows.Forms.Button
+    Public WithEvents lblUnits As System.Windows.Forms.Label
+    Public WithEvents cmbStepSizeX As System.Windows.Forms.ComboBox
+    Public WithEvents lblStepSizeX As System.Windows.Forms.Label
+    Public WithEvents cmdAutoSurfaceFind As System.Windows.Forms.Button
+    Public WithEvents cmdMotionTools As System.Windows.Forms.Button
+    Public WithEvents imgStageHelp As System.Windows.Forms.PictureBox
+    Friend WithEvents lblZ As System.Windows.Forms.Label
+    Friend WithEvents lblY As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents cmdZeroPosition As System.Windows.Forms.Button
+    Public WithEvents cmdZeroDepth As System.Windows.Forms.Button
+    Public WithEvents cmdZeroForce As System.Windows.Forms.Button
+    Public WithEvents optScope As System.Windows.Forms.RadioButton
+    Public WithEvents optAFM As System.Windows.Forms.RadioButton
+    Public WithEvents lblAFMSpacing As System.Windows.Forms.Label
+    Public WithEvents lblScopeSpacing As System.Windows.Forms.Label
+    Public WithEvents imgClose As System.Windows.Forms.PictureBox
+    Public WithEvents cmdReset As System.Windows.Forms.Button
+    Public WithEvents cmbStepSizeZ As System.Windows.Forms.ComboBox
+    Public WithEvents lblStepSizeZ As System.Windows.Forms.Label
+    Friend WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Public WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Public WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Public WithEvents imgStageZUp As System.Windows.Forms.PictureBox
+    Public WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Public WithEvents imgStageZDown As System.Windows.Forms.PictureBox
+    Public WithEvents PictureBox6 As System.Windows.Forms.PictureBox
+    Public WithEvents imgStageZRight As System.Windows.Forms.PictureBox
+    Public WithEvents imgZeroZ As System.Windows.Forms.PictureBox
+    Public WithEvents imgStageZLeft As System.Windows.Forms.PictureBox
+    Public WithEvents PictureBox10 As System.Windows.Forms.PictureBox
+    Public WithEvents PictureBox11 As System.Windows.Forms.PictureBox
+    Public WithEvents imgStageBack As System.Windows.Forms.PictureBox
+    Public WithEvents PictureBox13 As System.Windows.Forms.PictureBox
+    Public WithEvents imgStageForward As System.Windows.Forms.PictureBox
+    Public WithEvents PictureBox15 As System.Windows.Forms.PictureBox
+End Class

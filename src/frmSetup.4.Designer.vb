@@ -1,0 +1,45 @@
+Partial Class frmSetup
+	Inherits System.Windows.Forms.Form
+	Public WithEvents Label7 As System.Windows.Forms.Label
+	Public WithEvents lblADC As System.Windows.Forms.Label
+    Public WithEvents lblADCReferenceVolts As System.Windows.Forms.Label
+	Public WithEvents Label63 As System.Windows.Forms.Label
+    Public WithEvents lblComparatorWindow As System.Windows.Forms.Label
+	Public WithEvents fraADC As System.Windows.Forms.GroupBox
+    Public WithEvents cmbDACType As System.Windows.Forms.ComboBox
+    Public WithEvents Label62 As System.Windows.Forms.Label
+    Public WithEvents cmdCreate As System.Windows.Forms.Button
+	Public WithEvents txtOscillateMaxFrequency As System.Windows.Forms.TextBox
+	Public WithEvents lblHarmonics As System.Windows.Forms.Label
+	Public WithEvents fraDefaultSettings As System.Windows.Forms.GroupBox
+    Public WithEvents txtActuatorDriverVoltageRange As System.Windows.Forms.TextBox
+    Public WithEvents cmbActuatorType As System.Windows.Forms.ComboBox
+    Public WithEvents txtActuatorStroke As System.Windows.Forms.TextBox
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Public WithEvents Label71 As System.Windows.Forms.Label
+    Public WithEvents Label67 As System.Windows.Forms.Label
+    Public WithEvents Label32 As System.Windows.Forms.Label
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Public WithEvents fraIO As System.Windows.Forms.GroupBox
+    Public WithEvents imgHelp As System.Windows.Forms.PictureBox
+    Public WithEvents imgClose As System.Windows.Forms.PictureBox
+	Public WithEvents lblCaption As System.Windows.Forms.Label
+    Public WithEvents cmbStage As Microsoft.VisualBasic.Compatibility.VB6.ComboBoxArray
+    Public WithEvents lblaxis As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents txtBacklash As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtILimit As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtILimit2 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtKd As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtKd2 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtKi As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtKi2 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtKp As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtKp2 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtRPM As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtRPM2 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtRPSPS As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtRPSPS2 As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtStepSize As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtStepWait As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtTd As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+End Class
