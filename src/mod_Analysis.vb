@@ -2,6 +2,18 @@ Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module mod_Analysis
 
+    ' Field positions in the ";" header record, garrReadData(0, 0).
+    Public Enum TestFieldNames
+        ThermalDriftUnload = 3
+        InitHeight = 4
+        ThermalDriftMax = 5
+        InitLoad = 6
+        DateTime = 9
+        CompCorrection = 11
+        ScratchSlope = 20
+        Truncation = 21
+    End Enum
+
     Public Function ClearDataArray(ByRef ClearMode As String) As Boolean
         'clear analysed data columns
 

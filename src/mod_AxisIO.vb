@@ -332,7 +332,7 @@ Module mod_AxisIO
 
     End Function
 
-    Public Function StopStageMovement(ByRef StageToStop As String, ByRef KillMotion As Boolean, ByVal WithBacklash As Boolean) As Boolean
+    Public Function StopStageMovement(ByRef StageToStop As String, ByRef KillMotion As Boolean, Optional ByVal WithBacklash As Boolean = False) As Boolean
         ' Routine to stop specified stage
 
         Dim ServoActive As Boolean

@@ -404,7 +404,7 @@ Partial Module mod_FileIO
 
         Else
             ' Chr$(13) & Chr$(10) puts the question on a second line.
-            Response = DisplayMessage("Test parameter file does not exist." & Chr$(13) & Chr$(10) & "Do you wish to create one?", MsgBoxStyle.YesNo, "Error")
+            Response = DisplayMessage("Test parameter file does not exist." & Chr(13) & Chr(10) & "Do you wish to create one?", MsgBoxStyle.YesNo, "Error")
             If Response = MsgBoxResult.Yes Then
                 ' After a "Yes", the current settings are written to ReadFile, and that file then
                 ' becomes the remembered test file below.

@@ -6,6 +6,8 @@ Imports System.Drawing.Printing
 
 Partial Module mod_FileIO
 
+    Private Const m_ModuleName As String = "mod_FileIO"
+
     '*********************************************************************************************
     'Routine to save all motion parameters
     '*********************************************************************************************
@@ -19,6 +21,7 @@ Partial Module mod_FileIO
         Dim intResult As Integer
         Dim sglResult As Single
         Dim blnEventVerbose As Boolean
+        Dim blnEventLogOut As Boolean, blnFileLogOut As Boolean
         Dim ios As Integer
         Dim strLogMessage As String
 
@@ -212,7 +215,7 @@ Err_Handler:
         If ios = vbIgnore Then Resume Next
     End Sub
 
-    Public Function OpenDiskFile(ByVal FilterString As String, ByVal DefaultFileName As String, ByVal DefaultFolderName As String, ByVal MustExist As Boolean, ByVal PathReturn As Boolean) As String
+    Public Function OpenDiskFile(ByVal FilterString As String, ByVal DefaultFileName As String, Optional ByVal DefaultFolderName As String = "", Optional ByVal MustExist As Boolean = True, Optional ByVal PathReturn As Boolean = True) As String
         'Routine to open user-selected files; if DefaultFolder specified open window to this folder;
         'if path only returned, return to initial directory;
         'if file path stored in setup saved file, return to entered setup folder
@@ -271,7 +274,7 @@ Err_Handler:
                 Setup.SoftwareDataFolder = CallingFolder
             End If
             If My.Computer.FileSystem.FileExists(ReturnValue(0)) = True Then
-                blnEmpty = mod_Utilities.LogActivity("File opened: " & ReturnValue(0), False, False, False, State.LogTextColour)
+                Call mod_Utilities.LogActivity("File opened: " & ReturnValue(0), False, False, False, State.LogTextColour)
             Else
                 If MustExist = True Then
                     Exit Function 'An error occured reading in the file (does not exist)

@@ -104,7 +104,7 @@ Partial Module mod_Utilities
 
 #Region "ShowProgress Function"
 
-    Public Sub ShowProgress(ByVal ProgressLower As Single, ByVal ProgressValue As Single, ByVal ProgressUpper As Single, ByVal Marker1 As Single, ByVal Marker2 As Single, ByVal ProgressCaption As String, ByVal ProgressLabel As String, ByVal ProgressValueLabel As String, ByVal ChangeColour As Boolean)
+    Public Sub ShowProgress(Optional ByVal ProgressLower As Single = 0, Optional ByVal ProgressValue As Single = 0, Optional ByVal ProgressUpper As Single = 0, Optional ByVal Marker1 As Single = 0, Optional ByVal Marker2 As Single = 0, Optional ByVal ProgressCaption As String = "", Optional ByVal ProgressLabel As String = "", Optional ByVal ProgressValueLabel As String = "", Optional ByVal ChangeColour As Boolean = False)
 
         Dim ProgressFrequency As Single
 
@@ -145,7 +145,7 @@ Partial Module mod_Utilities
 
 #Region "Display Message Function"
 
-    Public Function DisplayMessage(ByRef MessagePrompt As String, ByRef ButtonCode As Integer, ByRef BoxTitle As String) As Integer
+    Public Function DisplayMessage(ByRef MessagePrompt As String, Optional ByRef ButtonCode As Integer = 0, Optional ByRef BoxTitle As String = "Attention") As Integer
 
         Dim SoundFile As String
 
@@ -506,7 +506,7 @@ LocalError:
 
 #Region "LogActivity Sub"
 
-    Public Sub LogActivity(ByRef Message As String, ByRef ClearFirst As Boolean, ByRef WriteToFile As Boolean, ByRef BoldText As Boolean, ByVal ColourOfText As Color)
+    Public Sub LogActivity(ByRef Message As String, Optional ByRef ClearFirst As Boolean = False, Optional ByRef WriteToFile As Boolean = False, Optional ByRef BoldText As Boolean = False, Optional ByVal ColourOfText As Color = Nothing)
 
         Dim LogFile As System.IO.StreamWriter
         Dim FontBold As Font, FontRegular As Font, FontItalic As Font
@@ -552,6 +552,7 @@ LocalError:
             ' The caret is moved to the end so that colour and font apply only to the text
             ' inserted next.
             .txtActivityLog.SelectionStart = Len(.txtActivityLog.Text)
+            If ColourOfText.IsEmpty Then ColourOfText = State.LogTextColour
             .txtActivityLog.SelectionColor = ColourOfText
 
             If BoldText = True Then

@@ -397,6 +397,14 @@ Partial Module mod_Utilities
     End Function
 
 
+    Public Sub VBErrorHandler_General()
+        Call LogActivity("Error " & Err.Number & ": " & Err.Description, False, False, False, Color.Red)
+    End Sub
+
+    Public Sub LogEvent(ByVal Message As String, ByVal EntryType As EventLogEntryType)
+        Call LogActivity(Message, False, True, False, IIf(EntryType = EventLogEntryType.Error, Color.Red, State.LogTextColour))
+    End Sub
+
     Public Function IsTime(ByRef TimeString_Renamed As String) As Boolean
 
         'SCN17 2:51 PM 5/20/01 WARNING: modified as the "time" is hh:mm

@@ -483,7 +483,7 @@ Public Class obj_Sensor
     ''' </summary>
     Public Function CheckRange _
        (ByVal SensorString As String, _
-        ByRef NewRange As Single, ByVal WithReset As Boolean) As Single
+        ByRef NewRange As Single, Optional ByVal WithReset As Boolean = False) As Single
 
         If Setup.InstrumentHardwareFitted Then
             If State.IndenterPosition = "WorkingD" Then
