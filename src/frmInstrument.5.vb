@@ -616,4 +616,150 @@ Partial Public Class frmInstrument
 
     End Sub
 
+    Private Sub imgStageLeft_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles imgStageLeft.MouseUp
+        Dim Button As Integer = eventArgs.Button \ &H100000
+        Dim Shift As Integer = System.Windows.Forms.Control.ModifierKeys \ &H10000
+        Dim X As Single = eventArgs.X
+        Dim Y As Single = eventArgs.Y
+
+        'Stop the movement
+        If Button = 2 Then
+            StopStageMovement("X", True, True)
+            State.StageStatus = "Idle"
+            State.JoystickEnabled = True
+        Else
+
+            StageLeft(Val(cmbStepSizeX.Text))
+
+        End If
+
+    End Sub
+
+    Public Sub StageLeft(ByRef MicronsToMove As Single)
+        Dim x As Integer
+        Dim msg As String, style As Integer, title As String
+
+        'prevent enabling movement if indenter is still on surface
+        If State.IndenterPosition = "Surface" Or State.IndenterPosition = "Gap" Then
+            msg = "Indenter is still in contact with specimen."
+            style = MsgBoxStyle.OkOnly
+            title = "Attention"
+            DisplayMessage(msg, style, title)
+
+            Exit Sub
+        End If
+
+
+        If AxisParameters(StageToAxis("X")).StageActive = False Then
+            'Disable all command buttons
+            For x = 0 To Me.Controls.Count - 1
+                Me.Controls.Item(x).Enabled = False
+            Next
+            imgStageLeft.Enabled = True
+
+            State.StepSizeX = -1 * MicronsToMove
+
+            State.JoystickEnabled = False
+            MoveStage("X", -1 * MicronsToMove, AxisParameters(StageToAxis("X")).ServoTime, False, True, False, True)
+
+            'Enable the all command buttons
+            For x = 0 To Me.Controls.Count - 1
+                Me.Controls.Item(x).Enabled = True
+            Next
+
+            SetButtonPermissions(False)
+
+            State.JoystickEnabled = True
+        Else
+            StartStageMovement("X", -1 * MicronsToMove, True)
+
+        End If
+
+    End Sub
+
+    Private Sub imgStageRight_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles imgStageRight.MouseDown
+        Dim Button As Integer = eventArgs.Button \ &H100000
+        Dim Shift As Integer = System.Windows.Forms.Control.ModifierKeys \ &H10000
+        Dim X As Single = eventArgs.X
+        Dim Y As Single = eventArgs.Y
+
+        If Button = 2 Then
+
+            'Only allow moves when other process is not moving this axis
+            If Not AxisParameters(StageToAxis("X")).StageActive Then
+
+                State.JoystickEnabled = False
+                State.StageStatus = "Panning"   'Show status to user
+                StartStageMovement("X", AxisParameters(StageToAxis("X")).AxisPanLimit, True)
+
+            Else
+                InstrumentTimer("Update") 'Add time to Instrument Usage
+
+            End If
+
+        End If
+
+    End Sub
+
+    Private Sub imgStageRight_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles imgStageRight.MouseUp
+        Dim Button As Integer = eventArgs.Button \ &H100000
+        Dim Shift As Integer = System.Windows.Forms.Control.ModifierKeys \ &H10000
+        Dim X As Single = eventArgs.X
+        Dim Y As Single = eventArgs.Y
+
+        'Stop the movement
+        If Button = 2 Then
+            StopStageMovement("X", True, True)
+            State.StageStatus = "Idle"
+            State.JoystickEnabled = True
+        Else
+
+            StageRight(Val(cmbStepSizeX.Text))
+
+        End If
+
+    End Sub
+
+    Public Sub StageRight(ByRef MicronsToMove As Single)
+        Dim x As Integer
+        Dim msg As String, style As Integer, title As String
+
+        'prevent enabling movement if indenter is still on surface
+        If State.IndenterPosition = "Surface" Or State.IndenterPosition = "Gap" Then
+            msg = "Indenter is still in contact with specimen."
+            style = MsgBoxStyle.OkOnly
+            title = "Attention"
+            DisplayMessage(msg, style, title)
+
+            Exit Sub
+        End If
+
+        If AxisParameters(StageToAxis("X")).StageActive = False Then
+            'Disable all command buttons
+            For x = 0 To Me.Controls.Count - 1
+                Me.Controls.Item(x).Enabled = False
+            Next
+            imgStageRight.Enabled = True
+
+            ' Right is a positive X move and Left a negative one, and StepSizeX keeps the sign.
+            State.StepSizeX = MicronsToMove
+
+            State.JoystickEnabled = False
+            MoveStage("X", MicronsToMove, AxisParameters(StageToAxis("X")).ServoTime, False, True, False, True)
+
+            'Enable the all command buttons
+            For x = 0 To Me.Controls.Count - 1
+                Me.Controls.Item(x).Enabled = True
+            Next
+
+            SetButtonPermissions(False)
+
+            State.JoystickEnabled = True
+        Else
+            StartStageMovement("X", MicronsToMove, True)
+
+        End If
+
+    End Sub
+
 End Class
