@@ -443,9 +443,8 @@ VBErrorHandler:
             ' Windows authentication was used.
 
             Dim parts() As String = Split(My.User.Name, "\")
-            ' Expects "domain\name" and returns the part after the backslash. A name with no
-            ' backslash has no parts(1) and throws.
-            Dim username As String = parts(1)
+            ' Returns the part after the backslash of "domain\name", or the whole name without one.
+            Dim username As String = parts(UBound(parts))
             Return username
 
         Else
