@@ -1,0 +1,106 @@
+Imports System.Collections.Concurrent
+Imports System.Threading
+
+''' <summary>
+''' Every test runs on one thread, since VB's default form instances are kept per thread, and
+''' begins behind the registration check: it sets up what SetupMainProgram sets after ValidUser,
+''' from the shipped Ibis.ini, Motion.ini and Default.tst, in simulation.
+''' </summary>
+Public Module Behind
+
+    Public ReadOnly AppFolder As String = AppDomain.CurrentDomain.BaseDirectory
+    ''' <summary>Prompts of the program's message boxes, in order, since the last Run.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Buttons to press on the next message boxes (cmdYes, cmdNo…); else the first shown.</summary>
+    Public ReadOnly Answers As New Queue(Of String)
+    Private Shipped As Dictionary(Of String, Byte())
+    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private Worker As Thread
+    Private WithEvents Answerer As System.Windows.Forms.Timer
+
+    Public Sub Run(ByVal Job As Action)
+        SyncLock Work
+            If Worker Is Nothing Then
+                Worker = New Thread(Sub()
+                                        For Each Item In Work.GetConsumingEnumerable()
+                                            Item()
+                                        Next
+                                    End Sub)
+                Worker.IsBackground = True
+                Worker.SetApartmentState(ApartmentState.STA)
+                Worker.Start()
+            End If
+        End SyncLock
+        Dim Failure As Exception = Nothing
+        Dim Done As New ManualResetEventSlim
+        Work.Add(Sub()
+                     Try
+                         Prepare()
+                         Job()
+                     Catch ex As Exception
+                         Failure = ex
+                     Finally
+                         Done.Set()
+                     End Try
+                 End Sub)
+        Done.Wait()
+        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
+    End Sub
+
+    Private Sub Prepare()
+        Dim Files() As String = {"Ibis.ini", "Motion.ini", "Default.tst"}
+        If Shipped Is Nothing Then
+            Shipped = New Dictionary(Of String, Byte())
+            For Each Name In Files
+                Shipped(Name) = File.ReadAllBytes(Path.Combine(AppFolder, Name))
+            Next
+            Answerer = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
+        End If
+        For Each Name In Files
+            File.WriteAllBytes(Path.Combine(AppFolder, Name), Shipped(Name))
+        Next
+        Messages.Clear()
+        Answers.Clear()
+        gblProcessCancelled = False
+        gblUserCancelled = False
+        ' SetupMainProgram, in the order it runs, less the splash and the check itself.
+        InitialiseSoftwareInterface()
+        My.Computer.FileSystem.CurrentDirectory = AppFolder
+        State.TestINIFile = AppFolder & "Ibis.ini"
+        ReadInstrumentParameters(State.TestINIFile, True)
+        Setup.SoftwareUserDetails = GetUserName()
+        State.SoftwareSecurityAccess = "Admin"
+        State.SoftwareProgramKey = "Valid User"
+        ReadMotionParameters(AppFolder & "Motion.ini", False)
+        ResetScanFileArray()
+        State.TestParameterFile = AppFolder & "Default.tst"
+        ReadTestParameters(State.TestParameterFile, True)
+        State.TestScanFile = ""
+        State.TestLogFile = GetBaseName(State.TestParameterFile, ".") & ".log"
+        If Not Directory.Exists(Setup.SoftwareDataFolder) Then Setup.SoftwareDataFolder = AppFolder
+        InterfaceSettingsDefine()
+        Setup.InstrumentHardwareFitted = False
+        State.LogTextColour = Color.DarkOrange
+        ForceSensor.CheckRange("Force", ForceSensor.RangeMultiplierA, True)
+        DepthSensor.CheckRange("Depth", DepthSensor.RangeMultiplierA, True)
+        If Not State.StageError Then
+            ResetStageMovement("X") : ResetStageMovement("Y") : ResetStageMovement("Z") : ResetStageMovement("T")
+        End If
+        ' frmMainMenu_Load for a valid user.
+        State.SoftwareDataLimit = 999
+    End Sub
+
+    ' Presses a button of the program's message box while it is shown modally.
+    Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        Dim Box = Global.IBIS2.My.MyProject.Forms.frm_MessageBox
+        If Not Box.Visible OrElse Not Box.Modal Then Exit Sub
+        Messages.Add(Box.lblPrompt.Text)
+        Dim Name As String = If(Answers.Count > 0, Answers.Dequeue(), "")
+        For Each Button In {Box.cmdOK, Box.cmdYes, Box.cmdRetry, Box.cmdAbort, Box.cmdIgnore, Box.cmdNo, Box.cmdCancel}
+            If (Name = "" And Button.Visible) Or Button.Name = Name Then
+                Button.PerformClick()
+                Exit Sub
+            End If
+        Next
+    End Sub
+End Module
