@@ -124,6 +124,8 @@ Partial Module mod_Utilities
             'set the progess bar
             .UsrProgressBar.SetProgress(ProgressLower, ProgressValue, ProgressUpper, Marker1, Marker2, ChangeColour)
 
+            If ProgressCaption <> "" Then .Text = ProgressCaption
+
             'set the progress bar text
             If ProgressLabel <> "" Then .lblProgress.Text = ProgressLabel
 
