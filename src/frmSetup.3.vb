@@ -1,4 +1,4 @@
-Imports VB6 = Microsoft.VisualBasic.Compatibility
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Friend Class frmSetup
     Inherits System.Windows.Forms.Form
 
