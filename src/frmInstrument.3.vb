@@ -131,10 +131,10 @@ Partial Public Class frmInstrument
             cmdJumpRight.Cursor = Cursors.Default
             ' Image.FromFile throws if the file is absent and keeps the file open while the image
             ' is in use.
-            cmdJumpBack.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonIndenter.jpg")
-            cmdJumpForward.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonScope.jpg")
-            cmdJumpRight.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonBlank.jpg")
-            cmdJumpLeft.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonBlank.jpg")
+            cmdJumpBack.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonIndenter.jpg")
+            cmdJumpForward.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonScope.jpg")
+            cmdJumpRight.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonBlank.jpg")
+            cmdJumpLeft.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonBlank.jpg")
             lblTRight.Left = 88
             lblTRight.Top = 182
             lblTLeft.Left = 88
@@ -144,10 +144,10 @@ Partial Public Class frmInstrument
             cmdJumpLeft.Cursor = Cursors.Hand
             cmdJumpForward.Cursor = Cursors.Default
             cmdJumpBack.Cursor = Cursors.Default
-            cmdJumpBack.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonBlank.jpg")
-            cmdJumpForward.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonBlank.jpg")
-            cmdJumpRight.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonScope.jpg")
-            cmdJumpLeft.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\ButtonIndenter.jpg")
+            cmdJumpBack.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonBlank.jpg")
+            cmdJumpForward.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonBlank.jpg")
+            cmdJumpRight.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonScope.jpg")
+            cmdJumpLeft.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/ButtonIndenter.jpg")
             lblTRight.Left = 155
             lblTRight.Top = 108
             lblTLeft.Left = 25
@@ -159,10 +159,10 @@ Partial Public Class frmInstrument
         lblZTop.Top = 138
         lblZTop.Left = 350
 
-        imgStageZDown.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\StageSSA.jpg")
-        imgStageZUp.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\StageNSA.jpg")
-        imgStageZLeft.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\StageWSB.jpg")
-        imgStageZRight.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\Images\StageESB.jpg")
+        imgStageZDown.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/StageSSA.jpg")
+        imgStageZUp.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/StageNSA.jpg")
+        imgStageZLeft.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/StageWSB.jpg")
+        imgStageZRight.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/Images/StageESB.jpg")
 
 
         ' Set here because the handler is suppressed during setup.

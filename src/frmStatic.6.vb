@@ -42,7 +42,7 @@ Partial Friend Class frmStatic
 
                 ' The picture path is relative to the application folder. Image.FromFile throws if
                 ' the file is missing and keeps the file locked while the image is in use.
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\SphericalTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/SphericalTip.jpg")
 
             Case "Cone"
                 fraIndenter.Visible = True
@@ -64,7 +64,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\SphericalTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/SphericalTip.jpg")
 
             Case "Power"
                 fraIndenter.Visible = True
@@ -93,7 +93,7 @@ Partial Friend Class frmStatic
                     lblm.Text = "--"
                 End If
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\SphericalTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/SphericalTip.jpg")
 
             Case "Berkovich"
                 fraIndenter.Visible = True
@@ -119,7 +119,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\BerkovichTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/BerkovichTip.jpg")
 
             Case "Vickers"
                 fraIndenter.Visible = True
@@ -143,7 +143,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\VickersTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/VickersTip.jpg")
 
             Case "Cube"
                 fraIndenter.Visible = True
@@ -167,7 +167,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\CubeTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/CubeTip.jpg")
 
             Case "Cube45"
                 fraIndenter.Visible = True
@@ -191,7 +191,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\CubeTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/CubeTip.jpg")
 
             Case "Knoop"
                 fraIndenter.Visible = True
@@ -216,7 +216,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\VickersTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/VickersTip.jpg")
 
             Case "Punch"
                 fraIndenter.Visible = True
@@ -238,7 +238,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\PunchTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/PunchTip.jpg")
 
             Case "Pressure"
                 fraIndenter.Visible = True
@@ -265,7 +265,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\PunchTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/PunchTip.jpg")
 
             ' "Other" and "Spring" both show the probe panel. The angle label, units and angle box
             ' are left as they were.
@@ -283,7 +283,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\CantileverTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/CantileverTip.jpg")
 
             Case "Plate"
                 fraIndenter.Visible = False
@@ -299,7 +299,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\PlateTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/PlateTip.jpg")
 
             Case "Cantilever"
                 fraIndenter.Visible = False
@@ -315,7 +315,7 @@ Partial Friend Class frmStatic
 
                 lblm.Visible = False
 
-                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\Images\CantileverTip.jpg")
+                imgIndenter.Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "/Images/CantileverTip.jpg")
 
             ' No picture is set here, so the previous tip's picture stays on screen.
             Case "Spring"
