@@ -311,7 +311,7 @@ Partial Friend Class frmDiagnostics
 		
 	End Sub
 	
-	Private Sub optPlotComparator_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub optPlotComparator_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optPlotComparator.CheckedChanged
 		
 		If IsInitializing Then Exit Sub
 		
@@ -325,7 +325,7 @@ Partial Friend Class frmDiagnostics
 		
 	End Sub
 	
-	Private Sub optPlotDepth_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub optPlotDepth_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optPlotDepth.CheckedChanged
 		
 		If IsInitializing Then Exit Sub
 		
@@ -336,7 +336,7 @@ Partial Friend Class frmDiagnostics
 		
 	End Sub
 	
-	Private Sub optPlotForce_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub optPlotForce_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optPlotForce.CheckedChanged
 		
 		If IsInitializing Then Exit Sub
 		

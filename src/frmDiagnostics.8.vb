@@ -361,7 +361,7 @@ Partial Friend Class frmDiagnostics
 	End Sub
 	
 	
-    Private Sub cmbOscillateWaveType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbOscillateWaveType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbOscillateWaveType.SelectedIndexChanged
 		
 		Test.OscillateWaveType = cmbOscillateWaveType.Text
 		Call SetupFrequencyChoices()
