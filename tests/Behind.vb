@@ -8,7 +8,7 @@ Imports System.Threading
 ''' </summary>
 Public Module Behind
 
-    Public ReadOnly AppFolder As String = AppDomain.CurrentDomain.BaseDirectory
+    Public ReadOnly AppFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c) & "/"
     ''' <summary>Prompts of the program's message boxes, in order, since the last Run.</summary>
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>Buttons to press on the next message boxes (cmdYes, cmdNo…); else the first shown.</summary>
