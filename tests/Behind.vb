@@ -13,6 +13,8 @@ Public Module Behind
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>Buttons to press on the next message boxes (cmdYes, cmdNo…); else the first shown.</summary>
     Public ReadOnly Answers As New Queue(Of String)
+    ''' <summary>Paths to choose in the next open/save dialogs; with none left a dialog is cancelled.</summary>
+    Public ReadOnly Files As New Queue(Of String)
     Private Shipped As Dictionary(Of String, Byte())
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private Worker As Thread
@@ -48,19 +50,20 @@ Public Module Behind
     End Sub
 
     Private Sub Prepare()
-        Dim Files() As String = {"Ibis.ini", "Motion.ini", "Default.tst"}
+        Dim Names() As String = {"Ibis.ini", "Motion.ini", "Default.tst"}
         If Shipped Is Nothing Then
             Shipped = New Dictionary(Of String, Byte())
-            For Each Name In Files
-                Shipped(Name) = File.ReadAllBytes(Path.Combine(AppFolder, Name))
+            For Each Name In Names
+                Shipped(Name) = File.ReadAllBytes(AppFolder & Name)
             Next
             Answerer = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
         End If
-        For Each Name In Files
-            File.WriteAllBytes(Path.Combine(AppFolder, Name), Shipped(Name))
+        For Each Name In Names
+            File.WriteAllBytes(AppFolder & Name, Shipped(Name))
         Next
         Messages.Clear()
         Answers.Clear()
+        Files.Clear()
         gblProcessCancelled = False
         gblUserCancelled = False
         ' SetupMainProgram, in the order it runs, less the splash and the check itself.
@@ -90,8 +93,11 @@ Public Module Behind
         State.SoftwareDataLimit = 999
     End Sub
 
-    ' Presses a button of the program's message box while it is shown modally.
+    ' Presses a button of the program's message box, or answers its file dialogs, while shown modally.
     Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        Dim Menu = Global.IBIS2.My.MyProject.Forms.frmMainMenu
+        AnswerFileDialog(Menu.dlgFileFolderOpen)
+        AnswerFileDialog(Menu.dlgFileFolderSave)
         Dim Box = Global.IBIS2.My.MyProject.Forms.frm_MessageBox
         If Not Box.Visible OrElse Not Box.Modal Then Exit Sub
         Messages.Add(Box.lblPrompt.Text)
@@ -102,5 +108,18 @@ Public Module Behind
                 Exit Sub
             End If
         Next
+    End Sub
+
+    Private Sub AnswerFileDialog(ByVal Dialog As FileDialog)
+        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim DialogForm As Form = GetType(CommonDialog).GetField("form", Hidden).GetValue(Dialog)
+        If DialogForm Is Nothing OrElse Not DialogForm.Visible Then Exit Sub
+        If Files.Count = 0 Then
+            DialogForm.DialogResult = DialogResult.Cancel
+        Else
+            If TypeOf Dialog Is SaveFileDialog Then CType(Dialog, SaveFileDialog).OverwritePrompt = False
+            CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(Dialog), ComboBox).Text = Files.Dequeue()
+            CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(Dialog), Button).PerformClick()
+        End If
     End Sub
 End Module
