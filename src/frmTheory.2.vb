@@ -58,9 +58,10 @@ Partial Friend Class frmTheory
 		
 		' Create stays disabled until one of the exits below runs, so a second run cannot start
 		' while this one writes. Stopping takes effect only through gblProcessCancelled, which the
-		' loops poll.
+		' loops poll; a stop from an earlier run is cleared here.
 		cmdCreate.Enabled = False
 		cmdStop.Enabled = True
+		gblProcessCancelled = False
 		
 		' Kept so the error exit can restore the working directory and the dialog start folder.
 		CurrentDirectory = CurDir()
@@ -218,8 +219,9 @@ Partial Friend Class frmTheory
 							LoopX = LoopX & "Magnitude,"
 						End If
 					Case "Displacements"
-						' Displacement output replaces the r/a, z/a headers with r, z.
-						LoopX = "r,z,"
+						' Displacement output replaces the r/a, z/a headers with r: its rows are
+						' surface points, written as r and the chosen displacements.
+						LoopX = "r,"
 						If chkdr.Checked = True Then
 							LoopX = LoopX & "dr,"
 						End If
@@ -228,8 +230,8 @@ Partial Friend Class frmTheory
 						End If
 				End Select
 				
-				' Drops the trailing comma. LoopX always holds at least the two coordinate
-				' headers, so it is never empty here.
+				' Drops the trailing comma. LoopX always holds at least a coordinate header, so
+				' it is never empty here.
 				LoopX = Mid(LoopX, 1, Len(LoopX) - 1)
 				
 				SimulationFile.WriteLine(LoopX)
@@ -355,6 +357,7 @@ Partial Friend Class frmTheory
 									' Progress uses absolute values against the larger end, so
 									' descending seeds and negative limits still count up.
 									ShowProgress(0, Math.Abs(k), Maximum(Math.Abs(local_r_Stop), Math.Abs(local_r_Start)), 0, 0, "Calculating trajectories...", "Please wait... ", "", False)
+									System.Windows.Forms.Application.DoEvents()
 									
 									Textstring = ""
 									
@@ -467,6 +470,7 @@ Partial Friend Class frmTheory
 						For i = 0 To rat Step rat * rstep
 							
 							ShowProgress(0, i, rat, 0, 0, "Calculating Quantities", "Please wait... " & VB6.Format(i / rat * 100, "##0.0") & "%", "", False)
+							System.Windows.Forms.Application.DoEvents()
 							
 							Textstring = CStr(i) & ","
 							
@@ -508,6 +512,7 @@ Partial Friend Class frmTheory
 						For i = 0 To rat Step rstep
 							
 							ShowProgress(0, i, rat, 0, 0, "Calculating Quantities", "Please wait... " & VB6.Format(i / rat * 100, "##0.0") & "%", "", False)
+							System.Windows.Forms.Application.DoEvents()
 							
 							For j = 0 To za Step zstep
 								

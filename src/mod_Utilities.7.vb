@@ -454,7 +454,8 @@ LocalError:
 
 
         ' Exact Single matches pick up the closed forms for 0.5, 1, 1.5 and 2. Any other value
-        ' uses the Stirling approximation of (n-1)!.
+        ' uses the Stirling approximation of (n-1)!, which a positive argument below 20 reaches
+        ' through Gamma(n) = Gamma(n + 1) / n.
         Select Case n
 
             ' for half-integers, where the gamma function has closed forms.
@@ -474,7 +475,11 @@ LocalError:
 
                 '   for larger values. Arguments 20 to 30 should be enough for single precision
 
-                Gamma = Math.Sqrt(2 * Math.PI * (n - 1)) * (n - 1) ^ (n - 1) * Math.Exp(-(n - 1))
+                If n > 0 And n < 20 Then
+                    Gamma = Gamma(n + 1) / n
+                Else
+                    Gamma = Math.Sqrt(2 * Math.PI * (n - 1)) * (n - 1) ^ (n - 1) * Math.Exp(-(n - 1))
+                End If
 
         End Select
 
