@@ -28,7 +28,6 @@ Partial Friend Class frmModelling
         Dim DX, DY, DZ, RX, RY, RZ As String
         Dim InputString As String = ""  'Describes the next record in the model generation file
         Dim PlateType As String = ""
-        Dim Gap As Single
         Dim g As Integer
         Dim ScriptFile As System.IO.StreamReader
         Dim FEModelFile As System.IO.StreamWriter
@@ -53,7 +52,7 @@ Partial Friend Class frmModelling
             ' The reference joins the test values with ";" in a fixed order. A space comes before
             ' the first separator, and the seventh and eighth fields are literal zeros.
             ReferenceString = Test.DetailSpecimenReference & " ;" & Test.FEProbeType & ";" & _
-                CStr(Gap) & ";" & CStr(Test.FilmThickness) & ";" & CStr(rExtent) & ";" & CStr(zExtent) & ";" & _
+                CStr(Test.FEIndenterAngle) & ";" & CStr(Test.FilmThickness) & ";" & CStr(rExtent) & ";" & CStr(zExtent) & ";" & _
                 CStr(0) & ";" & CStr(0) & ";" & CStr(Test.FilmResidualStress) & ";" & Test.FEScriptFile & ";" & CStr(Test.FEMaxLoad) & ";" & CStr(Test.IndenterFriction) & _
                 ";" & CStr(NumberOfLoadCases) & ";" & CStr(LoadCaseMaximum)
 
@@ -293,6 +292,7 @@ Partial Friend Class frmModelling
             FEModelFile.Close()
             FEModelFile = Nothing
             ShowProgress(0, 0, 0, 0, 0, "", " ", "", False)
+            BuildModelSTT = True
         End If
 #End Region
 

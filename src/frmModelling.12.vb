@@ -247,6 +247,7 @@ Partial Friend Class frmModelling
             sOutFile.Close()
             DisplayMessage("Please execute: " & Trim(MacroFile) & vbCrLf & "in ANSYS to create the model.", MsgBoxStyle.OkCancel, "Attention")
             ShowProgress(0, 0, 0, 0, 0, "", " ", "", False)
+            BuildModelASY = True
         End If
     End Function
 End Class

@@ -132,7 +132,7 @@ Partial Friend Class frmModelling
 			
 			ScriptStream.Close()
 			
-			ResultsFile = GetAbsolutePathName(State.FEModelFile) & GetBaseName(State.FEModelFile, ".") & "." & VB6.Format(LoadCaseNumber, "DPH")
+			ResultsFile = GetAbsolutePathName(State.FEModelFile) & GetBaseName(State.FEModelFile, ".") & ".DPH"
 			
 			oStream = My.Computer.FileSystem.OpenTextFileWriter(ResultsFile, False)
 			oStream.WriteLine("DPH file:" & ResultsFile)

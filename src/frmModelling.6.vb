@@ -284,11 +284,11 @@ Partial Friend Class frmModelling
                                 If tline = "" Then Exit Do
 
                                 LinkNumber = Val(Mid(tline, 22, 8))
-                                ks = Val(Mid(tline, 39, 8))
+                                ks = Val(Mid(tline, 30, 8))
                                 ls = Val(Mid(tline, 47, 8))
-                                sr = Mid(tline, 58, 4)
-                                ss = Mid(tline, 64, 4)
-                                su = Mid(tline, 69, 4)
+                                sr = Mid(tline, 60, 3)
+                                ss = Mid(tline, 64, 3)
+                                su = Mid(tline, 68, 3)
 
                                 ReDim Preserve Links(6, UBound(Links, 2) + 1)
 
@@ -384,6 +384,7 @@ Partial Friend Class frmModelling
                             tline = ofile.ReadLine      'read line
                             tline = ofile.ReadLine      'read line
                             tline = ofile.ReadLine      'read line
+                            tline = ofile.ReadLine      'read line
                             Test.FilmElasticModulus = Val(Mid(tline, 26, 21))
                             tline = ofile.ReadLine      'read line
                             Test.FilmPoissonsRatio = Val(Mid(tline, 26, 21))
@@ -396,9 +397,10 @@ Partial Friend Class frmModelling
                             tline = ofile.ReadLine      'read line
 
                             ' A table whose type column reads "2" is the film table, and one
-                            ' reading "1" is the specimen table. The line read at the end of the
-                            ' film branch is tested again below. This lets a specimen table that
-                            ' directly follows be read in the same pass.
+                            ' reading "1" is the specimen table. The film branch ends on the line
+                            ' after the blank one that closes its table, which is tested again
+                            ' below. This lets a specimen table that follows be read in the same
+                            ' pass.
                             If Mid(tline, 29, 1) = "2" Then            'fetch coefficient of plasticity if present (other 1 = coefficient of elasticity
                                 ' These are cleared even for a default file. The specimen values
                                 ' below are left as they were in that case.
@@ -406,13 +408,13 @@ Partial Friend Class frmModelling
                                 Test.FilmStrainIndex = 0
                                 tline = ofile.ReadLine      'read line
                                 tline = ofile.ReadLine      'read line
-                                ' The film table holds stress in columns 7-26 and strain in 33-64.
-                                ' The specimen table below has them the other way round.
-                                FilmStress1 = Val(Mid(tline, 7, 20))
-                                FilmStrain1 = Val(Mid(tline, 33, 32))
+                                ' Like the specimen table below, the film table holds strain in
+                                ' columns 7-26 and stress in 33-64.
+                                FilmStrain1 = Val(Mid(tline, 7, 20))
+                                FilmStress1 = Val(Mid(tline, 33, 32))
                                 tline = ofile.ReadLine      'read line
-                                FilmStress2 = Val(Mid(tline, 7, 20))
-                                FilmStrain2 = Val(Mid(tline, 33, 32))
+                                FilmStrain2 = Val(Mid(tline, 7, 20))
+                                FilmStress2 = Val(Mid(tline, 33, 32))
                                 If UCase(GetBaseName(FileName, ".")) <> "DEFAULT" Then   'OK, this is an actual experimental test file
                                     If FilmStrain1 <> 0 Then
                                         ' The modulus is the slope to the first point, and the
@@ -430,6 +432,7 @@ Partial Friend Class frmModelling
                                         If FilmStrain2 <> FilmStrain1 Then Test.FilmStrainIndex = (FilmStress2 - FilmStress1) / (FilmStrain2 - FilmStrain1)
                                     End If
                                 End If
+                                tline = ofile.ReadLine      'read line
                                 tline = ofile.ReadLine      'read line
                             End If
 

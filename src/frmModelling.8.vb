@@ -176,10 +176,12 @@ Partial Friend Class frmModelling
                         End Select
                     End If
 
+                ElseIf Mid$(InputLine, 1, 3) = "TB," Then
+                    ' The table's material, field 3, is the part its TBDATA lines belong to.
+                    N = CInt(Val(ReadRecord(InputLine, 3, ",")))
                 ElseIf Mid$(InputLine, 1, 6) = "TBDATA" Then 'line starting with TBDATA
-                    ' Field 2 selects the part: 2 for the specimen and 3 for the film. Fields 3
-                    ' and 4 give the yield stress and strain index.
-                    N = CInt(Val(ReadRecord(InputLine, 2, ",")))
+                    ' The part is that of the TB line before: 2 for the specimen and 3 for the
+                    ' film. Fields 3 and 4 give the yield stress and strain index.
                     If N = 2 Then 'if N = 2 assign Specimen Yield and Strain index
                         Test.SpecimenYieldStress = Val(ReadRecord(InputLine, 3, ","))
                         Test.SpecimenStrainIndex = Val(ReadRecord(InputLine, 4, ","))
