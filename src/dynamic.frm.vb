@@ -331,7 +331,7 @@ Partial Friend Class frmDynamic
 
 			If (1 / Test.OscillateMinFrequency) > 2 Then
 				' Wait for multiple progress bar to complete
-				Wait(2)
+				WaitShowingTimer(2)
 			End If
 			Try
 				' Stop axial oscillatory motion.
@@ -361,7 +361,7 @@ Partial Friend Class frmDynamic
 				End Try
 
 				' The simulated scan waits one full period of the slowest frequency.
-				Wait(1 / Test.OscillateMinFrequency)
+				WaitShowingTimer(1 / Test.OscillateMinFrequency)
 			End If
 
 			' loads scan data into sensor variables for each scan, from disk
@@ -369,13 +369,25 @@ Partial Friend Class frmDynamic
 
 			If (1 / Test.OscillateMinFrequency) > 2 Then
 				' Wait for multiple progress bar to complete
-				Wait(2)
+				WaitShowingTimer(2)
 			End If
 		End If
 
 		' ********************************************************************************************
 
 	End Function
+
+	''' <summary>
+	''' Waits as Wait does, a tenth of a second at a time, letting the window messages of this
+	''' thread run between steps: the timer window belongs to this thread and counts meanwhile.
+	''' </summary>
+	Private Sub WaitShowingTimer(ByVal SecondsToWait As Single)
+		Dim lngStep As Integer
+		For lngStep = 1 To SecondsToWait * 10
+			Wait(0.1)
+			System.Windows.Forms.Application.DoEvents()
+		Next
+	End Sub
 
 	Private Sub imgHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgHelp.Click
 		System.Windows.Forms.Help.ShowHelp(Me, frmMainMenu.HelpProvider1.HelpNamespace, System.Windows.Forms.HelpNavigator.TopicId, "0071")

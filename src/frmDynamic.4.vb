@@ -124,28 +124,44 @@ Partial Friend Class frmDynamic
         lblProgress.Text = strOldProgress
     End Sub
     ''' <summary>
-    ''' Shows the circular countdown for one scan, moving the pointer once per second.
+    ''' Keeps time for the circular countdown of one scan, reporting once per second. The timer
+    ''' window belongs to the form's thread (default form instances are kept per thread), so the
+    ''' worker only reports and bwTimer_ProgressChanged shows and moves the window there.
     ''' </summary>
     Public Sub bwTimer_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwTimer.DoWork
         Dim k As Int32
         Dim my_arg = CType(e.Argument, ThreadParameterObject)
-        frmCircularTimer.Show()
-        frmCircularTimer.lblScanNumber.Text = " "
-        frmCircularTimer.lblProgress.Text = "Scanning..."
-        frmCircularTimer.Text = "Scanning..."
-        ' The scan counter is only shown when more than one scan is being averaged.
-        If my_arg.ScanAverages > 1 Then frmCircularTimer.lblScanNumber.Text = "Scan No. " & my_arg.ScanCount & "/" & my_arg.ScanAverages
 
         ' The loop is inclusive from 0, so it makes Abs(TimeBase) + 1 passes of about one second
-        ' each; a TimeBase of 10 gives 11 passes. The label shows TimePeriod while the pointer is
-        ' positioned against TimeBase.
+        ' each; a TimeBase of 10 gives 11 passes.
         For k = 0 To Math.Abs(my_arg.TimeBase)
-            frmCircularTimer.lblProgress.Text = "Scanning " & k & " of " & my_arg.TimePeriod & " sec"
-            frmCircularTimer.UsrCircularTimer1.PositionPointer(k, my_arg.TimeBase)
-            Application.DoEvents()
+            bwTimer.ReportProgress(k, my_arg)
             Wait(1) ' wait 1 second
         Next k
+    End Sub
 
+    ''' <summary>
+    ''' Runs on the form's thread: shows the circular countdown at the first report and moves the
+    ''' pointer at each. The label shows TimePeriod while the pointer is positioned against
+    ''' TimeBase.
+    ''' </summary>
+    Private Sub bwTimer_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bwTimer.ProgressChanged
+        Dim k As Int32 = e.ProgressPercentage
+        Dim my_arg = CType(e.UserState, ThreadParameterObject)
+        If k = 0 Then
+            frmCircularTimer.Show()
+            frmCircularTimer.lblScanNumber.Text = " "
+            frmCircularTimer.lblProgress.Text = "Scanning..."
+            frmCircularTimer.Text = "Scanning..."
+            ' The scan counter is only shown when more than one scan is being averaged.
+            If my_arg.ScanAverages > 1 Then frmCircularTimer.lblScanNumber.Text = "Scan No. " & my_arg.ScanCount & "/" & my_arg.ScanAverages
+        End If
+
+        frmCircularTimer.lblProgress.Text = "Scanning " & k & " of " & my_arg.TimePeriod & " sec"
+        frmCircularTimer.UsrCircularTimer1.PositionPointer(k, my_arg.TimeBase)
+    End Sub
+
+    Private Sub bwTimer_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwTimer.RunWorkerCompleted
         frmCircularTimer.Close()
     End Sub
     ''' <summary>

@@ -848,6 +848,7 @@ err_Renamed:
         Dim iscanpoint As Integer
         Dim currentScanPoint As Integer
         Dim scanPoints As Integer
+        Dim coefficientRow As Integer
 
         CalculateScanData = True
 
@@ -860,12 +861,13 @@ err_Renamed:
         'Generate waveform for the transducers
         For iscanpoint = 1 To UBound(garrScanData, 2)
             'Sample time
-            garrScanData(0, iscanpoint) = (iscanpoint - 1) * (1 / Test.OscillateMaxFrequency) / (UBound(garrScanData, 2) + 1)
+            garrScanData(0, iscanpoint) = (iscanpoint - 1) * (1 / Test.OscillateMinFrequency) / (UBound(garrScanData, 2) + 1)
 
             'Work out output voltage to give the command amplitude required
             Select Case Setup.SoftwareApplication
-                ' Sample times step by 1 / (OscillateMaxFrequency * (N + 1)), with N the last
-                ' column. Example: 10 Hz and N = 99 give 0.001 s per point, starting at 0.
+                ' Sample times step by 1 / (OscillateMinFrequency * (N + 1)), with N the last
+                ' column, so the scan spans one period of the slowest frequency as a measured
+                ' scan does. Example: 10 Hz and N = 99 give 0.001 s per point, starting at 0.
                 Case "UMIS", "IBIS", "MFR"
                     ' Each count is worth 2 * IORefVolts / 65536 volts, clipped to plus or minus
                     ' IORefVolts. Example: IORefVolts = 10 makes 32768 counts 10 V.
@@ -897,11 +899,15 @@ err_Renamed:
         Next
 
         'Perform FFT - ignoring 0 Hz component in baseline and offset
+        ' FFT keeps the driven channel's real and imaginary coefficients in rows 27 and 28 (force)
+        ' or 29 and 30 (depth); the tip response below is applied to those.
         Select Case Test.AcquisitionControlMethod
             Case "Force"
                 FFT(garrScanData, 0, 1, 3, True)
+                coefficientRow = 27
             Case "Depth"
                 FFT(garrScanData, 0, 2, 3, True)
+                coefficientRow = 29
         End Select
 
         'Working out amplitude and phase from in-phase and quadrature components of test and ref signals
@@ -949,8 +955,8 @@ err_Renamed:
                         m4 = Test.Indenter_Beta * 2 * CompositeModulus(Test.SpecimenLossModulus, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) * Sqrt(tipPhase) / Sqrt(PI)
                     End If
 
-                    tempY = garrScanData(16, iscanpoint)
-                    tempX = garrScanData(17, iscanpoint)
+                    tempY = garrScanData(coefficientRow, iscanpoint)
+                    tempX = garrScanData(coefficientRow + 1, iscanpoint)
 
                     ComplexMultiply(tipCompliance, m4, tempY, tempX, normY, normX)
 
@@ -976,17 +982,18 @@ err_Renamed:
                     End If
 
                     tempY = m4 * sign
-                    tempX = garrScanData(16, iscanpoint)
-                    CompoundCompliance = garrScanData(17, iscanpoint)
+                    tempX = garrScanData(coefficientRow, iscanpoint)
+                    CompoundCompliance = garrScanData(coefficientRow + 1, iscanpoint)
 
                     ComplexMultiply(tipCompliance, tempY, tempX, CompoundCompliance, normY, normX)
 
             End Select
 
 
-            'Store integrated moduli from system and tip interaction divided by points/cycle in an array element
-            garrScanData(16, iscanpoint) = normY / scanPoints
-            garrScanData(17, iscanpoint) = normX / scanPoints
+            'Store integrated moduli from system and tip interaction in an array element (FFT has
+            ' already divided the coefficients by the number of points)
+            garrScanData(16, iscanpoint) = normY
+            garrScanData(17, iscanpoint) = normX
         Next
 
         Call InverseFourier(garrScanData, 5, 4)
@@ -997,14 +1004,14 @@ err_Renamed:
             Case "UMIS", "IBIS", "MFR"
                 Select Case Test.AcquisitionControlMethod
                     Case "Force"
-                        For iscanpoint = 1 To UBound(garrScanData, 2) - 1
+                        For iscanpoint = 1 To UBound(garrScanData, 2)
                             ' Adds the present sensor reading as a baseline and clips to plus or
                             ' minus SensorRange.
                             garrScanData(1, iscanpoint) = Maximum(Minimum((garrScanData(1, iscanpoint) + ForceSensor.ValuePresent), ForceSensor.SensorRange), -ForceSensor.SensorRange)
                             garrScanData(2, iscanpoint) = Maximum(Minimum((garrScanData(13, iscanpoint) + DepthSensor.ValuePresent), DepthSensor.SensorRange), -DepthSensor.SensorRange)
                         Next
                     Case "Depth"
-                        For iscanpoint = 1 To UBound(garrScanData, 2) - 1
+                        For iscanpoint = 1 To UBound(garrScanData, 2)
                             garrScanData(1, iscanpoint) = garrScanData(13, iscanpoint)
                         Next
                 End Select
