@@ -473,6 +473,7 @@ cmdSelectAllError:
 	
 	Private Sub cmdStop_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStop.Click
 		gblProcessCancelled = True
+		gblUserCancelled = True
 	End Sub
 	
 	Private Sub dirParFolders_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dirParFolders.Change

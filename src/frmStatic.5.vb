@@ -79,13 +79,13 @@ Partial Friend Class frmStatic
         If UBound(garrLayout, 2) > 1 Then
             If DisplayMessage("About to move stage according to " & Test.PositionMethod, MsgBoxStyle.OkCancel, "Attention") = MsgBoxResult.Ok Then
 
-                ' Rows 1 to 3 of each column are passed to the move, and row 5 holds the force
+                ' Rows 1 to 3 of each column are passed to the move, and row 4 holds the force
                 ' shown for that position.
                 For intIndex = 1 To UBound(garrLayout, 2)
                     Call LayoutFileMove(intIndex, garrLayout(1, intIndex), garrLayout(2, intIndex), garrLayout(3, intIndex), False, False)
 
                     ' For example, a force of 12.5 is shown as "12.50".
-                    txtMapFileForce.Text = VB6.Format(garrLayout(5, intIndex), "###0.00")
+                    txtMapFileForce.Text = VB6.Format(garrLayout(4, intIndex), "###0.00")
 
                     Call Wait(0.1)
 
@@ -131,6 +131,7 @@ Exit_Here:
     Private Sub cmdTestStop_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTestStop.Click
 
         gblProcessCancelled = True
+        gblUserCancelled = True
 
     End Sub
 
@@ -228,7 +229,7 @@ Exit_Here:
             ' With more than one position, show the force of the last position. Otherwise fall
             ' back to the test's maximum.
             If UBound(garrLayout, 2) > 1 Then
-                txtMapFileForce.Text = garrLayout(5, UBound(garrLayout, 2))
+                txtMapFileForce.Text = garrLayout(4, UBound(garrLayout, 2))
             Else
                 txtMapFileForce.Text = Test.AcquisitionMaximum
             End If

@@ -939,7 +939,7 @@ ErrorHandler:
                             Call LogActivity("Time out during approach, trying again... ", False, False, False, State.LogTextColour)
                             Call Actuator.RampStop()
                             Call Wait(1)
-                            If Not (ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Invalid") Then
+                            If Not (ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Failed") Then
                                 Count = 0
                             Else
                                 Call LogActivity("Could not re-zero the force sensor. ", False, True, False, State.LogTextColour)
@@ -985,7 +985,7 @@ ErrorHandler:
                                                     Call MoveStage("Y", Test.PositionOffsetY, AxisParameters(StageToAxis("Y")).ServoTime, False, True, False, True)
                                                 End If
                                             End If
-                                            If ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) <> "Invalid" Then
+                                            If ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) <> "Failed" Then
                                                 Index = 1
                                                 Count = 0
                                                 CountOccurence = 0
@@ -1021,7 +1021,7 @@ ErrorHandler:
                             Call LogActivity("Indenter position: " & State.IndenterPosition, False, True, False, State.LogTextColour)
                             Call Actuator.RampStop()
                             Call Wait(1)
-                            If Not (ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Invalid") Then
+                            If Not (ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Failed") Then
                                 Call LogActivity("Force sensor zeroed. Trying approach again... ", False, True, False, State.LogTextColour)
                             Else
                                 Call LogActivity("Could not re-zero the force sensor. ", False, True, False, Color.Red)
@@ -1059,7 +1059,7 @@ ErrorHandler:
                                                     Call MoveStage("Y", Test.PositionOffsetY, AxisParameters(StageToAxis("Y")).ServoTime, False, True, False, True)
                                                 End If
                                             End If
-                                            If ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) <> "Invalid" Then
+                                            If ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) <> "Failed" Then
                                                 Index = 1
                                                 Count = 0
                                                 CountOccurence = 0

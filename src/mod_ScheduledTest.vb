@@ -335,7 +335,7 @@ Partial Module mod_ScheduledTest
 
                                 Call LogActivity("Zero force channel. (" & VB6.Format(Actuator.ComparatorVolts, "###0.000") & " V)", , False, False, State.LogTextColour)
 
-                                If ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Invalid" Then
+                                If ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Failed" Then
                                     gblProcessCancelled = True
                                     State.TestReturnCode = State.TestReturnCode & "Error zeroing force. " & vbNewLine
                                 End If
@@ -416,7 +416,7 @@ Partial Module mod_ScheduledTest
                                                 DepthSensor.SensorInitialised = True
                                             Else
                                                 If Test.AcquisitionPreContact Then
-                                                    If DepthSensor.Tare("Surface", Test.AcquisitionDReference, 0, False) = "Invalid" Then
+                                                    If DepthSensor.Tare("Surface", Test.AcquisitionDReference, 0, False) = "Failed" Then
                                                         gblProcessCancelled = True
                                                         State.TestReturnCode = State.TestReturnCode & "Zero depth error. " & vbNewLine
                                                     End If
