@@ -102,6 +102,29 @@ Public Class BatchTests
     End Sub
 
     <Fact>
+    Public Sub ReviewModeWalksEachLayoutInsteadOfTesting()
+        Behind.Run(Sub()
+                       Dim Folder As String = StaticTests.NewFolder()
+                       WriteShortTest(Folder & "A.tst", 1)
+                       Test.PositionPerLine = 2
+                       Test.PositionDirection = "Back"
+                       Test.PositionInterval = 10
+                       SaveTestParameters(Folder & "A.tst", False)
+                       Dim Frm As frmBatch = OpenBatch()
+                       AddAllFiles(Frm, Folder)
+                       Frm.chkReview.CheckState = CheckState.Checked
+
+                       Frm.cmdRun.PerformClick()
+
+                       Assert.Equal("About to move stage according to Line", Messages(0))
+                       Assert.Equal("Review Line completed. ", Messages.Last())
+                       Assert.Equal(10.0!, State.CurrentY, 1)
+                       Assert.Empty(Directory.GetFiles(Folder, "A.0*"))
+                       Frm.Close()
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StopEndsTheBatch()
         Behind.Run(Sub()
                        Dim Folder As String = StaticTests.NewFolder()

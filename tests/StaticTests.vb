@@ -204,12 +204,14 @@ Public Class StaticTests
                        Dim Folder As String = NewFolder()
                        Dim Frm As frmStatic = OpenStatic()
                        Frm.cmdTabPosition.PerformClick()
+                       Frm.cmdPlot.PerformClick()
                        Frm.txtPositionInterval.Text = "10"
                        Frm.txtPositionPerLine.Text = "2"
                        Frm.cmbPositionDirection.Text = "Back"
                        Frm.optArea.Checked = True
-                       ' Four points in two lines, listed under a header and saved to Ibis.map.
+                       ' Four points in two lines, listed under a header, plotted and saved to Ibis.map.
                        Assert.Equal(5, Frm.txtMap.Lines.Count(Function(L) L <> ""))
+                       Assert.Equal(4, UBound(Plot0.PlotDataArray, 2))
                        Assert.Equal(4, Rows(AppFolder & "Ibis.map").Length - 1)
                        Assert.Equal(AppFolder & "Ibis.map", Test.PositionMapFile.Replace("\", "/"))
 
