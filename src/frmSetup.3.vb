@@ -215,9 +215,8 @@ Partial Friend Class frmSetup
         ' AI sensor
 
         txtADCChannelFine.Text = VB6.Format(AISensor.ChannelFiltered, "##0")
-        txtADCRange.Text = VB6.Format(AISensor.ChannelCoarse, "##0")
         txtADCCalFactorA.Text = VB6.Format(AISensor.RangeCalFactor_A, "##0.000")
-        txtADCRange.Text = VB6.Format(AISensor.RangeCalFactor_B, "##0.000")
+        txtADCRange.Text = VB6.Format(AISensor.SensorRange, "##0.000")
 
         ' === General Settings Tab A ===
 

@@ -73,7 +73,6 @@ Partial Friend Class frmSetup
                 .ChannelFiltered = Val(txtADCChannelFine.Text)
                 .SensorRange = Val(txtADCRange.Text)
                 .RangeCalFactor_A = Val(txtADCCalFactorA.Text)
-                .RangeCalFactor_B = Val(txtADCRange.Text)
             End With
 
             .IOBrand = cmbADCCard.Text

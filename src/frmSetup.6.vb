@@ -180,7 +180,7 @@ Partial Friend Class frmSetup
             ' Index 1 uses the same mapping as Index 0 for the shared stage types. It adds a
             ' FLEX-N / FLEX-J case.
             Case 1
-                Select Case cmbStage_0.Text
+                Select Case cmbStage_1.Text
                     ' Same stepper rule as Index 0: only step wait and backlash stay editable.
                     Case "STP", "STE", "Z Axis", "T Axis"
                         txtKp_1.Enabled = False
@@ -354,7 +354,7 @@ Partial Friend Class frmSetup
 
             ' Index 2 block, with the same cases and results as the Index 1 block.
             Case 2
-                Select Case cmbStage_0.Text
+                Select Case cmbStage_2.Text
                     ' Stepper group: step wait and backlash on, step size and all gain, limit and
                     ' speed fields off.
                     Case "STP", "STE", "Z Axis", "T Axis"
@@ -521,7 +521,7 @@ Partial Friend Class frmSetup
 
             ' Index 3 block. Its cases match Index 1 and 2, except for the stepper group below.
             Case 3
-                Select Case cmbStage_0.Text
+                Select Case cmbStage_3.Text
                     ' On this axis the stepper group also enables step size. Indexes 0 to 2 leave
                     ' step size off for the same stage types, so the axes do not all follow one
                     ' rule.

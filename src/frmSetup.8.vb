@@ -286,7 +286,7 @@ localErr:
 
 		' An empty name means the dialog was cancelled, so no wave file is made.
 		If ChosenFile <> "" Then
-			CreateWavePatternFile("Random", Val(txtOscillateMaxFrequency.Text), Val(txtOscillateMinFrequency.Text), Test.OscillateResolution, dialogTitle)
+			CreateWavePatternFile("Random", Val(txtOscillateMaxFrequency.Text), Val(txtOscillateMinFrequency.Text), Test.OscillateResolution, ChosenFile)
 		End If
 	End Sub
 
