@@ -318,8 +318,7 @@ Partial Friend Class frmDiagnostics
                 chkRampType.Checked = State.UMISRampType
 
                 ' Polarity swaps which bit belongs to which side. The bits are X 1/2, Y 4/8, Z
-                ' 16/32, and T 64/128. T is read from State.LimitSwitchZ. A polarity other than 1
-                ' or -1 leaves the colours unchanged.
+                ' 16/32, and T 64/128. A polarity other than 1 or -1 leaves the colours unchanged.
                 If AxisParameters(StageToAxis("X")).StagePolarity = 1 Then
                     optXRight.BackColor = TestLimitSwitch(State.LimitSwitchX, 2)
                     optXLeft.BackColor = TestLimitSwitch(State.LimitSwitchX, 1)
@@ -348,12 +347,12 @@ Partial Friend Class frmDiagnostics
                 End If
 
                 If AxisParameters(StageToAxis("T")).StagePolarity = 1 Then
-                    optTRight.BackColor = TestLimitSwitch(State.LimitSwitchZ, 128)
-                    optTLeft.BackColor = TestLimitSwitch(State.LimitSwitchZ, 64)
+                    optTRight.BackColor = TestLimitSwitch(State.LimitSwitchT, 128)
+                    optTLeft.BackColor = TestLimitSwitch(State.LimitSwitchT, 64)
                 End If
                 If AxisParameters(StageToAxis("T")).StagePolarity = -1 Then
-                    optTRight.BackColor = TestLimitSwitch(State.LimitSwitchZ, 64)
-                    optTLeft.BackColor = TestLimitSwitch(State.LimitSwitchZ, 128)
+                    optTRight.BackColor = TestLimitSwitch(State.LimitSwitchT, 64)
+                    optTLeft.BackColor = TestLimitSwitch(State.LimitSwitchT, 128)
                 End If
 
                 ' ReadPort is called after the line and limit-switch indicators have been drawn.

@@ -89,6 +89,8 @@ Partial Friend Class frmDiagnostics
                         DataCounter = DataCounter + 1
                     End If
                 Next iIndex
+                ' Only the columns of points taken are fitted; unfilled columns would count as (0, 0).
+                ReDim Preserve ReadScaled(2, DataCounter)
                 ReDim CalFactor(1)
                 DisplayTitle = "(None)"
                 ' Fit a straight line to the collected points. CalFactor(1) is shown as the
@@ -160,6 +162,7 @@ Partial Friend Class frmDiagnostics
                         DataCounter = DataCounter + 1
                     End If
                 Next iIndex
+                ReDim Preserve ReadScaled(2, DataCounter)
                 ReDim CalFactor(1)
                 DisplayTitle = "(None)"
                 Call LinearRegression(ReadScaled, CalFactor, SetPoint, DisplayTitle)
@@ -216,6 +219,7 @@ Partial Friend Class frmDiagnostics
                         DataCounter = DataCounter + 1
                     End If
                 Next iIndex
+                ReDim Preserve ReadScaled(2, DataCounter)
                 ReDim CalFactor(1)
                 DisplayTitle = "(None)"
                 Call LinearRegression(ReadScaled, CalFactor, SetPoint, DisplayTitle)
@@ -270,6 +274,7 @@ Partial Friend Class frmDiagnostics
                         DataCounter = DataCounter + 1
                     End If
                 Next iIndex
+                ReDim Preserve ReadScaled(2, DataCounter)
                 ReDim CalFactor(1)
                 DisplayTitle = "(None)"
                 Call LinearRegression(ReadScaled, CalFactor, SetPoint, DisplayTitle)

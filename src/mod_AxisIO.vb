@@ -1517,8 +1517,6 @@ Module mod_AxisIO
         Dim TimeNow As Date = #12:00:00 AM#
         Dim TimeBefore As Date = #12:00:00 AM#
 
-        TimeBefore = Now
-
         JogTravelTimer = 0
         JogTravelTime = 0
         ' Dead zone is 5 counts either side of the target.
@@ -1575,10 +1573,10 @@ Module mod_AxisIO
                 StartTime = TimeOfDay
 
                 ' The loop ends when a motion-complete count of 3 is reached, on either cancel
-                ' flag, on a panic, or once ValueTime is above ServoTime. ServoTime arrives as an
-                ' Integer, so a Single 2.5 from MoveStage becomes 2 by VB's round-to-even
-                ' conversion.
-                Do While MotionCounter < 3 And gblProcessCancelled = False And gblUserCancelled = False And ValueTime <= ServoTime And State.PANICSWITCH = False
+                ' flag, on a panic, on the stop flag (limit, contact or stall), or once ValueTime is
+                ' above ServoTime. ServoTime arrives as an Integer, so a Single 2.5 from MoveStage
+                ' becomes 2 by VB's round-to-even conversion.
+                Do While MotionCounter < 3 And gblProcessCancelled = False And gblUserCancelled = False And ValueTime <= ServoTime And State.PANICSWITCH = False And SurfaceContactErrorDistance = False
                     TimeNow = TimeOfDay
                     ' Whole seconds since motion started. The stall test below reads this value.
                     JogTravelTimer = DateDiff(DateInterval.Second, StartTime, TimeNow)
@@ -1605,7 +1603,7 @@ Module mod_AxisIO
                     Call CheckPanicSwitch()
                     ' SurfaceContactErrorDistance is a Single used as a stop flag. True is stored
                     ' as -1, and every later test compares it with False (0). Once it is set, the
-                    ' stepping and position-update block below is skipped.
+                    ' stepping and position-update block below is skipped and the loop ends.
                     If State.PANICSWITCH = True Then SurfaceContactErrorDistance = True
 
                     ' VB evaluates And before Or, so this reads as (not at the surface or gap, no

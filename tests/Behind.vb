@@ -15,6 +15,8 @@ Public Module Behind
     Public ReadOnly Answers As New Queue(Of String)
     ''' <summary>Paths to choose in the next open/save dialogs; with none left a dialog is cancelled.</summary>
     Public ReadOnly Files As New Queue(Of String)
+    ''' <summary>Texts to enter in the next input boxes (VB's InputBox); with none left one is cancelled.</summary>
+    Public ReadOnly Inputs As New Queue(Of String)
     Private Shipped As Dictionary(Of String, Byte())
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private Worker As Thread
@@ -64,6 +66,7 @@ Public Module Behind
         Messages.Clear()
         Answers.Clear()
         Files.Clear()
+        Inputs.Clear()
         gblProcessCancelled = False
         gblUserCancelled = False
         ' SetupMainProgram, in the order it runs, less the splash and the check itself.
@@ -98,6 +101,7 @@ Public Module Behind
         Dim Menu = Global.IBIS2.My.MyProject.Forms.frmMainMenu
         AnswerFileDialog(Menu.dlgFileFolderOpen)
         AnswerFileDialog(Menu.dlgFileFolderSave)
+        AnswerInputBox()
         Dim Box = Global.IBIS2.My.MyProject.Forms.frm_MessageBox
         If Not Box.Visible OrElse Not Box.Modal Then Exit Sub
         Messages.Add(Box.lblPrompt.Text)
@@ -105,6 +109,22 @@ Public Module Behind
         For Each Button In {Box.cmdOK, Box.cmdYes, Box.cmdRetry, Box.cmdAbort, Box.cmdIgnore, Box.cmdNo, Box.cmdCancel}
             If (Name = "" And Button.Visible) Or Button.Name = Name Then
                 Button.PerformClick()
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ' VB's InputBox is, under Mono, a plain Form with a prompt label, a text box and OK/Cancel buttons.
+    Private Sub AnswerInputBox()
+        For Each Box As Form In Application.OpenForms
+            If Box.GetType() Is GetType(Form) AndAlso Box.Modal AndAlso Box.Visible AndAlso Box.AcceptButton IsNot Nothing Then
+                Messages.Add(Box.Controls.OfType(Of Label)().First().Text)
+                If Inputs.Count > 0 Then
+                    Box.Controls.OfType(Of TextBox)().First().Text = Inputs.Dequeue()
+                    CType(Box.AcceptButton, Button).PerformClick()
+                Else
+                    CType(Box.CancelButton, Button).PerformClick()
+                End If
                 Exit Sub
             End If
         Next
