@@ -63,6 +63,11 @@ Public Module Behind
         For Each Name In Names
             File.WriteAllBytes(AppFolder & Name, Shipped(Name))
         Next
+        ' No window of an earlier test stays open: the program tests which windows are open.
+        ' The four plot windows are the program's own lasting objects: they are only hidden.
+        For Each Open In Application.OpenForms.Cast(Of Form)().ToList()
+            If TypeOf Open Is frmPlot Then Open.Hide() Else Open.Dispose()
+        Next
         Messages.Clear()
         Answers.Clear()
         Files.Clear()

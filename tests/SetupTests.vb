@@ -308,13 +308,6 @@ Public Class SetupTests
     Public Sub UserReportIsForOneAccountAndRefusesAWrongPassword()
         Behind.Run(Sub()
                        Dim Form As frmSetup = Nothing
-                       Dim Seen As New List(Of String)
-                       Dim Answerer = Answering(Seen, Sub(F)
-                                                          For Each C As Control In F.Controls
-                                                              If TypeOf C Is TextBox Then C.Text = "not the password"
-                                                          Next
-                                                          F.DialogResult = DialogResult.OK
-                                                      End Sub)
                        Dim Report As String = AppFolder & "AllUsers.tmp"
                        Dim UserDetails As String = Setup.SoftwareUserDetails
                        Try
@@ -325,13 +318,14 @@ Public Class SetupTests
                            Assert.True(Form.fraUserReports.Visible)
                            State.TestTempFile = ""
                            Form.optAll.Checked = True
+                           Inputs.Enqueue("not the password")
                            Press(Form.cmdUserReport)
-                           Assert.Equal({"User report "}, Seen.ToArray())
+                           ' Only the password box was shown, and answered; no message box follows.
+                           Assert.Equal({"Enter password "}, Messages.ToArray())
+                           Assert.Empty(Inputs)
                            Assert.False(File.Exists(Report))
                            Assert.Equal("", State.TestTempFile)
-                           Assert.Empty(Messages)
                        Finally
-                           Answerer.Stop()
                            Setup.SoftwareUserDetails = UserDetails
                            Finish(Form)
                        End Try
