@@ -102,7 +102,7 @@ Partial Public Class frmMainMenu
                 Case Is = "Invalid user"
                     State.SoftwareDataLimit = -1
                     Call LogActivity("Program disabled because of invalid user: " & Setup.InstrumentOwner, False, False, True, Color.Red)
-                Case Is = "Unsupported user"
+                Case Is = "Unsupported User"
                     State.SoftwareDataLimit = -1
                     Call LogActivity("Program hardware disabled because user priveleges cancelled: " & Setup.CustomerNumber, False, False, True, Color.Red)
                 Case Is = "Invalid key format"
@@ -440,9 +440,9 @@ Partial Public Class frmMainMenu
         Setup.SoftwareNumberSessions = Setup.SoftwareNumberSessions + 1
 
         ' Keep track of program exit date for unregistered upgrades.
-        If State.SoftwareProgramKey = "Unsupported user" Then
+        If State.SoftwareProgramKey = "Unsupported User" Then
         Else
-            ' Skipped when the key is "Unsupported user", which keeps the earlier last-used date.
+            ' Skipped when the key is "Unsupported User", which keeps the earlier last-used date.
             Setup.SoftwareDateLastUsed = Today
         End If
         ' Set just before the final save, so the file records a normal exit for the startup check
@@ -929,7 +929,7 @@ Trouble:
     End Sub
 
     Private Sub chkForceRangeHigh_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
-    Handles chkForceRangeHigh.CheckStateChanged
+    Handles chkForceRangeHigh.CheckedChanged
         ' IsInitializing is True only while InitializeComponent runs, so property settings made by
         ' the designer do not switch hardware ranges.
         If Not IsInitializing Then
@@ -967,7 +967,7 @@ Trouble:
     End Sub
 
     Private Sub chkDepthRangeHigh_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
-    Handles chkDepthRangeHigh.CheckStateChanged
+    Handles chkDepthRangeHigh.CheckedChanged
         If Not IsInitializing Then
             Select Case Setup.SoftwareApplication
                 Case Is = "UMIS"
@@ -1371,13 +1371,13 @@ Trouble:
 
         If AxisParameters(StageToAxis("T")).StagePolarity = 1 Then
             ' Forward positive.
-            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchX, 2)
-            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchX, 1)
+            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 2)
+            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 1)
         End If
         If AxisParameters(StageToAxis("T")).StagePolarity = -1 Then
             ' Reverse positive.
-            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchX, 1)
-            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchX, 2)
+            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 1)
+            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 2)
         End If
 
         ' Two decimals; for example, 12.3456 shows as "12.35".

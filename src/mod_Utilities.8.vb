@@ -244,7 +244,7 @@ Partial Module mod_Utilities
     End Sub
 
 
-    Public Function Swap(ByVal value1 As Object, ByVal value2 As Object) As Boolean
+    Public Function Swap(ByRef value1 As Object, ByRef value2 As Object) As Boolean
         'SCN7 7:59 06/09/99
         Const c_strMe As String = "Swap"
 

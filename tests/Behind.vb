@@ -15,6 +15,8 @@ Public Module Behind
     Public ReadOnly Answers As New Queue(Of String)
     ''' <summary>Paths to choose in the next open/save dialogs; with none left a dialog is cancelled.</summary>
     Public ReadOnly Files As New Queue(Of String)
+    ''' <summary>The printer behind the program's print dialog, which is answered OK; it keeps the pages.</summary>
+    Public ReadOnly Printer As New Paper
     Private Shipped As Dictionary(Of String, Byte())
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private Worker As Thread
@@ -64,6 +66,7 @@ Public Module Behind
         Messages.Clear()
         Answers.Clear()
         Files.Clear()
+        Global.IBIS2.My.MyProject.Forms.frmMainMenu.PrintDocument1.PrintController = Printer
         gblProcessCancelled = False
         gblUserCancelled = False
         ' SetupMainProgram, in the order it runs, less the splash and the check itself.
@@ -98,6 +101,7 @@ Public Module Behind
         Dim Menu = Global.IBIS2.My.MyProject.Forms.frmMainMenu
         AnswerFileDialog(Menu.dlgFileFolderOpen)
         AnswerFileDialog(Menu.dlgFileFolderSave)
+        AnswerPrintDialog(Menu.DlgPrintDialog)
         Dim Box = Global.IBIS2.My.MyProject.Forms.frm_MessageBox
         If Not Box.Visible OrElse Not Box.Modal Then Exit Sub
         Messages.Add(Box.lblPrompt.Text)
@@ -110,8 +114,9 @@ Public Module Behind
         Next
     End Sub
 
+    Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
     Private Sub AnswerFileDialog(ByVal Dialog As FileDialog)
-        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim DialogForm As Form = GetType(CommonDialog).GetField("form", Hidden).GetValue(Dialog)
         If DialogForm Is Nothing OrElse Not DialogForm.Visible Then Exit Sub
         If Files.Count = 0 Then
@@ -121,5 +126,11 @@ Public Module Behind
             CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(Dialog), ComboBox).Text = Files.Dequeue()
             CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(Dialog), Button).PerformClick()
         End If
+    End Sub
+
+    Private Sub AnswerPrintDialog(ByVal Dialog As PrintDialog)
+        Dim DialogForm As Form = GetType(CommonDialog).GetField("form", Hidden).GetValue(Dialog)
+        If DialogForm Is Nothing OrElse Not DialogForm.Visible Then Exit Sub
+        CType(GetType(PrintDialog).GetField("accept_button", Hidden).GetValue(Dialog), Button).PerformClick()
     End Sub
 End Module
