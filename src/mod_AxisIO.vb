@@ -1517,7 +1517,6 @@ Module mod_AxisIO
         Dim TimeNow As Date = #12:00:00 AM#
         Dim TimeBefore As Date = #12:00:00 AM#
 
-        TimeBefore = Now
 
         JogTravelTimer = 0
         JogTravelTime = 0
@@ -1575,10 +1574,10 @@ Module mod_AxisIO
                 StartTime = TimeOfDay
 
                 ' The loop ends when a motion-complete count of 3 is reached, on either cancel
-                ' flag, on a panic, or once ValueTime is above ServoTime. ServoTime arrives as an
-                ' Integer, so a Single 2.5 from MoveStage becomes 2 by VB's round-to-even
-                ' conversion.
-                Do While MotionCounter < 3 And gblProcessCancelled = False And gblUserCancelled = False And ValueTime <= ServoTime And State.PANICSWITCH = False
+                ' flag, on a panic, on the stop flag (stall, limit or contact), or once ValueTime
+                ' is above ServoTime. ServoTime arrives as an Integer, so a Single 2.5 from
+                ' MoveStage becomes 2 by VB's round-to-even conversion.
+                Do While MotionCounter < 3 And gblProcessCancelled = False And gblUserCancelled = False And ValueTime <= ServoTime And State.PANICSWITCH = False And SurfaceContactErrorDistance = False
                     TimeNow = TimeOfDay
                     ' Whole seconds since motion started. The stall test below reads this value.
                     JogTravelTimer = DateDiff(DateInterval.Second, StartTime, TimeNow)

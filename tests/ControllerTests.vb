@@ -1,0 +1,314 @@
+Imports System.Linq
+
+''' <summary>The controller (frmInstrument) and the motion tools, on the simulated instrument.</summary>
+Public Class ControllerTests
+
+    Private Shared Function LogLines() As String()
+        Return Menu.txtActivityLog.Lines
+    End Function
+
+    <Fact>
+    Public Sub ActuatorCommandsActOnTheSimulatedSensors()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Instrument.SetButtonPermissions(False)
+                Click(Menu.cmdClear)
+                Instrument.cmdZeroForce.PerformClick()
+                Assert.True(ForceSensor.SensorInitialised)
+                Instrument.cmdZeroDepth.PerformClick()
+                Assert.True(DepthSensor.SensorInitialised)
+                Assert.Contains("Zero Force achieved.", LogLines())
+                Assert.Contains("Zero Depth achieved.", LogLines())
+
+                Instrument.txtSetForce.Text = "1"
+                Instrument.cmdSurfaceApproach.PerformClick()
+                Assert.Equal("Surface", State.IndenterPosition)
+                Assert.Equal(1.0F, ForceSensor.ValuePresent)
+                ' On the surface the force can be set, and approach is off.
+                Assert.True(Instrument.cmdSetForce.Enabled)
+                Assert.False(Instrument.cmdSurfaceApproach.Enabled)
+                Instrument.txtSetForce.Text = "2"
+                Instrument.cmdSetForce.PerformClick()
+                Assert.Equal(2.0F, ForceSensor.ValuePresent)
+                Assert.Contains(LogLines(), Function(Line) Line.Trim() = "2.000 mN achieved.")
+
+                Instrument.cmdActuatorStop.PerformClick()
+                Assert.Equal("WorkingD", State.IndenterPosition)
+                Assert.Equal(0.0F, ForceSensor.ValuePresent)
+                Assert.True(Instrument.cmdSurfaceApproach.Enabled)
+
+                Instrument.cmdAutoSurfaceFind.PerformClick()
+                Assert.Equal("WorkingD", State.IndenterPosition)
+                Assert.DoesNotContain("Autofind was not successful.", LogLines())
+                Assert.Empty(Messages)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub JogsMoveEachAxisByItsStep()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Instrument.cmbStepSizeX.Text = "5"
+                Instrument.cmbStepSizeZ.Text = "2.5"
+                Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Left)
+                Assert.Equal(5.0F, State.CurrentX)
+                Mouse(Instrument.imgStageLeft, "MouseUp", MouseButtons.Left)
+                Mouse(Instrument.imgStageLeft, "MouseUp", MouseButtons.Left)
+                Assert.Equal(-5.0F, State.CurrentX)
+                Assert.Equal(-5.0F, State.StepSizeX)
+                Mouse(Instrument.imgStageBack, "MouseUp", MouseButtons.Left)
+                Assert.Equal(5.0F, State.CurrentY)
+                Mouse(Instrument.imgStageForward, "MouseUp", MouseButtons.Left)
+                Assert.Equal(0.0F, State.CurrentY)
+                Mouse(Instrument.imgStageZUp, "MouseUp", MouseButtons.Left)
+                Assert.Equal(2.5F, State.CurrentZ)
+                Mouse(Instrument.imgStageZDown, "MouseUp", MouseButtons.Left)
+                Mouse(Instrument.imgStageZDown, "MouseUp", MouseButtons.Left)
+                Assert.Equal(-2.5F, State.CurrentZ)
+
+                ' The right button pans while held and stops on release.
+                Mouse(Instrument.imgStageRight, "MouseDown", MouseButtons.Right)
+                Assert.Equal("Panning", State.StageStatus)
+                Assert.False(State.JoystickEnabled)
+                Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Right)
+                Assert.Equal("Idle", State.StageStatus)
+                Assert.True(State.JoystickEnabled)
+                Assert.Equal(-5.0F, State.CurrentX)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub XYMovesAreRefusedWhileTheIndenterTouches()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Instrument.cmbStepSizeX.Text = "5"
+                State.IndenterPosition = "Surface"
+                Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Left)
+                Mouse(Instrument.imgZeroXY, "MouseUp", MouseButtons.Left)
+                Assert.Equal({"Indenter is still in contact with specimen.", "Indenter is still in contact with specimen."}, Messages)
+                Assert.Equal(0.0F, State.CurrentX)
+                State.IndenterPosition = "WorkingD"
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ZeroCountersAndGoToZeroOrTypedPosition()
+        Job(Sub()
+                Dim Instrument = Controller()
+                MoveStage("X", 7, 0, False, True, False, True)
+                MoveStage("Y", -3, 0, False, True, False, True)
+                MoveStage("Z", 4, 0, False, True, False, True)
+                Instrument.chkAbsolute.Checked = False
+                Mouse(Instrument.imgZeroXY, "MouseUp", MouseButtons.Left)
+                Assert.Equal({0.0F, 0.0F, 4.0F}, {State.CurrentX, State.CurrentY, State.CurrentZ})
+                Mouse(Instrument.imgZeroZ, "MouseUp", MouseButtons.Left)
+                Assert.Equal(0.0F, State.CurrentZ)
+
+                Instrument.chkAbsolute.Checked = True
+                Assert.True(Instrument.txtGoToX.Visible And Instrument.txtGoToY.Visible)
+                Instrument.txtGoToX.Text = "30"
+                Instrument.txtGoToY.Text = "-20"
+                Mouse(Instrument.imgZeroXY, "MouseUp", MouseButtons.Left)
+                Assert.Equal({30.0F, -20.0F}, {State.CurrentX, State.CurrentY})
+                Instrument.chkAbsolute.Checked = False
+                Assert.False(Instrument.txtGoToX.Visible)
+
+                ' Zero position makes the present place the origin.
+                Instrument.cmdZeroPosition.PerformClick()
+                Assert.Equal({0.0F, 0.0F, 0.0F}, {State.CurrentX, State.CurrentY, State.CurrentZ})
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub JumpToTheScopeStoreTheSpacingAndJumpBack()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Setup.StageScopeSpacingX = 40
+                Setup.StageScopeSpacingY = 10
+                Instrument.SetButtonPermissions(False)
+                Assert.Equal("Indenter", Setup.StageLocation)
+                Assert.True(Instrument.optScope.Checked)
+                Instrument.cmdJumpRight.PerformClick()
+                Assert.Equal("Scope", Setup.StageLocation)
+                Assert.Equal(40.0F, State.CurrentT)
+                Assert.Equal(10.0F, State.CurrentY)
+                Assert.True(Instrument.cmdJumpLeft.Enabled And Instrument.cmdReset.Enabled)
+                Assert.False(Instrument.cmdJumpRight.Enabled)
+
+                ' At the scope the feature is centred by hand, and Reset adds that offset to the
+                ' spacing, saved to Ibis.ini.
+                State.CurrentX = 0
+                State.CurrentY = 0
+                Instrument.cmbStepSizeX.Text = "5"
+                Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Left)
+                Instrument.cmdReset.PerformClick()
+                Assert.Equal(45.0F, Setup.StageScopeSpacingX)
+                Assert.Equal("45.0 um", Instrument.lblScopeSpacing.Text)
+                Assert.Equal(0.0F, State.CurrentX)
+                ReadInstrumentParameters(State.TestINIFile, False)
+                Assert.Equal(45.0F, Setup.StageScopeSpacingX)
+                Assert.Equal("Scope", Setup.StageLocation)
+
+                Instrument.cmdJumpLeft.PerformClick()
+                Assert.Equal("Indenter", Setup.StageLocation)
+                Assert.True(Instrument.cmdJumpRight.Enabled)
+                Assert.Empty(Messages)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub JumpArrivesOnlyWhenItMayAndMoves()
+        Job(Sub()
+                Dim Instrument = Controller()
+                ' In contact: refused, nothing moves.
+                State.IndenterPosition = "Surface"
+                Instrument.CommandJumpRight()
+                Assert.Equal("Indenter is still in contact with specimen.", Messages.Last())
+                Assert.Equal("Indenter", Setup.StageLocation)
+                State.IndenterPosition = "WorkingD"
+                ' Already at the indenter: a jump left only says so.
+                Instrument.CommandJumpLeft()
+                Assert.Equal("Specimen is already at the Indenter.", Messages.Last())
+                ' A zero spacing moves nothing and so never arrives.
+                Setup.StageScopeSpacingX = 0
+                Instrument.optScope.Checked = True
+                Instrument.CommandJumpRight()
+                Assert.Equal("Indenter", Setup.StageLocation)
+                Assert.Equal(0.0F, State.CurrentT)
+                ' No motorised T axis: the jump buttons are off and a jump only says so.
+                AxisParameters(StageToAxis("T")).StageController = "(None)"
+                Instrument.SetButtonPermissions(False)
+                Assert.False(Instrument.cmdJumpRight.Enabled Or Instrument.cmdJumpLeft.Enabled Or Instrument.cmdReset.Enabled)
+                Instrument.CommandJumpRight()
+                Assert.Equal("No motorised T axis", Messages.Last())
+                Assert.Equal("Indenter", Setup.StageLocation)
+                AxisParameters(StageToAxis("T")).StageController = "STP"
+                Instrument.SetButtonPermissions(False)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HintLineAndReferencesFollowThePointerAndTheBoxes()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Mouse(Instrument.cmdSetForce, "MouseMove", MouseButtons.None)
+                Assert.Equal(Instrument.ToolTip1.GetToolTip(Instrument.cmdSetForce) & ".", Menu.lblHint.Text)
+                Assert.True(Menu.lblHint.Text.Length > 1)
+                Mouse(Instrument.imgStageZUp, "MouseMove", MouseButtons.None)
+                Assert.Equal("Jog Z (+) up.", Menu.lblHint.Text)
+                Mouse(Instrument.cmdMotionTools, "MouseMove", MouseButtons.None)
+                Assert.Equal("Display Motion Tools window.", Menu.lblHint.Text)
+                Mouse(Instrument, "MouseMove", MouseButtons.None)
+                Assert.Equal("", Menu.lblHint.Text)
+
+                ForceSensor.SensorInitialised = True
+                DepthSensor.SensorInitialised = True
+                Instrument.cmbFReference.SelectedItem = If(Test.AcquisitionFReference = "T", "Z", "T")
+                Assert.Equal(Instrument.cmbFReference.Text, Test.AcquisitionFReference)
+                Assert.False(ForceSensor.SensorInitialised)
+                Instrument.cmbDReference.SelectedItem = If(Test.AcquisitionDReference = "C", "Z", "C")
+                Assert.Equal(Instrument.cmbDReference.Text, Test.AcquisitionDReference)
+                Assert.False(DepthSensor.SensorInitialised)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MotionToolsIndentAPatternResetTheControllerAndOpenDiagnostics()
+        Job(Sub()
+                Try
+                    ' Hardware fitted on the stand-ins, as the start sets it when Ibis.ini says so.
+                    Setup.InstrumentHardwareFitted = True
+                    Setup.IOBrand = "(None)"
+                    Setup.InstrumentHardwareFitted = InitialiseHardware(True)
+                    Assert.True(Setup.InstrumentHardwareFitted)
+                    Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()
+                    Dim Instrument = Controller()
+                    ' The stand-in card's inputs read as tripped limit switches: a move towards
+                    ' one stops at once, with a warning.
+                    Instrument.cmbStepSizeX.Text = "5"
+                    Click(Menu.cmdClear)
+                    Mouse(Instrument.imgStageLeft, "MouseUp", MouseButtons.Left)
+                    Assert.Equal(0.0F, State.CurrentX)
+                    Assert.Contains("Warning, Limit switch. ", LogLines())
+                    Setup.StageIgnoreLimits = True
+                    Assert.True(Instrument.cmdMotionTools.Visible)
+                    Instrument.cmdMotionTools.PerformClick()
+                    Dim Tools = Global.IBIS2.My.MyProject.Forms.frmMotionTools
+                    Assert.True(Tools.Visible)
+
+                    Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Left)
+                    Assert.Equal(5.0F, State.CurrentX)
+                    Tools.cmdReset.PerformClick()
+                    Assert.Equal(0.0F, State.CurrentX)
+
+                    Setup.HeadPosition = "WorkingD"
+                    Setup.StageScopeSpacingX = 10
+                    Setup.StageScopeSpacingY = 0
+                    Tools.cmbPattern.Text = "Single dot"
+                    Messages.Clear()
+                    Answers.Enqueue("cmdOK")
+                    Tools.cmdCalibrate.PerformClick()
+                    Assert.StartsWith("Warning: This function will contact the surface", Messages.First())
+                    ' One indent (the stand-in card has no sensors, so the find reports failure),
+                    ' then the specimen goes to the scope.
+                    Assert.Equal(1, LogLines().Count(Function(Line) Line = "Autofind was not successful."))
+                    Assert.Equal("Scope", Setup.StageLocation)
+
+                    Tools.cmdDiagnostics.PerformClick()
+                    Assert.True(FormOpen("Motion Diagnostics"))
+                Finally
+                    For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        If Open.Text = "Motion Diagnostics" Or Open.Text = "Motion Tools" Then Open.Close()
+                    Next
+                    Setup.InstrumentHardwareFitted = False
+                    Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationPatternsIndentAroundTheCentreAndEndAtTheScope()
+        Job(Sub()
+                Try
+                    Dim Instrument = Controller()
+                    ' The pattern itself needs no hardware: the window is shown directly here,
+                    ' since simulation hides its button, and the finds succeed at once.
+                    Dim Tools = Global.IBIS2.My.MyProject.Forms.frmMotionTools
+                    Tools.Show()
+                    Setup.HeadPosition = "WorkingD"
+                    Setup.StageScopeSpacingX = 10
+                    Setup.StageScopeSpacingY = 0
+                    Instrument.cmbStepSizeX.Text = "5"
+                    Tools.cmbPattern.Text = "Dash"
+                    Answers.Enqueue("cmdOK")
+                    Tools.cmdCalibrate.PerformClick()
+                    ' One step right, two left, and back to the centre.
+                    Assert.Equal(-10.0F, State.StepSizeX)
+                    Assert.Equal(0.0F, State.CurrentX)
+                    Assert.Equal("Scope", Setup.StageLocation)
+
+                    ' Away from the working distance nothing is indented.
+                    Setup.HeadPosition = "Clearance"
+                    Messages.Clear()
+                    Answers.Enqueue("cmdOK")
+                    Tools.cmdCalibrate.PerformClick()
+                    Assert.Equal("Warning. Must be at working distance to begin." & vbNewLine & "Presently at Clearance", Messages.Last())
+                    Assert.Equal("Scope", Setup.StageLocation)
+                Finally
+                    Global.IBIS2.My.MyProject.Forms.frmMotionTools.Close()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MotionToolsAreForFittedHardwareOnly()
+        Job(Sub()
+                Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()
+                Dim Instrument = Controller()
+                Assert.False(Instrument.cmdMotionTools.Visible)
+                Click(Instrument.cmdMotionTools)
+                Assert.Contains("Not available in simulation mode.", Messages.Single())
+                Assert.False(FormOpen("Motion Tools"))
+            End Sub)
+    End Sub
+End Class
