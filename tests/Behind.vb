@@ -67,6 +67,7 @@ Public Module Behind
         Answers.Clear()
         Files.Clear()
         Global.IBIS2.My.MyProject.Forms.frmMainMenu.PrintDocument1.PrintController = Printer
+        Printer.Pages.Clear()
         gblProcessCancelled = False
         gblUserCancelled = False
         ' SetupMainProgram, in the order it runs, less the splash and the check itself.

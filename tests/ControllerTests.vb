@@ -95,21 +95,21 @@ Public Class ControllerTests
     Public Sub ZeroCountersAndGoToZeroOrTypedPosition()
         Job(Sub()
                 Dim Instrument = Controller()
-                MoveStage("X", 7, 0, False, True, False, True)
-                MoveStage("Y", -3, 0, False, True, False, True)
-                MoveStage("Z", 4, 0, False, True, False, True)
+                MoveStage("X", 5, 0, False, True, False, True)
+                MoveStage("Y", -2.5, 0, False, True, False, True)
+                MoveStage("Z", 2.5, 0, False, True, False, True)
                 Instrument.chkAbsolute.Checked = False
                 Mouse(Instrument.imgZeroXY, "MouseUp", MouseButtons.Left)
-                Assert.Equal({0.0F, 0.0F, 4.0F}, {State.CurrentX, State.CurrentY, State.CurrentZ})
+                Assert.Equal({0.0F, 0.0F, 2.5F}, {State.CurrentX, State.CurrentY, State.CurrentZ})
                 Mouse(Instrument.imgZeroZ, "MouseUp", MouseButtons.Left)
                 Assert.Equal(0.0F, State.CurrentZ)
 
                 Instrument.chkAbsolute.Checked = True
                 Assert.True(Instrument.txtGoToX.Visible And Instrument.txtGoToY.Visible)
-                Instrument.txtGoToX.Text = "30"
-                Instrument.txtGoToY.Text = "-20"
+                Instrument.txtGoToX.Text = "6.25"
+                Instrument.txtGoToY.Text = "-5"
                 Mouse(Instrument.imgZeroXY, "MouseUp", MouseButtons.Left)
-                Assert.Equal({30.0F, -20.0F}, {State.CurrentX, State.CurrentY})
+                Assert.Equal({6.25F, -5.0F}, {State.CurrentX, State.CurrentY})
                 Instrument.chkAbsolute.Checked = False
                 Assert.False(Instrument.txtGoToX.Visible)
 
@@ -123,15 +123,15 @@ Public Class ControllerTests
     Public Sub JumpToTheScopeStoreTheSpacingAndJumpBack()
         Job(Sub()
                 Dim Instrument = Controller()
-                Setup.StageScopeSpacingX = 40
-                Setup.StageScopeSpacingY = 10
+                Setup.StageScopeSpacingX = 5
+                Setup.StageScopeSpacingY = 2.5
                 Instrument.SetButtonPermissions(False)
                 Assert.Equal("Indenter", Setup.StageLocation)
                 Assert.True(Instrument.optScope.Checked)
                 Instrument.cmdJumpRight.PerformClick()
                 Assert.Equal("Scope", Setup.StageLocation)
-                Assert.Equal(40.0F, State.CurrentT)
-                Assert.Equal(10.0F, State.CurrentY)
+                Assert.Equal(5.0F, State.CurrentT)
+                Assert.Equal(2.5F, State.CurrentY)
                 Assert.True(Instrument.cmdJumpLeft.Enabled And Instrument.cmdReset.Enabled)
                 Assert.False(Instrument.cmdJumpRight.Enabled)
 
@@ -139,14 +139,14 @@ Public Class ControllerTests
                 ' spacing, saved to Ibis.ini.
                 State.CurrentX = 0
                 State.CurrentY = 0
-                Instrument.cmbStepSizeX.Text = "5"
+                Instrument.cmbStepSizeX.Text = "2.5"
                 Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Left)
                 Instrument.cmdReset.PerformClick()
-                Assert.Equal(45.0F, Setup.StageScopeSpacingX)
-                Assert.Equal("45.0 um", Instrument.lblScopeSpacing.Text)
+                Assert.Equal(7.5F, Setup.StageScopeSpacingX)
+                Assert.Equal("7.5 um", Instrument.lblScopeSpacing.Text)
                 Assert.Equal(0.0F, State.CurrentX)
                 ReadInstrumentParameters(State.TestINIFile, False)
-                Assert.Equal(45.0F, Setup.StageScopeSpacingX)
+                Assert.Equal(7.5F, Setup.StageScopeSpacingX)
                 Assert.Equal("Scope", Setup.StageLocation)
 
                 Instrument.cmdJumpLeft.PerformClick()

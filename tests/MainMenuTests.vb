@@ -172,9 +172,16 @@ Public Class MainMenuTests
                 Dim Instrument = Controller()
                 Setup.IOBrand = "NI6221"
                 Menu.lblCurrentForce.Text = ""
+                Menu.lblCurrentDepth.Text = ""
                 State.CurrentX = 12.345
                 State.StageStatus = "Idle"
-                Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
+                InstrumentTimer("Enabled")
+                Dim Until As Date = Now.AddSeconds(5)
+                Do While (Instrument.lblX.Text <> "12.35" Or State.TimerIsRunning) And Now < Until
+                    Application.DoEvents()
+                Loop
+                InstrumentTimer("Disabled")
+                ' The tick ran to its end: TimerIsRunning is cleared only there.
                 Assert.False(State.TimerIsRunning)
                 Assert.Equal("0.0000 mN", Menu.lblCurrentForce.Text.Trim())
                 Assert.Equal("0.0000 um", Menu.lblCurrentDepth.Text.Trim())
@@ -183,6 +190,14 @@ Public Class MainMenuTests
                 ' In simulation the stage reads where it was left.
                 Assert.Equal("12.35", Instrument.lblX.Text)
                 Assert.Equal(Color.Black, Instrument.lblXRight.ForeColor)
+
+                ' While the stage pans (right button held) the tick also runs through.
+                Mouse(Instrument.imgStageRight, "MouseDown", MouseButtons.Right)
+                State.TimerIsRunning = True
+                Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
+                Assert.False(State.TimerIsRunning)
+                Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Right)
+                Assert.Equal("Idle", State.StageStatus)
             End Sub)
     End Sub
 
