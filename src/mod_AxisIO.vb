@@ -1517,7 +1517,6 @@ Module mod_AxisIO
         Dim TimeNow As Date = #12:00:00 AM#
         Dim TimeBefore As Date = #12:00:00 AM#
 
-
         JogTravelTimer = 0
         JogTravelTime = 0
         ' Dead zone is 5 counts either side of the target.

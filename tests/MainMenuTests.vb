@@ -88,6 +88,21 @@ Public Class MainMenuTests
     End Sub
 
     <Fact>
+    Public Sub OpenReadsAUmisParFileAsTheTstOfTheSameName()
+        Job(Sub()
+                Dim Folder As String = NewFolder()
+                File.WriteAllLines(Folder & "Umis.par", {"UMIS run,", "Project,", "Operator,", ",", "2020-01-02,", "Steel,", "Comment,", "Berkovich,"})
+                Files.Enqueue(Folder & "Umis.par")
+                Click(Menu.cmdOpen)
+                Assert.Equal("UMIS run", Test.DetailTitle)
+                Assert.Equal("Steel", Test.DetailMaterial)
+                Assert.Equal("Berkovich", Test.IndenterType)
+                Assert.Equal(Folder & "Umis.tst", State.TestParameterFile)
+                Assert.Contains("File convert to .tst format: " & Folder & "Umis.par", Menu.txtActivityLog.Lines)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SaveAsWritesTheNewFileAndCopiesTheDataFiles()
         Job(Sub()
                 Dim Folder As String = NewFolder()
@@ -260,7 +275,13 @@ Public Class MainMenuTests
                 Dim Splash = Global.IBIS2.My.MyProject.Forms.frmSplash
                 Assert.True(Splash.Visible)
                 Assert.True(Splash.cmdLicence.Visible And Splash.cmdAcknowledgements.Visible And Splash.cmdClose.Visible)
-                Splash.Close()
+                ' No licence or acknowledgements text is shipped beside the program.
+                Splash.cmdLicence.PerformClick()
+                Splash.cmdAcknowledgements.PerformClick()
+                Assert.Equal({"Licence file not found.", "Acknowledgements file not found."}, Messages)
+                Splash.cmdClose.PerformClick()
+                Assert.False(Splash.Visible)
+                Messages.Clear()
 
                 Dim Instrument = Controller()
                 Click(Menu.cmdControl)

@@ -53,6 +53,11 @@ Public Class PlotTests
 
                 Click(Plot.cmdResetScale)
                 Assert.Equal(Auto, Limits(Plot))
+                ' Scrolling shifts the view by a tenth of the range.
+                Click(Plot.cmdScrollLeft)
+                Assert.Equal(Auto(0) + (Auto(1) - Auto(0)) / 10, Plot.XAxisMin, 3)
+                Click(Plot.cmdScrollUp)
+                Assert.Equal(Auto(3) - (Auto(3) - Auto(2)) / 10, Plot.YAxisMax, 3)
                 Plot.txtXAxisMin.Text = "2"
                 Plot.txtXAxisMax.Text = "4"
                 Plot.txtYAxisMin.Text = "0"
