@@ -2,6 +2,7 @@ Imports System.Linq
 
 ''' <summary>The controller (frmInstrument) and the motion tools, on the simulated instrument.</summary>
 Public Class ControllerTests
+    Inherits MainMenuArea
 
     Private Shared Function LogLines() As String()
         Return Menu.txtActivityLog.Lines

@@ -3,42 +3,42 @@ Imports System.Diagnostics
 Imports System.Reflection
 
 ''' <summary>
-''' What a user's hand does on the forms: the main menu is never shown in the tests (its Load runs
+''' What a user's hand does on the forms of this area (main menu, controller, plot and data): the main menu is never shown in the tests (its Load runs
 ''' the start, which ends at the registration refusal), so its buttons are pressed by raising
 ''' their Click, as a click would. The controller is opened as the start opens it.
 ''' </summary>
-Friend Module Hand
+Public MustInherit Class MainMenuArea
 
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Friend Function Menu() As frmMainMenu
+    Friend Shared Function Menu() As frmMainMenu
         Return Global.IBIS2.My.MyProject.Forms.frmMainMenu
     End Function
 
     ''' <summary>Shows the controller as the start does, with the instrument timer left off.</summary>
-    Friend Function Controller() As frmInstrument
+    Friend Shared Function Controller() As frmInstrument
         Dim Form = Global.IBIS2.My.MyProject.Forms.frmInstrument
         Form.Show()
         InstrumentTimer("Disabled")
         Return Form
     End Function
 
-    Friend Sub Click(ByVal Target As Control)
+    Friend Shared Sub Click(ByVal Target As Control)
         GetType(Control).GetMethod("OnClick", Hidden).Invoke(Target, {EventArgs.Empty})
     End Sub
 
-    Friend Sub Mouse(ByVal Target As Control, ByVal EventName As String, ByVal Button As MouseButtons, Optional ByVal X As Integer = 0, Optional ByVal Y As Integer = 0)
+    Friend Shared Sub Mouse(ByVal Target As Control, ByVal EventName As String, ByVal Button As MouseButtons, Optional ByVal X As Integer = 0, Optional ByVal Y As Integer = 0)
         GetType(Control).GetMethod("On" & EventName, Hidden).Invoke(Target, {New MouseEventArgs(Button, 1, X, Y, 0)})
     End Sub
 
-    Friend Function NewFolder() As String
+    Friend Shared Function NewFolder() As String
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "ibis2-" & Guid.NewGuid().ToString("N")) & "/"
         Directory.CreateDirectory(Folder)
         Return Folder
     End Function
 
     ''' <summary>Runs a job behind the check and leaves the instrument timer off after it.</summary>
-    Friend Sub Job(ByVal Work As Action)
+    Friend Shared Sub Job(ByVal Work As Action)
         Behind.Run(Sub()
                        Try
                            Work()
@@ -47,9 +47,10 @@ Friend Module Hand
                        End Try
                    End Sub)
     End Sub
-End Module
+End Class
 
 Public Class MainMenuTests
+    Inherits MainMenuArea
 
     ''' <summary>A parameter file unlike Default.tst, written by the program itself.</summary>
     Private Shared Function OtherTestFile(ByVal Folder As String, ByVal Name As String) As String

@@ -2,6 +2,7 @@ Imports System.Linq
 
 ''' <summary>The plot window (frmPlot) and the data window (frmData).</summary>
 Public Class PlotTests
+    Inherits MainMenuArea
 
     ''' <summary>
     ''' Opens plot 0 with five points as the program's windows do: show it, prepare the data, show
