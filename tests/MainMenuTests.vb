@@ -3,9 +3,10 @@ Imports System.Diagnostics
 Imports System.Reflection
 
 ''' <summary>
-''' What a user's hand does on the forms of this area (main menu, controller, plot and data): the main menu is never shown in the tests (its Load runs
-''' the start, which ends at the registration refusal), so its buttons are pressed by raising
-''' their Click, as a click would. The controller is opened as the start opens it.
+''' What a user's hand does on the forms of this area (main menu, controller, plot and data).
+''' The main menu is never shown in the tests (its Load runs the start, which ends at the
+''' registration refusal), so its buttons are pressed by raising their Click, as a click would.
+''' The controller is opened as the start opens it.
 ''' </summary>
 Public MustInherit Class MainMenuArea
 
