@@ -17,6 +17,8 @@ Public Module Behind
     Public ReadOnly Files As New Queue(Of String)
     ''' <summary>Texts to enter in the next input boxes (VB's InputBox); with none left one is cancelled.</summary>
     Public ReadOnly Inputs As New Queue(Of String)
+    ''' <summary>The printer behind the program's print dialog, which is answered OK; it keeps the pages.</summary>
+    Public ReadOnly Printer As New Paper
     Private Shipped As Dictionary(Of String, Byte())
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private Worker As Thread
@@ -72,6 +74,8 @@ Public Module Behind
         Answers.Clear()
         Files.Clear()
         Inputs.Clear()
+        Global.IBIS2.My.MyProject.Forms.frmMainMenu.PrintDocument1.PrintController = Printer
+        Printer.Pages.Clear()
         gblProcessCancelled = False
         gblUserCancelled = False
         ' SetupMainProgram, in the order it runs, less the splash and the check itself.
@@ -107,6 +111,7 @@ Public Module Behind
         AnswerFileDialog(Menu.dlgFileFolderOpen)
         AnswerFileDialog(Menu.dlgFileFolderSave)
         AnswerInputBox()
+        AnswerPrintDialog(Menu.DlgPrintDialog)
         Dim Box = Global.IBIS2.My.MyProject.Forms.frm_MessageBox
         If Not Box.Visible OrElse Not Box.Modal Then Exit Sub
         Messages.Add(Box.lblPrompt.Text)
@@ -134,9 +139,9 @@ Public Module Behind
             End If
         Next
     End Sub
+    Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     Private Sub AnswerFileDialog(ByVal Dialog As FileDialog)
-        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim DialogForm As Form = GetType(CommonDialog).GetField("form", Hidden).GetValue(Dialog)
         If DialogForm Is Nothing OrElse Not DialogForm.Visible Then Exit Sub
         If Files.Count = 0 Then
@@ -146,5 +151,11 @@ Public Module Behind
             CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(Dialog), ComboBox).Text = Files.Dequeue()
             CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(Dialog), Button).PerformClick()
         End If
+    End Sub
+
+    Private Sub AnswerPrintDialog(ByVal Dialog As PrintDialog)
+        Dim DialogForm As Form = GetType(CommonDialog).GetField("form", Hidden).GetValue(Dialog)
+        If DialogForm Is Nothing OrElse Not DialogForm.Visible Then Exit Sub
+        CType(GetType(PrintDialog).GetField("accept_button", Hidden).GetValue(Dialog), Button).PerformClick()
     End Sub
 End Module
