@@ -5,10 +5,10 @@ Partial Friend Class frmAnalysis
 	Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Builds garrAreaFunction from the selected files in lstFiles. It returns True only when at
-    ''' least one data row was added. Martens = 1 switches the hardness path to the ActualArea-based
+    ''' least one data row was added. Martens switches the hardness path to the ActualArea-based
     ''' ratio.
     ''' </summary>
-    Public Function CreateAreaFile(ByRef Modulus As Boolean, ByRef Hardness As Boolean, ByRef Martens As Integer, ByRef Verbose As Boolean) As Boolean
+    Public Function CreateAreaFile(ByRef Modulus As Boolean, ByRef Hardness As Boolean, ByRef Martens As Boolean, ByRef Verbose As Boolean) As Boolean
 		' Any run-time error in any row goes to ErrHandler. What happens next depends on what
 		' ProcessError returns.
 		On Error GoTo ErrHandler
@@ -133,7 +133,7 @@ Partial Friend Class frmAnalysis
                                                     sngDiagL = Math.Sqrt((Math.Pow(i, 2) * dblBrr)) - i
                                                 End If
                                                 If Hardness = True Then
-                                                    If Martens = 1 Then
+                                                    If Martens Then
 
                                                         dblCt = sngHrx / Test.SpecimenHardness
                                                         dblArea = ActualArea(Test.IndenterType, Test.IndenterAngle, sngPmax)

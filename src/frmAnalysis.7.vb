@@ -199,11 +199,11 @@ ErrorHandler:
                     ' get filename from listbox
                     State.TestDataFile = lstFiles.Items.Item(ListItem)
 
-                    ' if this is the first file then reset the data structure 
-                    If State.NumberOfFilesRead = 0 Then ReDim garrReadData(30, UBound(Data1, 2) + 1)
-
                     ' read first data file each time
                     ReadArray2FromFile(Data1, State.TestDataFile, True)
+
+                    ' if this is the first file then reset the data structure to its rows
+                    If State.NumberOfFilesRead = 0 Then ReDim garrReadData(30, UBound(Data1, 2))
                     State.NumberOfFilesRead = State.NumberOfFilesRead + 1
 
                     ' The counter goes up before this check, so the file that breaks the limit has

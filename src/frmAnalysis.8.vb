@@ -115,7 +115,7 @@ Partial Friend Class frmAnalysis
                                 ReadTestDataFile(State.TestDataFile, True)
 
                                 ' Prescan check
-                                If Mid(ReadRecord(garrReadData(0, 0), 13, ";"), 2, 7) = "Prescan" Then
+                                If Mid(ReadRecord(garrReadData(0, 0), 13, ";"), 1, 7) = "Prescan" Then
 
                                 Else
 

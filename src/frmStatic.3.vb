@@ -34,7 +34,7 @@ Partial Friend Class frmStatic
         txtDetailProject.Text = Test.DetailProject
         txtDetailOperator.Text = Test.DetailOperator
         txtDetailMaterial.Text = Test.DetailMaterial
-        If Test.DetailDate = "" Then
+        If Test.DetailDate = Nothing Then
             dtpDetailDate.Value = Today
         Else
             ' A non-empty DetailDate must convert to a date, or this assignment throws.

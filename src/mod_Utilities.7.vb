@@ -285,7 +285,9 @@ Partial Module mod_Utilities
 
         'show the message box - if required
         If MessagePrompt = "" Then
-            frm_MessageBox.Hide()
+            ' Closed rather than hidden: a box shown modeless and hidden cannot be shown modally
+            ' again under Mono, so the next DisplayMessage takes a fresh one.
+            frm_MessageBox.Close()
         Else
             frm_MessageBox.Show()
             frm_MessageBox.Refresh()
