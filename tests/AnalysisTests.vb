@@ -100,6 +100,10 @@ Public Class AnalysisTests
         If FormOpen("Analysis") Then Global.IBIS2.My.MyProject.Forms.frmAnalysis.cmdClose.PerformClick()
         If FormOpen("Static") Then Global.IBIS2.My.MyProject.Forms.frmStatic.Close()
         If Global.IBIS2.My.MyProject.Forms.frmData.Visible Then Global.IBIS2.My.MyProject.Forms.frmData.Visible = False
+        ' Closing frmStatic shows the controller window, and closing frmAnalysis starts the main
+        ' menu's instrument timer; the next test starts without either.
+        Global.IBIS2.My.MyProject.Forms.frmInstrument.Visible = False
+        InstrumentTimer("Disabled")
     End Sub
 
     Private Shared Function Log() As String
@@ -713,6 +717,10 @@ Public Class AnalysisTests
                            Near(1.4, garrAreaFunction(3, 2), 0.001)
                            Near(1.2667, garrAreaFunction(3, 3), 0.001)
                            Near(1.2, garrAreaFunction(3, 5), 0.001)
+                           ' An exponential C0·C1^hc through points on one.
+                           WriteAreaFile(Folder & "Tip.afn", hc, Array.ConvertAll(hc, Function(x) 1.6 * 0.5 ^ x), Slope)
+                           Fit("Exponential")
+                           Near(1.6 * 0.5 ^ 0.3, garrAreaFunction(3, 3), 0.001)
                            ' Truncation: the depth offset from the line of dP/dh/E*/β on hc.
                            Fit("Truncation")
                            Near(0.01, Val(ReadRecord(garrAreaFunction(0, 0), 5, ";")), 0.01)
