@@ -170,11 +170,11 @@ Partial Module mod_Analysis
                         'Fill area function with all zeros:
                         ReDim AreaPowConstants(NumTerms - 1)
                         If Test.IndenterType = "Sphere" Then
-                            ' The second argument is 2 for a sphere and 1 otherwise, matching the
+                            ' The second argument is 1 for a sphere and 2 otherwise, matching the
                             ' two series shown in the prompt above.
-                            Call mod_Utilities.MultilinearRegression(garrAnalysisData, 2, AreaPowConstants)
-                        Else
                             Call mod_Utilities.MultilinearRegression(garrAnalysisData, 1, AreaPowConstants)
+                        Else
+                            Call mod_Utilities.MultilinearRegression(garrAnalysisData, 2, AreaPowConstants)
                         End If
                         For Count = 1 To UBound(garrAreaFunction, 2)
                             garrAreaFunction(3, Count) = garrAnalysisData(2, Count)
@@ -189,9 +189,9 @@ Partial Module mod_Analysis
                     Dim p1(4) As Single
                     Dim dp(4) As Single
                     If Test.IndenterType = "Sphere" Then
-                        Call mod_Utilities.MultilinearRegression(garrAnalysisData, 2, AreaPowConstants)
-                    Else
                         Call mod_Utilities.MultilinearRegression(garrAnalysisData, 1, AreaPowConstants)
+                    Else
+                        Call mod_Utilities.MultilinearRegression(garrAnalysisData, 2, AreaPowConstants)
                     End If
                     ' Starting values for the nonlinear fit: coefficients of 0.3, exponents 0 to
                     ' 4, and a step of 1 for each term.

@@ -721,6 +721,11 @@ Public Class AnalysisTests
                            WriteAreaFile(Folder & "Tip.afn", hc, Array.ConvertAll(hc, Function(x) 1.6 * 0.5 ^ x), Slope)
                            Fit("Exponential")
                            Near(1.6 * 0.5 ^ 0.3, garrAreaFunction(3, 3), 0.001)
+                           ' Multilinear for a pyramid: C1·hc² + C2·hc + …, with the number of terms entered.
+                           WriteAreaFile(Folder & "Tip.afn", hc, Array.ConvertAll(hc, Function(x) 0.8 * x * x + 1.2 * x), Slope)
+                           Inputs.Enqueue("2")
+                           Fit("MultiLinear")
+                           Near(0.8 * 0.09 + 1.2 * 0.3, garrAreaFunction(3, 3), 0.001)
                            ' Truncation: the depth offset from the line of dP/dh/E*/β on hc.
                            Fit("Truncation")
                            Near(0.01, Val(ReadRecord(garrAreaFunction(0, 0), 5, ";")), 0.01)
