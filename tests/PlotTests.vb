@@ -72,6 +72,10 @@ Public Class PlotTests
                 Assert.True(Plot.XGridlines)
                 Plot.txtNumYGrid.Text = "10"
                 Assert.Equal(10.0F, Plot.NumYGrid)
+                ' The plot windows last the whole session: start from the options they open with.
+                Plot.chkPoints.Checked = True
+                Plot.chkLines.Checked = False
+                Plot.chkLegend.Checked = False
                 Click(Plot.chkLines)
                 Mouse(Plot.chkLines, "MouseUp", MouseButtons.Left)
                 Click(Plot.chkLegend)
