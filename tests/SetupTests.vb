@@ -27,28 +27,6 @@ Public Class SetupTests
         Global.IBIS2.My.MyProject.Forms.frmInstrument.Visible = False
     End Sub
 
-    ''' <summary>
-    ''' Answers the modal windows that are not the program's message box (InputBox, print dialog)
-    ''' while the timer runs: records each title and lets Answer close it.
-    ''' </summary>
-    Private Shared Function Answering(ByVal Seen As List(Of String), ByVal Answer As Action(Of Form)) As System.Windows.Forms.Timer
-        Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler T.Tick, Sub()
-                               Dim Open As New List(Of Form)
-                               For Each F As Form In Application.OpenForms
-                                   Open.Add(F)
-                               Next
-                               For Each F As Form In Open
-                                   If F.Visible AndAlso F.Modal AndAlso Not TypeOf F Is frm_MessageBox Then
-                                       Seen.Add(F.Text)
-                                       Answer(F)
-                                   End If
-                               Next
-                           End Sub
-        T.Start()
-        Return T
-    End Function
-
     <Fact>
     Public Sub StartGivesAdminForTheShippedIniAndSetupOpensForAdminOnly()
         Behind.Run(Sub()
@@ -266,15 +244,13 @@ Public Class SetupTests
     Public Sub PrintSendsTheSetupFileToThePrintDialog()
         Behind.Run(Sub()
                        Dim Form As frmSetup = Nothing
-                       Dim Seen As New List(Of String)
-                       Dim Answerer = Answering(Seen, Sub(F) F.DialogResult = DialogResult.Cancel)
                        Try
                            Form = OpenSetup()
                            Press(Form.cmdPrint)
                            Assert.Same(Menu.PrintDocument1, Menu.DlgPrintDialog.Document)
                            Assert.EndsWith("ibis.ini", Menu.PrintDocument1.DocumentName)
+                           Assert.NotEmpty(Printer.Pages)
                        Finally
-                           Answerer.Stop()
                            Finish(Form)
                        End Try
                    End Sub)
