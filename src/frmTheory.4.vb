@@ -231,7 +231,7 @@ Err_Handler:
 		Dim rc, rc_lim As Single
 		Dim Zdelta As Single
 		Dim Acon, Ecrit As Single
-		Dim Poisson As Single
+		Dim Poisson As Single = Test.SpecimenPoissonsRatio
 		Dim gamma1, gamma2 As Single
 		Dim PowerLawCoefficient As Single
 		On Error GoTo Err_Handler

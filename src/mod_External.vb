@@ -75,13 +75,13 @@ Module mod_External
 
         For NumEp = 1 To TotEp
             If FileType = "C" Then
-                ' FileName must end in a four-character extension, so "data.csv" gives "data.grd"
-                ' and "data.srf". The names do not depend on NumEp, so each pass overwrites the
-                ' same grid file and all maps go into one .srf saved after the loop.
-                GridFullFileName = Mid$(FileName, 1, Len(FileName) - 4) & ".grd"
+                ' FileName must end in a four-character extension, so "data.csv" gives
+                ' "data_1.grd", "data_2.grd"... one grid per column, and "data.srf", which holds
+                ' all the maps and is saved after the loop.
+                GridFullFileName = Mid$(FileName, 1, Len(FileName) - 4) & "_" & NumEp & ".grd"
                 MapFullFileName = Mid$(FileName, 1, Len(FileName) - 4) & ".srf"
             Else
-                GridFullFileName = Mid$(FileName, 1, Len(FileName) - 4) & ".grd"
+                GridFullFileName = Mid$(FileName, 1, Len(FileName) - 4) & "_" & NumEp & ".grd"
                 MapFullFileName = Mid$(FileName, 1, Len(FileName) - 4) & ".srf"
             End If
 

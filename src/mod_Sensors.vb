@@ -843,6 +843,7 @@ err_Renamed:
         Dim tipPhase As Single
         Dim tipCompliance As Single
         Dim m4 As Single
+        Dim coherence As Single
         Dim currentWave As Single
         Dim currentWaveD As Single
         Dim iscanpoint As Integer
@@ -932,20 +933,16 @@ err_Renamed:
                 'Case: Berkovich, Vickers, Spherical, Cone, Cube and Cube45 tip geometry
                 Case "Berkovich", "Cone", "Cube", "Vickers", "Cube45", "Sphere"
                     ' tipPhase is F / H, the projected contact area. Stiffness is 2 * Beta *
-                    ' composite modulus * Sqrt(area / PI), inverted to a compliance in force
-                    ' control and used directly in depth control. Example: Beta 1, modulus 1 and
-                    ' area PI give stiffness 2 and compliance 0.5.
+                    ' composite modulus * Sqrt(area / PI), storage plus i times loss, inverted as a
+                    ' complex number to a compliance in force control and used directly in depth
+                    ' control. Example: Beta 1, modulus 1 and area PI give stiffness 2 and
+                    ' compliance 0.5.
                     tipPhase = ForceSensor.ValuePresent / Test.SpecimenHardness
 
                     If Test.AcquisitionControlMethod = "Force" Then
                         ' Zero or negative area gives no tip term instead of a division by zero.
                         If (tipPhase > 0) Then
-                            tipCompliance = 1 / (Test.Indenter_Beta * 2 * CompositeModulus(Test.SpecimenElasticModulus, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) * Sqrt(tipPhase) / Sqrt(PI))
-                            If (Test.SpecimenLossModulus <> 0) Then
-                                m4 = 1 / (Test.Indenter_Beta * 2 * CompositeModulus(Test.SpecimenLossModulus, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) * Sqrt(tipPhase) / Sqrt(PI))
-                            Else
-                                m4 = 0
-                            End If
+                            ComplexDivide(1, 0, Test.Indenter_Beta * 2 * CompositeModulus(Test.SpecimenElasticModulus, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) * Sqrt(tipPhase) / Sqrt(PI), Test.Indenter_Beta * 2 * CompositeModulus(Test.SpecimenLossModulus, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) * Sqrt(tipPhase) / Sqrt(PI), tipCompliance, m4, coherence)
                         Else
                             tipCompliance = 0
                             m4 = 0
@@ -963,19 +960,11 @@ err_Renamed:
 
                     'Case: Cantilever, plate, spring or other force control geometry
                 Case "Cantilever", "Plate", "Other", "Spring"
-                    ' For these tips the compliance is 1 / modulus in force control and the
-                    ' modulus itself in depth control. A zero modulus gives 0 rather than 1 / 0.
+                    ' For these tips the compliance is 1 / (storage + i loss modulus) in force
+                    ' control and the moduli themselves in depth control. Zero moduli give 0
+                    ' rather than 1 / 0.
                     If Test.AcquisitionControlMethod = "Force" Then
-                        If Test.SpecimenElasticModulus <> 0 Then
-                            tipCompliance = 1 / Test.SpecimenElasticModulus
-                        Else
-                            tipCompliance = 0
-                        End If
-                        If (Test.SpecimenLossModulus <> 0) Then
-                            m4 = 1 / Test.SpecimenLossModulus
-                        Else
-                            m4 = 0
-                        End If
+                        ComplexDivide(1, 0, Test.SpecimenElasticModulus, Test.SpecimenLossModulus, tipCompliance, m4, coherence)
                     Else
                         tipCompliance = Test.SpecimenElasticModulus
                         m4 = Test.SpecimenLossModulus
@@ -1005,10 +994,10 @@ err_Renamed:
                 Select Case Test.AcquisitionControlMethod
                     Case "Force"
                         For iscanpoint = 1 To UBound(garrScanData, 2)
-                            ' Adds the present sensor reading as a baseline and clips to plus or
-                            ' minus SensorRange.
+                            ' Adds the present force reading as a baseline and clips to plus or
+                            ' minus SensorRange; the computed depth is taken as in depth control.
                             garrScanData(1, iscanpoint) = Maximum(Minimum((garrScanData(1, iscanpoint) + ForceSensor.ValuePresent), ForceSensor.SensorRange), -ForceSensor.SensorRange)
-                            garrScanData(2, iscanpoint) = Maximum(Minimum((garrScanData(13, iscanpoint) + DepthSensor.ValuePresent), DepthSensor.SensorRange), -DepthSensor.SensorRange)
+                            garrScanData(2, iscanpoint) = garrScanData(13, iscanpoint)
                         Next
                     Case "Depth"
                         For iscanpoint = 1 To UBound(garrScanData, 2)

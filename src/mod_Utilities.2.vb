@@ -769,12 +769,12 @@ ErrorHandler:
 
             'the Equalised TF  Q(w)
             'Calculates the absolute value of the complex number X. Put another way the magnitude of the quanity R(w)*H(w)....
-            ArrayName(ResultSeries + 4, intCount) = Magnitude(singNumerReal, singNumerImag)
+            ArrayName(ResultSeries + 4, intCount) = Magnitude(singResultReal * Test.DynamicRefTransReal, singResultImag * Test.DynamicRefTransReal)
 
-            ' The magnitude at +4 and this ratio use the values read before the division. A zero
-            ' real part stores an empty string.
-            If Not singNumerReal = 0 Then
-                ArrayName(ResultSeries + 5, intCount) = singNumerImag / singNumerReal
+            ' The magnitude at +4 and this ratio are those of the equalised result. A zero real
+            ' part stores an empty string.
+            If Not singResultReal = 0 Then
+                ArrayName(ResultSeries + 5, intCount) = singResultImag / singResultReal
             Else
                 ArrayName(ResultSeries + 5, intCount) = ""
             End If

@@ -28,11 +28,11 @@ Public Class DynamicTests
     End Function
 
     ''' <summary>
-    ''' Opens the window and sets up a scan of a spring probe under depth
-    ''' control (licence DC) over the random wave of 8 Hz at 1 Hz resolution (8 harmonics, 16
-    ''' points), with the specimen moduli the simulation answers with, then approaches the surface.
+    ''' Opens the window and sets up a scan of a spring probe under depth control (licence DC),
+    ''' or force control when asked, over the random wave of 8 Hz at 1 Hz resolution (8
+    ''' harmonics, 16 points), with the specimen moduli the simulation answers with, then approaches the surface.
     ''' </summary>
-    Private Shared Function SpringOnSurface(ByVal Storage As Single, ByVal Loss As Single) As frmDynamic
+    Private Shared Function SpringOnSurface(ByVal Storage As Single, ByVal Loss As Single, Optional ByVal Force As Boolean = False) As frmDynamic
         Setup.SoftwareLicence = "DC"
         Test.SpecimenElasticModulus = Storage
         Test.SpecimenLossModulus = Loss
@@ -40,7 +40,7 @@ Public Class DynamicTests
         frm.cmbProbeType.Text = "Spring"
         frm.txtProbeGaugeFactorReal.Text = "1"
         frm.txtProbeGaugeFactorImag.Text = "1"
-        frm.optDepthControl.Checked = True
+        If Force Then frm.optForceControl.Checked = True Else frm.optDepthControl.Checked = True
         frm.cmbOscillateWaveType.Text = "Random"
         frm.cmbOscillateMaxFrequency.Text = "8"
         frm.txtSetPoint.Text = "1"
@@ -118,6 +118,24 @@ Public Class DynamicTests
                                Next
                            Next
                            Assert.Equal("Avg:", Columns(Path.Combine(Folder, "Default_002.scn"))(0)(0).Split(";"c)(7))
+                       Finally
+                           CloseWindows()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ForceControlledScanGivesBackTheSimulatedModuli()
+        Behind.Run(Sub()
+                       NewFolder()
+                       Try
+                           Dim frm = SpringOnSurface(80, 12, True)
+                           frm.cmdScanStart.PerformClick()
+                           Assert.Equal("Force", Test.AcquisitionControlMethod)
+                           For Point = 2 To 8
+                               Near(80, CSng(garrScanData(16, Point)))
+                               Near(12, CSng(garrScanData(17, Point)))
+                           Next
                        Finally
                            CloseWindows()
                        End Try
@@ -255,6 +273,9 @@ Public Class DynamicTests
                            For Point = 2 To 8
                                Near(50 * (100 * 50 + 5 * 5) / (50 * 50 + 5 * 5), CSng(garrScanData(7, Point)))
                                Near(50 * (5 * 50 - 100 * 5) / (50 * 50 + 5 * 5), CSng(garrScanData(8, Point)))
+                               ' |TF| and tan d are those of the referenced parts.
+                               Near(Math.Sqrt(CSng(garrScanData(7, Point)) ^ 2 + CSng(garrScanData(8, Point)) ^ 2), garrScanData(10, Point))
+                               Near(CSng(garrScanData(8, Point)) / CSng(garrScanData(7, Point)), garrScanData(11, Point))
                            Next
                        Finally
                            CloseWindows()

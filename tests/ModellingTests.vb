@@ -239,7 +239,7 @@ Public Class ModellingTests
                        Assert.Equal("r,z,SR,VM", Stress(0))
                        Assert.Equal("0,0", ReadRecord(Stress(1), 1, ",") & "," & ReadRecord(Stress(1), 2, ","))
                        Assert.True(Val(ReadRecord(Stress(1), 4, ",")) > 0)
-                       Assert.True(File.Exists(Path.Combine(Folder, "Stress.grd")))
+                       Assert.True(File.Exists(Path.Combine(Folder, "Stress_1.grd")))
                        Dim Map = File.ReadAllText(Path.Combine(Folder, "Stress.srf"))
                        Assert.Contains("(r,z) vs SR", Map)
                        Assert.Contains("(r,z) vs VM", Map)

@@ -125,6 +125,8 @@ Public Class TheoryTests
                                       Next
                                       Assert.Equal(0, Numbers(Lines(1))(1))
                                       Near(-a ^ 2 / 10, Numbers(Lines(1))(2), 0.001)
+                                      ' Hertz radial displacement at r = 0.5 inside the contact, with the specimen's ratio.
+                                      Near(-(1 - 2 * 0.17) * (1 + 0.17) / (3 * EStar) * 1.5 * 10 / (Math.PI * a ^ 2) * a ^ 2 / 0.5 * (1 - (1 - (0.5 / a) ^ 2) ^ 1.5), Numbers(Lines(2))(1), 0.001)
                                   End Sub)
                    End Sub)
     End Sub
@@ -140,13 +142,16 @@ Public Class TheoryTests
                                       frm.optSurfer.Checked = True
                                       Create(frm, Folder & "map.srf")
                                       Assert.Equal("r/a,z/a,S1,VM", File.ReadLines(Folder & "map.txt").First())
-                                      Dim Grid = File.ReadAllLines(Folder & "map.grd")
+                                      Dim Grid = File.ReadAllLines(Folder & "map_1.grd")
                                       Assert.Equal({"DSAA", "5 5", "0 1", "-1 0"}, Grid.Take(4).ToArray())
                                       Assert.Equal(5 + 5, Grid.Length)
+                                      Assert.NotEqual(Grid, File.ReadAllLines(Folder & "map_2.grd"))
                                       Dim Maps = File.ReadAllLines(Folder & "map.srf").Where(Function(L) L.StartsWith("MapContour")).ToList()
                                       Assert.Equal(2, Maps.Count)
                                       Assert.EndsWith("(r/a,z/a) vs S1", Maps(0))
                                       Assert.EndsWith("(r/a,z/a) vs VM", Maps(1))
+                                      ' Each map draws its own column's grid.
+                                      Assert.Equal({"map_1.grd", "map_2.grd"}, Maps.Select(Function(L) Path.GetFileName(L.Split(vbTab)(1))).ToArray())
                                       Assert.EndsWith("map.srf saved.", Behind.Messages.Last())
 
                                       ' Grapher draws contours along one axis only: z/a = 0 gives S1 against r/a.
