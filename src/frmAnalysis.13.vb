@@ -323,7 +323,7 @@ Partial Friend Class frmAnalysis
                                     'UPGRADE_WARNING: Couldn't resolve default property of object garrReadData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                                     E = Val(garrReadData(13, row))
                                     'UPGRADE_WARNING: Couldn't resolve default property of object garrReadData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                                    Ei = Val(garrReadData(19, row))
+                                    Ei = Val(garrReadData(17, row))
                                     If IsNumeric(garrReadData(27, row)) Then
                                         'UPGRADE_WARNING: Couldn't resolve default property of object garrReadData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                                         Hv = Val(garrReadData(27, row))
@@ -433,7 +433,7 @@ Partial Friend Class frmAnalysis
                                     'UPGRADE_WARNING: Couldn't resolve default property of object garrReadData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                                     E = Val(garrReadData(13, row))
                                     'UPGRADE_WARNING: Couldn't resolve default property of object garrReadData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                                    Ei = Val(garrReadData(19, row))
+                                    Ei = Val(garrReadData(17, row))
                                     'UPGRADE_WARNING: Couldn't resolve default property of object garrReadData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                                     Pt = Val(garrReadData(15, row))
 
