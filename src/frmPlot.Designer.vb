@@ -275,6 +275,8 @@
         'chkPoints
         '
         Me.chkPoints.BackColor = System.Drawing.Color.FromArgb(234, 234, 234)
+        Me.chkPoints.Checked = True
+        Me.chkPoints.CheckState = System.Windows.Forms.CheckState.Checked
         Me.chkPoints.Cursor = System.Windows.Forms.Cursors.Default
         Me.chkPoints.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.chkPoints.ForeColor = System.Drawing.SystemColors.ControlText

@@ -957,6 +957,8 @@ Public Class AnalysisTests
         Behind.Run(Sub()
                        Try
                            NewTest()
+                           ' Plot 0 as the program starts it, not yet shown when the analysis runs.
+                           Plot0.Dispose() : Plot0 = New frmPlot : Plot0.PlotSettingsDefault()
                            ' Pre-contact and scratch tests get their own preset buttons.
                            Test.AcquisitionPreContact = True
                            Test.ScratchEnable = True
@@ -971,6 +973,12 @@ Public Class AnalysisTests
                            Assert.Equal("ht (um)", Plot0.XAxis)
                            Assert.Equal("P (mN)", Plot0.YAxis)
                            Assert.Equal(21, UBound(Plot0.PlotDataArray, 2))
+                           ' The points reach the screen: the file's black points on the plot.
+                           For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+                           Dim R = Plot0.picPlot.RectangleToScreen(Plot0.picPlot.ClientRectangle)
+                           Dim Shot As New Bitmap(R.Width, R.Height)
+                           Graphics.FromImage(Shot).CopyFromScreen(R.Location, Point.Empty, R.Size)
+                           Assert.True(Enumerable.Range(0, R.Width * R.Height).Count(Function(n) Shot.GetPixel(n Mod R.Width, n \ R.Width).ToArgb() = Color.Black.ToArgb()) > 50)
                            Frm.cmdHvsh.PerformClick()
                            Assert.Equal("H (GPa)", Plot0.YAxis)
                            Frm.cmdEvsh.PerformClick()
