@@ -129,7 +129,7 @@ Partial Friend Class frmModelling
 		
 		Test.IndenterFriction = Val(txtIndenterFriction.Text)
 		
-		' A filled text box wins. When it is blank, a script named after the model file in the
+		' A filled box keeps its full path. When it is blank, a script named after the model file in the
 		' model's folder is used. Otherwise an existing path is kept, or the solver default is
 		' used. An unrecognised solver code leaves the path blank here.
 		If Trim(txtFEScriptFile.Text) = "" Then
@@ -147,8 +147,6 @@ Partial Friend Class frmModelling
 						Test.FEScriptFile = My.Application.Info.DirectoryPath & "\Ansys\LoadSteps.scp"
 				End Select
 			End If
-		Else
-			Test.FEScriptFile = Trim(txtFEScriptFile.Text)
 		End If
 		
 		Test.FEProbeType = cmbFEIndenterType.Text

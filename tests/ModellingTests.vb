@@ -302,8 +302,14 @@ Public Class ModellingTests
         Behind.Run(Sub()
                        Dim Folder = NewFolder()
                        Dim F = OpenModelling("FEA")
+                       ' A load script chosen at a path longer than its box shows is the one the model is built from.
+                       Dim Script = Path.Combine(Folder, "SevenLoadSteps.scp")
+                       File.WriteAllLines(Script, File.ReadAllLines(AppFolder & "FEA/LoadSteps.scp").Concat({"Unloading,0,0.05,0.05"}))
+                       Files.Enqueue(Script)
+                       F.cmdBrowseFEScriptFile.PerformClick()
                        Files.Enqueue(Path.Combine(Folder, "Model.FEA"))
                        F.cmdBuild.PerformClick()
+                       Assert.Equal("7", F.txtLoadCaseFinish.Text)
                        Solve(F)
                        Assert.Contains("Solver completed.", Messages)
                        For Each Extension In {"R001", "D006", "DPH", "RSLT"}
