@@ -13,6 +13,9 @@ Module mod_AxisIO
 
     ' Module that deals with axis move commands
 
+    ' Simulated axis counts in microns, one per axis, read as the card's counts are
+    Private SimulatedPosition(3) As Single
+
     Public Function LayoutFileMove(ByRef IndentNumber As Integer, ByRef MapFileX As Single, ByRef MapFileY As Single, ByRef MapFileZ As Single, ByRef AutoFind As Boolean, ByRef Verbose As Boolean) As Boolean
         ' Routine to move from start position of map to next, this routine should check the current position of the axes and move according to that
 
@@ -210,18 +213,11 @@ Module mod_AxisIO
             End If
 
 
-            Select Case StageToMove
-                Case "X"
-                    ' Simulated positions add the requested distance and subtract the zero offset
-                    ' each move. Example: X 100, move 50, X0 20 gives 130.
-                    State.CurrentX = State.CurrentX + Microns - State.CurrentX0
-                Case "Y"
-                    State.CurrentY = State.CurrentY + Microns - State.CurrentY0
-                Case "Z"
-                    State.CurrentZ = State.CurrentZ + Microns - State.CurrentZ0
-                Case "T"
-                    State.CurrentT = State.CurrentT + Microns - State.CurrentT0
-            End Select
+            ' A simulated move adds the requested distance to the axis count, as the card does;
+            ' ReadStagePosition takes the zero offset off once. Example: count 100, move 50, X0 20
+            ' reads 130.
+            SimulatedPosition(AxisNumber) = SimulatedPosition(AxisNumber) + Microns
+            If StageToMove = "T" Then State.CurrentT = ReadStagePosition("T")
 
             ' Simulation reports the requested distance even if cancelled partway.
             MoveStage = Microns
@@ -286,16 +282,16 @@ Module mod_AxisIO
 
             Select Case StageToRead
                 Case "X"
-                    PresentPosition = State.CurrentX
+                    PresentPosition = SimulatedPosition(AxisNumber) - State.CurrentX0
 
                 Case "Y"
-                    PresentPosition = State.CurrentY
+                    PresentPosition = SimulatedPosition(AxisNumber) - State.CurrentY0
 
                 Case "Z"
-                    PresentPosition = State.CurrentZ
+                    PresentPosition = SimulatedPosition(AxisNumber) - State.CurrentZ0
 
                 Case "T"
-                    PresentPosition = State.CurrentT
+                    PresentPosition = SimulatedPosition(AxisNumber) - State.CurrentT0
 
             End Select
         End If
@@ -396,6 +392,8 @@ Module mod_AxisIO
             State.CurrentY0 = 0
             State.CurrentZ0 = 0
             State.CurrentT0 = 0
+            ReDim SimulatedPosition(3)
+            State.StageZeroReference = Setup.StageLocation
         End If
     End Function
 

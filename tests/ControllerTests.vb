@@ -158,6 +158,27 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub JogsAfterAJumpStepFromThePlaceJumpedTo()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Setup.StageScopeSpacingY = 1500
+                Instrument.SetButtonPermissions(False)
+                Instrument.cmbStepSizeX.Text = "10"
+                Instrument.cmdJumpRight.PerformClick()
+                Mouse(Instrument.imgStageBack, "MouseUp", MouseButtons.Left)
+                Assert.Equal(10.0F, State.CurrentY)
+                ' Reset adds only the centring step to the spacing, and zeroes at the scope.
+                Instrument.cmdReset.PerformClick()
+                Assert.Equal(1510.0F, Setup.StageScopeSpacingY)
+                Instrument.cmdJumpLeft.PerformClick()
+                For Each Expected In {10.0F, 20.0F, 30.0F}
+                    Mouse(Instrument.imgStageBack, "MouseUp", MouseButtons.Left)
+                    Assert.Equal(Expected, State.CurrentY)
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub JumpArrivesOnlyWhenItMayAndMoves()
         Job(Sub()
                 Dim Instrument = Controller()

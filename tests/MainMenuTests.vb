@@ -190,7 +190,7 @@ Public Class MainMenuTests
                 Setup.IOBrand = "NI6221"
                 Menu.lblCurrentForce.Text = ""
                 Menu.lblCurrentDepth.Text = ""
-                State.CurrentX = 12.345
+                MoveStage("X", 12.345, 0, False, True, False, True)
                 State.StageStatus = "Idle"
                 InstrumentTimer("Enabled")
                 Dim Until As Date = Now.AddSeconds(5)
