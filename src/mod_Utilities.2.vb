@@ -171,7 +171,7 @@ ErrorHandler:
 
                     Select Case IndentDirection
                         Case "Right"
-                            garrLayout(1, intCount) = (intCount - intStartLineNo) * (IndentInterval)
+                            garrLayout(1, intCount) = (intCount - intStartLineNo - 1) * (IndentInterval)
                             garrLayout(2, intCount) = ((intStartLineNo) / IndentsPerLine _
                                                        ) * IndentInterval
 

@@ -299,6 +299,9 @@ Public Class StaticTests
                        ' A line to the left stops after its points.
                        InitialiseMap("Line", "Left", 3, 5, 2, 0, "")
                        Assert.Equal({"0,0", "-5,0", "-10,0"}, Enumerable.Range(1, UBound(garrLayout, 2)).Select(Function(i) $"{garrLayout(1, i)},{garrLayout(2, i)}"))
+                       ' A line to the right starts at 0 as well.
+                       InitialiseMap("Line", "Right", 3, 7, 2, 0, "")
+                       Assert.Equal({"0,0", "7,0", "14,0"}, Enumerable.Range(1, UBound(garrLayout, 2)).Select(Function(i) $"{garrLayout(1, i)},{garrLayout(2, i)}"))
                        ' No points per line: the origin alone.
                        InitialiseMap("Line", "Left", 0, 5, 2, 0, "")
                        Assert.Equal(1, UBound(garrLayout, 2))
