@@ -329,6 +329,7 @@ Partial Public Class frmInstrument
         If eventSender.Checked Then
             ' When the specimen is at the indenter, checking AFM only picks the target for the
             ' next jump right.
+            If Setup.StageLocation = "Indenter" Then State.JumpTarget = "AFM"
             If Setup.StageLocation = "Scope" Then
 
                 'Confirm that user wishes to move the specimen
@@ -403,6 +404,7 @@ Partial Public Class frmInstrument
 
         ' Same rules as optAFM_CheckedChanged, in the opposite direction.
         If eventSender.Checked Then
+            If Setup.StageLocation = "Indenter" Then State.JumpTarget = "Scope"
             If Setup.StageLocation = "AFM" Then
 
                 'Confirm that user wishes to move the specimen

@@ -87,6 +87,7 @@ RETRY:
 		Else
 			PrintDiskFile(My.Application.Info.DirectoryPath & "\ibis.ini")
 		End If
+		cmdPrint.Enabled = True
 
 	End Sub
 
@@ -282,7 +283,7 @@ localErr:
 		Dim dialogTitle As String
 		dialogTitle = ""
 
-		ChosenFile = OpenDiskFile("Wave file (*.wve)|*.wve", dialogTitle)
+		ChosenFile = OpenDiskFile("Wave file (*.wve)|*.wve", dialogTitle, "", False)
 
 		' An empty name means the dialog was cancelled, so no wave file is made.
 		If ChosenFile <> "" Then

@@ -158,6 +158,20 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub AFMTickedAtTheIndenterStaysTheJumpTargetAfterAJog()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Setup.StageAFMSpacingX = 5
+                Instrument.SetButtonPermissions(False)
+                Instrument.optAFM.PerformClick()
+                Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Left)
+                Assert.True(Instrument.optAFM.Checked)
+                Instrument.cmdJumpRight.PerformClick()
+                Assert.Equal("AFM", Setup.StageLocation)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub JumpArrivesOnlyWhenItMayAndMoves()
         Job(Sub()
                 Dim Instrument = Controller()

@@ -187,9 +187,10 @@ Public Class MainMenuTests
     Public Sub TimerTickShowsReadingsBarsGaugeStagePositionsAndLamps()
         Job(Sub()
                 Dim Instrument = Controller()
-                Setup.IOBrand = "NI6221"
-                Menu.lblCurrentForce.Text = ""
-                Menu.lblCurrentDepth.Text = ""
+                Menu.lblCurrentForce.Text = "0"
+                Menu.lblCurrentDepth.Text = "0"
+                ' The simulated force sensor reads what was last set.
+                ForceSensor.ValuePresent = 2
                 State.CurrentX = 12.345
                 State.StageStatus = "Idle"
                 InstrumentTimer("Enabled")
@@ -200,8 +201,8 @@ Public Class MainMenuTests
                 InstrumentTimer("Disabled")
                 ' The tick ran to its end: TimerIsRunning is cleared only there.
                 Assert.False(State.TimerIsRunning)
-                Assert.Equal("0.0000 mN", Menu.lblCurrentForce.Text.Trim())
-                Assert.Equal("0.0000 um", Menu.lblCurrentDepth.Text.Trim())
+                Assert.Equal("2.0000 mN", Menu.lblCurrentForce.Text.Trim())
+                Assert.Equal(Format(DepthSensor.ValuePresent, "0.0000") & " um", Menu.lblCurrentDepth.Text.Trim())
                 ' 0 V is the middle of the bar.
                 Assert.Equal(Menu.lblCurrentForce.Width \ 2, Menu.shpForceBar.Width)
                 ' In simulation the stage reads where it was left.

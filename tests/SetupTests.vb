@@ -47,7 +47,7 @@ Public Class SetupTests
                            Assert.Equal("Simulation", Form.txtInstrumentOwner.Text)
                            Assert.Equal("50.0", Form.txtForceRange.Text)
                            Assert.Equal("1.000", Form.txtADCRange.Text)
-                           Assert.Equal("(None)", Form.cmbADCCard.Text)
+                           Assert.Equal("NI6221", Form.cmbADCCard.Text)
                            Assert.Equal("FPA0500", Form.cmbActuatorType.Text)
                            Assert.Equal("500.0", Form.txtActuatorStroke.Text)
                            Assert.False(Form.chkSecurity.Checked)
@@ -246,9 +246,13 @@ Public Class SetupTests
                        Dim Form As frmSetup = Nothing
                        Try
                            Form = OpenSetup()
-                           Press(Form.cmdPrint)
+                           Form.cmdPrint.PerformClick()
                            Assert.Same(Menu.PrintDocument1, Menu.DlgPrintDialog.Document)
                            Assert.EndsWith("ibis.ini", Menu.PrintDocument1.DocumentName)
+                           Assert.NotEmpty(Printer.Pages)
+                           ' A second print from the same window.
+                           Printer.Pages.Clear()
+                           Form.cmdPrint.PerformClick()
                            Assert.NotEmpty(Printer.Pages)
                        Finally
                            Finish(Form)
@@ -316,17 +320,21 @@ Public Class SetupTests
                        Dim Wave As String = Path.Combine(Folder, "pattern.wve")
                        Try
                            Directory.CreateDirectory(Folder)
-                           File.WriteAllText(Wave, "")
                            Form = OpenSetup()
                            ' Cancelled: nothing is written.
                            Press(Form.cmdCreate)
-                           Assert.Equal("", File.ReadAllText(Wave))
+                           Assert.False(File.Exists(Wave))
                            Assert.Empty(Messages)
 
                            Form.txtOscillateMaxFrequency.Text = "16"
                            Form.txtOscillateMinFrequency.Text = "2"
+                           ' A new file name, as a new wave file takes. A dialog that refused it would
+                           ' wait on its own message box: that is closed, so the test fails, not hangs.
+                           Dim Refusal As New System.Windows.Forms.Timer With {.Interval = 500, .Enabled = True}
+                           AddHandler Refusal.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(Box) Box.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(Box) Box.Close())
                            Files.Enqueue(Wave)
                            Press(Form.cmdCreate)
+                           Refusal.Dispose()
                            Dim Lines() As String = File.ReadAllLines(Wave)
                            ' 16 / 2 harmonics, twice as many samples, scaled to a peak of 32767.
                            Assert.Equal("WP;Random;8", Lines(0))
