@@ -10,9 +10,8 @@ Public Class DiagnosticsTests
 
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
-    ' Setup.IOBrand "NI6221" with hardware fitted, then the hardware part of SetupMainProgram.
+    ' Hardware fitted on the shipped card (NI6221), then the hardware part of SetupMainProgram.
     Private Shared Sub Fitted()
-        Setup.IOBrand = "NI6221"
         Setup.InstrumentHardwareFitted = True
         Setup.InstrumentHardwareFitted = InitialiseHardware(True)
         Assert.True(Setup.InstrumentHardwareFitted)
