@@ -243,12 +243,12 @@ OpenError:
                         Next i
 
                         If fmode = "AFN" Then
-                            ' Takes the first ':' subfield of the fifth ';' field in this file's
+                            ' Takes the first ':' subfield of the fourth ';' field in this file's
                             ' header (column 0). Only positive values below the running minimum
                             ' count, and the minimum starts at 1000, so values of 1000 or more are
                             ' never written. Example: files giving 2.5 then 0.8 leave "0.800" in
                             ' the merged header.
-                            arealoadtemp = Val(ReadRecord(ReadRecord(CStr(garrLayout(0, 0)), 5, ";"), 1, ":"))
+                            arealoadtemp = Val(ReadRecord(ReadRecord(CStr(garrLayout(0, 0)), 4, ";"), 1, ":"))
                             If arealoadtemp < arealoadtotal And arealoadtemp > 0 Then
                                 arealoadtotal = arealoadtemp
                                 garrAreaFunction(0, 0) = WriteRecord(CStr(garrAreaFunction(0, 0)), Compatibility.VB6.Format(arealoadtotal, "###0.000"), 4, ";") ' arealoadtotal stores the smallest area function value in the array

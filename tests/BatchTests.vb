@@ -159,8 +159,10 @@ Public Class BatchTests
     Public Sub BatchMergesAreaFunctionsAndExports()
         Behind.Run(Sub()
                        Dim Folder As String = StaticTests.NewFolder()
-                       File.WriteAllText(Folder & "a.afn", "AF;BE;1;;2.5;x;,hc,A/Ai(Raw),A/Ai(Fitted),dPdh/E/b,Tip radius" & vbCrLf & ",0.2,1.3,1.3,0,0" & vbCrLf & ",0.1,1.5,1.5,0,0" & vbCrLf)
-                       File.WriteAllText(Folder & "b.afn", "AF;BE;1;;0.8;x;,hc,A/Ai(Raw),A/Ai(Fitted),dPdh/E/b,Tip radius" & vbCrLf & ",0.3,1.2,1.2,0,0" & vbCrLf)
+                       ' Sphere area functions: tip value in the fourth header field, truncation in the fifth.
+                       File.WriteAllText(Folder & "a.afn", "AF;SP;10;0.9;0.02;x;,hc,A/Ai(Raw),A/Ai(Fitted),dPdh/E/b,Tip radius" & vbCrLf & ",0.2,1.3,1.3,0,0" & vbCrLf & ",0.1,1.5,1.5,0,0" & vbCrLf)
+                       File.WriteAllText(Folder & "b.afn", "AF;SP;10;0.7;0.05;x;,hc,A/Ai(Raw),A/Ai(Fitted),dPdh/E/b,Tip radius" & vbCrLf & ",0.3,1.2,1.2,0,0" & vbCrLf)
+                       Test.IndenterType = "Sphere"
                        Dim Frm As frmBatch = OpenBatch()
                        AddAllFiles(Frm, Folder)
                        Files.Enqueue(Folder & "run.lst")
@@ -168,10 +170,10 @@ Public Class BatchTests
 
                        Frm.cmdRun.PerformClick()
 
-                       ' The first file's header, then the rows of both files in order of contact depth.
+                       ' The first file's header with the smaller tip value, then the rows of both files in order of contact depth.
                        Dim Merged As String()() = StaticTests.Rows(Folder & "run.afn")
                        Assert.Equal(4, Merged.Length)
-                       Assert.StartsWith("AF;BE;1;", Merged(0)(0))
+                       Assert.StartsWith("AF;SP;10;0.700;0.02;", Merged(0)(0))
                        Assert.Equal({"0.1", "0.2", "0.3"}, Merged.Skip(1).Select(Function(R) R(1)))
                        Assert.StartsWith("Area function file: ", Messages.Single())
 
