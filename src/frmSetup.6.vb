@@ -40,7 +40,7 @@ Partial Friend Class frmSetup
                         txtBacklash_0.Enabled = True
                     ' NI enables the first gain set, including Td, ILimit and both speed fields.
                     ' The second set, ending in 2, and both step fields are off.
-                    Case "NI"
+                    Case "NI", "FLEX-N", "FLEX-J"
                         txtStepWait_0.Enabled = False
                         txtStepSize_0.Enabled = False
                         txtBacklash_0.Enabled = True

@@ -186,6 +186,12 @@ Public Class SetupTests
                            Assert.True(Form.txtStepWait_3.Enabled And Form.txtStepSize_3.Enabled And Form.txtBacklash_3.Enabled)
                            Assert.False(Form.txtKp_3.Enabled Or Form.txtRPM_3.Enabled)
 
+                           ' FLEX-N on the first axis drives Z, and its gains are editable as on the other axes.
+                           Form.cmbStage_0.Text = "FLEX-N"
+                           Assert.Equal({"Z", "41"}, {Form.lblaxis_0.Text, Form.txtKp_0.Text})
+                           Assert.True(Form.txtKp_0.Enabled And Form.txtTd_0.Enabled And Form.txtRPM_0.Enabled)
+                           Assert.False(Form.txtKp2_0.Enabled Or Form.txtStepSize_0.Enabled)
+
                            ' No controller: nothing to edit on the axis.
                            Form.cmbStage_0.Text = "(None)"
                            Assert.Equal("(None)", AxisParameters(0).StageController)
