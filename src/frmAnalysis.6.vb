@@ -180,7 +180,7 @@ Partial Friend Class frmAnalysis
                                                 End If
                                                 If Hardness = True Then
                                                     'Hardness
-                                                    dblCt = garrReadData(8, rr) / Test.SpecimenHardness
+                                                    dblCt = sngHrx / Test.SpecimenHardness
                                                     'Area
                                                     dblArea = ProjectedArea(Test.IndenterType, Test.IndenterAngle, i)
                                                     'A/Ai

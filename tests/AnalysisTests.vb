@@ -655,6 +655,32 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
+    ' A sphere of radius 10 um: from hardness the true area is P/H (column 7, load), against the
+    ' ideal 2π·R·hc.
+    <Fact>
+    Public Sub SphereAreaFunctionFromHardnessTakesTheLoad()
+        Behind.Run(Sub()
+                       Try
+                           NewTest()
+                           Test.IndenterType = "Sphere"
+                           Test.IndenterAngle = 10
+                           Dim R = Row("Maximum", 1, 9 * 1.21 * Math.PI * 2 * 10 * 0.2, 0.3)
+                           R(10) = CSng(0.2) : R(12) = CSng(500)
+                           WriteDataFile("T.000", New List(Of Object()) From {Row("IC", 0, 0.1, 0.01), R})
+                           Dim Frm = OpenAnalysis()
+                           Frm.cmdSelectAll.PerformClick()
+                           Frm.cmdTabOther.PerformClick()
+                           Frm.optHardness.Checked = True
+                           Frm.txtHSpecimen.Text = "9"
+                           Frm.cmdAreaCreate.PerformClick()
+                           Assert.Equal("SP", ReadRecord(garrAreaFunction(0, 0), 2, ";"))
+                           Near(1.21, garrAreaFunction(2, 1), 0.001)
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub AreaFunctionFittedToKnownPointsAndLoadedAgain()
         Behind.Run(Sub()
