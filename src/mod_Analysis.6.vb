@@ -148,9 +148,9 @@ Error_Handler:
             gblProcessCancelled = False
 
             StringTemp = ReadRecord(garrReadData(0, 0), 2, ";")
-            ' Reads the truncation from field 19 of the area function header, not from the test
-            ' file.
-            Temp = CDbl(Val(ReadRecord(garrAreaFunction(0, 0), 19, ";")))
+            ' Reads the truncation from field 5 of the area function header, where the
+            ' Truncation fit stores it, not from the test file.
+            Temp = CDbl(Val(ReadRecord(garrAreaFunction(0, 0), 5, ";")))
 
             Test.Analysis_AonAi = Temp
 

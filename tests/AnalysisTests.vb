@@ -419,6 +419,36 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
+    ' The truncation correction, which only a test file's own line switches on, in the static
+    ' run's analysis: every depth moves by the truncation held in field 5 of the area function.
+    <Fact>
+    Public Sub StaticRunTruncationCorrectionAddsTheAreaFunctionsTruncation()
+        Behind.Run(Sub()
+                       Try
+                           Dim Folder = NewTest()
+                           File.WriteAllLines(Folder & "Tip.afn", {"AF;BE;65.3;0.000;0.02;0.000;,hc,A/Ai(Raw),A/Ai(Fitted),dPdh/E/b,Tip radius", "T.000,0.1,1,1,0,0", "T.000,0.5,1,1,0,0"})
+                           Dim Lines = File.ReadAllLines(Folder & "T.tst")
+                           For i As Integer = 0 To Lines.Length - 1
+                               If Lines(i).EndsWith(" Indenter calibration file") Then Lines(i) = "Tip.afn" & Lines(i)
+                               If Lines(i).EndsWith(" Enable area correction") Or Lines(i).EndsWith(" Enable Truncation correction") Then Lines(i) = "1" & Lines(i).Substring(1)
+                           Next
+                           File.WriteAllLines(Folder & "T.tst", Lines)
+                           ReadTestParameters(State.TestParameterFile, True)
+                           Setup.InstrumentAutoAnalyse = True
+                           Dim Stat = Global.IBIS2.My.MyProject.Forms.frmStatic
+                           Stat.Show()
+                           StaticTests.EnterShortTest(Stat, 1)
+                           Stat.cmdStaticTest.PerformClick()
+                           Dim D = ReadBack("T.000")
+                           For r As Integer = 1 To UBound(D, 2)
+                               Near(CDbl(D(3, r)) + 0.02, D(8, r), 0.0001)
+                           Next
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
     ' A load to 10 mN held for ten seconds, with the hold's depth² growing as C·J(t) for the creep
     ' compliance J of the composite modulus, C = π/2·Pmax·cot ψ for the equivalent cone.
     Private Shared Sub WriteCreepFile(ByVal Name As String, ByVal J As Func(Of Double, Double))
