@@ -419,6 +419,36 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
+    ' The truncation correction, which only a test file's own line switches on, in the static
+    ' run's analysis: every depth moves by the truncation held in field 5 of the area function.
+    <Fact>
+    Public Sub StaticRunTruncationCorrectionAddsTheAreaFunctionsTruncation()
+        Behind.Run(Sub()
+                       Try
+                           Dim Folder = NewTest()
+                           File.WriteAllLines(Folder & "Tip.afn", {"AF;BE;65.3;0.000;0.02;0.000;,hc,A/Ai(Raw),A/Ai(Fitted),dPdh/E/b,Tip radius", "T.000,0.1,1,1,0,0", "T.000,0.5,1,1,0,0"})
+                           Dim Lines = File.ReadAllLines(Folder & "T.tst")
+                           For i As Integer = 0 To Lines.Length - 1
+                               If Lines(i).EndsWith(" Indenter calibration file") Then Lines(i) = "Tip.afn" & Lines(i)
+                               If Lines(i).EndsWith(" Enable area correction") Or Lines(i).EndsWith(" Enable Truncation correction") Then Lines(i) = "1" & Lines(i).Substring(1)
+                           Next
+                           File.WriteAllLines(Folder & "T.tst", Lines)
+                           ReadTestParameters(State.TestParameterFile, True)
+                           Setup.InstrumentAutoAnalyse = True
+                           Dim Stat = Global.IBIS2.My.MyProject.Forms.frmStatic
+                           Stat.Show()
+                           StaticTests.EnterShortTest(Stat, 1)
+                           Stat.cmdStaticTest.PerformClick()
+                           Dim D = ReadBack("T.000")
+                           For r As Integer = 1 To UBound(D, 2)
+                               Near(CDbl(D(3, r)) + 0.02, D(8, r), 0.0001)
+                           Next
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
     ' A load to 10 mN held for ten seconds, with the hold's depth² growing as C·J(t) for the creep
     ' compliance J of the composite modulus, C = π/2·Pmax·cot ψ for the equivalent cone.
     Private Shared Sub WriteCreepFile(ByVal Name As String, ByVal J As Func(Of Double, Double))
@@ -649,6 +679,32 @@ Public Class AnalysisTests
                            Dim P As Single = D(7, m), h As Single = D(8, m), hc As Single = D(10, m)
                            Dim h1 As Double = h * (Math.Sqrt(P / 9 / ActualArea("Berkovich", Test.IndenterAngle, h)) - 1)
                            Near(((hc + h1) / hc) ^ 2, garrAreaFunction(2, 1), 0.003)
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
+    ' A sphere of radius 10 um: from hardness the true area is P/H (column 7, load), against the
+    ' ideal 2π·R·hc.
+    <Fact>
+    Public Sub SphereAreaFunctionFromHardnessTakesTheLoad()
+        Behind.Run(Sub()
+                       Try
+                           NewTest()
+                           Test.IndenterType = "Sphere"
+                           Test.IndenterAngle = 10
+                           Dim R = Row("Maximum", 1, 9 * 1.21 * Math.PI * 2 * 10 * 0.2, 0.3)
+                           R(10) = CSng(0.2) : R(12) = CSng(500)
+                           WriteDataFile("T.000", New List(Of Object()) From {Row("IC", 0, 0.1, 0.01), R})
+                           Dim Frm = OpenAnalysis()
+                           Frm.cmdSelectAll.PerformClick()
+                           Frm.cmdTabOther.PerformClick()
+                           Frm.optHardness.Checked = True
+                           Frm.txtHSpecimen.Text = "9"
+                           Frm.cmdAreaCreate.PerformClick()
+                           Assert.Equal("SP", ReadRecord(garrAreaFunction(0, 0), 2, ";"))
+                           Near(1.21, garrAreaFunction(2, 1), 0.001)
                        Finally
                            CloseForms()
                        End Try
