@@ -135,7 +135,6 @@ Partial Friend Class frmModelling
 			ResultsFile = GetAbsolutePathName(State.FEModelFile) & GetBaseName(State.FEModelFile, ".") & ".DPH"
 			
 			oStream = My.Computer.FileSystem.OpenTextFileWriter(ResultsFile, False)
-			oStream.WriteLine("DPH file:" & ResultsFile)
 			oStream.WriteLine("h,P")
 			
 			' The script is reopened for a second pass. LoadCaseNumber restarts so it counts only

@@ -502,14 +502,15 @@ Partial Friend Class frmModelling
 
                         If NumberOfLoadCases > 0 And iErr = 0 Then
 
-                            ' The .DPH file has one comma-separated record per line: field 1 is
-                            ' depth and field 2 is force.
+                            ' The .DPH file has the header line "h,P", then one comma-separated
+                            ' record per line: field 1 is depth and field 2 is force.
                             ResultsFile = GetAbsolutePathName(State.FEModelFile) & GetBaseName(State.FEModelFile, ".") & ".DPH"
 
                             If My.Computer.FileSystem.FileExists(ResultsFile) Then
 
                                 ReadStream = My.Computer.FileSystem.OpenTextFileReader(ResultsFile)
                                 WriteStream = My.Computer.FileSystem.OpenTextFileWriter(OutputFile, False)
+                                FileLabel = ReadStream.ReadLine
 
                                 If optIBIS.Checked And optPh.Checked Then
                                     ResetDataFileArray()

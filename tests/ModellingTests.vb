@@ -213,11 +213,13 @@ Public Class ModellingTests
 
                        CreateResult(F, F.optPh, F.optText, Path.Combine(Folder, "Curve.txt"))
                        Dim Curve = File.ReadAllLines(Path.Combine(Folder, "Curve.txt"))
+                       ' The .DPH header is not read as a point: one line a load step under the header.
+                       Assert.Equal(7, Curve.Length)
                        Assert.Equal("h,P", Curve(0))
                        ' Depths come out positive, the loads as they were.
                        For i = 1 To 6
-                           Near(-Depths(i - 1), Val(ReadRecord(Curve(i + 1), 1, ",")))
-                           Assert.Equal(Val(ReadRecord(Ph(i), 2, ",")), Val(ReadRecord(Curve(i + 1), 2, ",")))
+                           Near(-Depths(i - 1), Val(ReadRecord(Curve(i), 1, ",")))
+                           Assert.Equal(Val(ReadRecord(Ph(i), 2, ",")), Val(ReadRecord(Curve(i), 2, ",")))
                        Next
                        Assert.Contains("Results written to text file: " & Path.Combine(Folder, "Curve.txt"), Messages.Select(Function(m) m.Replace("\", "/")))
                        CloseModelling(F)
@@ -262,7 +264,7 @@ Public Class ModellingTests
                        CreateResult(F, F.optPh, F.optIBIS, Path.Combine(Folder, "Run.001"))
                        Assert.Contains("Data file created: " & Path.Combine(Folder, "Run.001"), Messages)
                        Dim Data = File.ReadAllLines(Path.Combine(Folder, "Run.001"))
-                       Assert.Equal({"Loading", "Loading", "Loading", "Maximum", "Unloading", "Unloading"}, Data.Skip(Data.Length - 6).Select(Function(L) ReadRecord(L, 1, ",")).ToArray())
+                       Assert.Equal({"IC", "Loading", "Loading", "Loading", "Maximum", "Unloading", "Unloading"}, Data.Skip(Data.Length - 7).Select(Function(L) ReadRecord(L, 1, ",")).ToArray())
                        Assert.Equal(10.0, Val(ReadRecord(Data(Data.Length - 3), 3, ",")))
                        CloseModelling(F)
                    End Sub)
@@ -318,7 +320,8 @@ Public Class ModellingTests
                        Messages.Clear()
                        CreateResult(F, F.optPh, F.optText, Path.Combine(Folder, "Curve.txt"))
                        Assert.DoesNotContain("Writing results to file cancelled.", Messages)
-                       Assert.Equal("h,P", File.ReadAllLines(Path.Combine(Folder, "Curve.txt"))(0))
+                       ' The solver's header-only results give no points, the .DPH header none either.
+                       Assert.Equal({"h,P"}, File.ReadAllLines(Path.Combine(Folder, "Curve.txt")))
                        CloseModelling(F)
                    End Sub)
     End Sub
