@@ -369,7 +369,7 @@ Err_Handler:
 					dz = -IndenterLoad / (PI * CombinedModulus * rCoordinate)
 				End If
 				If rCoordinate <> 0 Then
-					dr = IndenterLoad / (2 * PI * CombinedModulus * rCoordinate) * (1 - 2 * Poisson) * (1 + Poisson)
+					dr = -IndenterLoad / (2 * PI * CombinedModulus * rCoordinate) * (1 - 2 * Poisson) * (1 + Poisson)
 				Else
 					dr = 0
 				End If

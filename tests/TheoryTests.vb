@@ -127,6 +127,10 @@ Public Class TheoryTests
                                       Near(-a ^ 2 / 10, Numbers(Lines(1))(2), 0.001)
                                       ' Hertz radial displacement at r = 0.5 inside the contact, with the specimen's ratio.
                                       Near(-(1 - 2 * 0.17) * (1 + 0.17) / (3 * EStar) * 1.5 * 10 / (Math.PI * a ^ 2) * a ^ 2 / 0.5 * (1 - (1 - (0.5 / a) ^ 2) ^ 1.5), Numbers(Lines(2))(1), 0.001)
+                                      ' A point load draws the surface in toward the axis too (Boussinesq), as the sphere does beyond its contact.
+                                      Choose(frm, "Displacements", "Point", "2", "-1", "4")
+                                      Create(frm, Folder & "point.txt")
+                                      Near(-(1 - 2 * 0.17) * (1 + 0.17) * 10 / (2 * Math.PI * EStar * 0.5), Numbers(File.ReadAllLines(Folder & "point.txt")(2))(1), 0.001)
                                   End Sub)
                    End Sub)
     End Sub
