@@ -86,13 +86,7 @@ Module mod_External
             End If
 
             'Get the ep column label
-            If NumEp = TotEp Then
-                ' The last label is taken as the final two characters of the header line, so it is
-                ' only correct when that label is exactly two characters long.
-                TFStatus = Right$(EPLine, 2)  ' pick out from the string expression the rightmost two characters
-            Else
-                TFStatus = ReadRecord((EPLine), NumEp + 2, ",")
-            End If
+            TFStatus = ReadRecord((EPLine), NumEp + 2, ",")
 
             Pos2 = "(" & xh & "," & xz & ") vs " & TFStatus
 

@@ -140,32 +140,32 @@ Public Class TheoryTests
         Behind.Run(Sub()
                        WithTheory(Sub(frm, Folder)
                                       ' Surfer: one grid and one contour map per value column, in files named
-                                      ' after the one chosen.
+                                      ' after the one chosen, each titled by its column, the last too.
                                       Choose(frm, "Contours", "Punch", "1", "-1", "4")
-                                      CheckStresses(frm, frm.chkS1, frm.chkVM)
+                                      CheckStresses(frm, frm.chksr, frm.chkalpha)
                                       frm.optSurfer.Checked = True
                                       Create(frm, Folder & "map.srf")
-                                      Assert.Equal("r/a,z/a,S1,VM", File.ReadLines(Folder & "map.txt").First())
+                                      Assert.Equal("r/a,z/a,SR,alpha", File.ReadLines(Folder & "map.txt").First())
                                       Dim Grid = File.ReadAllLines(Folder & "map_1.grd")
                                       Assert.Equal({"DSAA", "5 5", "0 1", "-1 0"}, Grid.Take(4).ToArray())
                                       Assert.Equal(5 + 5, Grid.Length)
                                       Assert.NotEqual(Grid, File.ReadAllLines(Folder & "map_2.grd"))
                                       Dim Maps = File.ReadAllLines(Folder & "map.srf").Where(Function(L) L.StartsWith("MapContour")).ToList()
                                       Assert.Equal(2, Maps.Count)
-                                      Assert.EndsWith("(r/a,z/a) vs S1", Maps(0))
-                                      Assert.EndsWith("(r/a,z/a) vs VM", Maps(1))
+                                      Assert.EndsWith("(r/a,z/a) vs SR", Maps(0))
+                                      Assert.EndsWith("(r/a,z/a) vs alpha", Maps(1))
                                       ' Each map draws its own column's grid.
                                       Assert.Equal({"map_1.grd", "map_2.grd"}, Maps.Select(Function(L) Path.GetFileName(L.Split(vbTab)(1))).ToArray())
                                       Assert.EndsWith("map.srf saved.", Behind.Messages.Last())
 
-                                      ' Grapher draws contours along one axis only: z/a = 0 gives S1 against r/a.
+                                      ' Grapher draws contours along one axis only: z/a = 0 gives SR against r/a.
                                       frm.optGrapher.Checked = True
                                       frm.txtza.Text = "0"
                                       Create(frm, Folder & "line.grf")
                                       Dim Graph = File.ReadAllLines(Folder & "line.grf")
                                       Assert.Equal(5, Graph.Count(Function(L) L.StartsWith("Point" & vbTab & "G1:Line/Symbol Plot0")))
                                       Assert.Contains(Graph, Function(L) L.StartsWith("EditAxis" & vbTab & "G1:X Axis 1") And L.EndsWith("r/a"))
-                                      Assert.Contains(Graph, Function(L) L.StartsWith("EditAxis" & vbTab & "G1:Y Axis 1") And L.EndsWith("S1"))
+                                      Assert.Contains(Graph, Function(L) L.StartsWith("EditAxis" & vbTab & "G1:Y Axis 1") And L.EndsWith("SR"))
 
                                       ' ... and refuses a 2D grid: the text is written, no graph.
                                       frm.txtza.Text = "-1"
