@@ -359,7 +359,7 @@ Partial Friend Class frmModelling
                             NodeNumber = 0
                             RecordCount = 0
 
-                            nNode = UBound(Nodes, 2) - 1
+                            nNode = UBound(Nodes, 2)
                             nPlate = UBound(Plates, 2) - 1
                             nBeam = UBound(Beams, 2) - 1
 

@@ -239,6 +239,8 @@ Public Class ModellingTests
                        CreateResult(F, F.optStresses, F.optSurfer, Path.Combine(Folder, "Stress.srf"))
                        Dim Stress = File.ReadAllLines(Path.Combine(Folder, "Stress.txt"))
                        Assert.Equal("r,z,SR,VM", Stress(0))
+                       ' A row a node, the last (r = 10, z = -10) too.
+                       Assert.Equal(26, Stress.Length)
                        Assert.Equal("0,0", ReadRecord(Stress(1), 1, ",") & "," & ReadRecord(Stress(1), 2, ","))
                        Assert.True(Val(ReadRecord(Stress(1), 4, ",")) > 0)
                        Assert.True(File.Exists(Path.Combine(Folder, "Stress_1.grd")))
