@@ -919,8 +919,7 @@ err_Renamed:
         For iscanpoint = 1 To scanPoints
             currentScanPoint = iscanpoint - 1
             ' Indices up to half the point count take +1 and the rest -1, so with 100 points
-            ' indices 0 to 50 are positive. Only the cantilever-type branch applies this sign, to
-            ' the loss term.
+            ' indices 0 to 50 are positive. Both tip branches apply this sign to the loss term.
             If currentScanPoint <= scanPoints / 2 Then
                 sign = 1
             Else
@@ -955,7 +954,7 @@ err_Renamed:
                     tempY = garrScanData(coefficientRow, iscanpoint)
                     tempX = garrScanData(coefficientRow + 1, iscanpoint)
 
-                    ComplexMultiply(tipCompliance, m4, tempY, tempX, normY, normX)
+                    ComplexMultiply(tipCompliance, m4 * sign, tempY, tempX, normY, normX)
 
 
                     'Case: Cantilever, plate, spring or other force control geometry

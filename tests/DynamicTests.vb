@@ -28,12 +28,12 @@ Public Class DynamicTests
     End Function
 
     ''' <summary>
-    ''' Opens the window and sets up a scan of a spring probe under depth control (licence DC),
+    ''' Opens the window and sets up a scan of a spring probe under depth control (licence DC; N offers the indenters),
     ''' or force control when asked, over the random wave of 8 Hz at 1 Hz resolution (8
     ''' harmonics, 16 points), with the specimen moduli the simulation answers with, then approaches the surface.
     ''' </summary>
     Private Shared Function SpringOnSurface(ByVal Storage As Single, ByVal Loss As Single, Optional ByVal Force As Boolean = False) As frmDynamic
-        Setup.SoftwareLicence = "DC"
+        Setup.SoftwareLicence = "DC N"
         Test.SpecimenElasticModulus = Storage
         Test.SpecimenLossModulus = Loss
         Dim frm = OpenWindow()
@@ -135,6 +135,27 @@ Public Class DynamicTests
                            For Point = 2 To 8
                                Near(80, CSng(garrScanData(16, Point)))
                                Near(12, CSng(garrScanData(17, Point)))
+                           Next
+                       Finally
+                           CloseWindows()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IndenterScanKeepsTheLossModulusInTheTransferFunction()
+        Behind.Run(Sub()
+                       NewFolder()
+                       Try
+                           Dim frm = SpringOnSurface(50, 5)
+                           frm.cmbProbeType.Text = "Berkovich"
+                           frm.cmdScanStart.PerformClick()
+                           Assert.Equal("Berkovich", Test.IndenterType)
+                           ' The contact stiffness is 2 beta E* sqrt(A / pi), storage plus i loss, so
+                           ' TF Im / TF Re is E*'' / E*'.
+                           Dim Composite = Function(E As Double) 1 / ((1 - Test.SpecimenPoissonsRatio ^ 2) / E + (1 - Test.IndenterPoissonsRatio ^ 2) / Test.IndenterModulus)
+                           For Point = 2 To 8
+                               Near(Composite(5) / Composite(50), CSng(garrScanData(8, Point)) / CSng(garrScanData(7, Point)))
                            Next
                        Finally
                            CloseWindows()
