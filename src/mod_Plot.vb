@@ -262,7 +262,7 @@ Module mod_Plot
 			PlotN.YAxis = garrAnalysisData(2, 0)  'we filled in the sensor name (TAC, BAF, etc) in the header above
 			PreparePlotData(PlotNumber, garrAnalysisData, PlotN.XAxis, PlotN.YAxis, False, PlotN.Mask)
 
-			ShowPlotData(0, True, True, True, True)
+			ShowPlotData(PlotNumber, True, True, True, True)
 		End If
 	End Function
 

@@ -594,9 +594,15 @@ Public Class AnalysisTests
                            Frm.cmdCf.PerformClick()
                            Assert.EndsWith("um/mN", Frm.lblCf.Text)
                            Near(0.002, Val(Frm.lblCf.Text), 0.005)
+                           ' The fit drawn as it runs goes to the chosen plot 2, scaled to the
+                           ' lateral distances 10…45.
+                           Frm.optPlot1.Checked = True
+                           Frm.chkSlopeAnimate.Checked = True
                            Frm.cmdSlopeCalc.PerformClick()
                            Assert.Equal("0.0100um/um", Frm.lblSlopeResult.Text)
                            Near(0.01, Test.ScratchSlope, 0.001)
+                           Assert.Equal(Plot1.Title, Plot1.lblCaption.Text)
+                           Assert.True(Plot1.XAxisMax >= 45, "Plot 2 drawn to x " & Plot1.XAxisMax)
                        Finally
                            CloseForms()
                        End Try
