@@ -448,7 +448,7 @@ Partial Friend Class frmAnalysis
                                         ' this is the time elapsed since the first data row.
                                         xmax = garrReadData(1, row) - garrReadData(1, 1)
                                         'UPGRADE_WARNING: Couldn't resolve default property of object garrReadData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                                        x1 = garrReadData(1, CInt(row + Test.AcquisitionNumberOfDecrements)) - xmax
+                                        x1 = garrReadData(1, CInt(row + Test.AcquisitionNumberOfDecrements)) - garrReadData(1, row)
 
                                         ' Creep and relaxation are measured only at the Maximum
                                         ' row with a hold. They compare it with the row

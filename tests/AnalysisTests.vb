@@ -974,7 +974,12 @@ Public Class AnalysisTests
         Behind.Run(Sub()
                        Try
                            NewTest()
-                           WriteDataFile("T.000", Indentation(9, 70, 0.5))
+                           ' The clock ran 5 s before the first row (as with pre-contact data).
+                           Dim Rows = Indentation(9, 70, 0.5)
+                           For Each R In Rows
+                               R(1) = CSng(R(1) + 5)
+                           Next
+                           WriteDataFile("T.000", Rows)
                            Dim Frm = OpenAnalysis()
                            Frm.cmdSelectAll.PerformClick()
                            Frm.cmbhpRegression.Text = "Poly2"
@@ -1002,6 +1007,8 @@ Public Class AnalysisTests
                            Assert.Contains("Indentation Test According to ISO 14577", Text)
                            Assert.Contains("Fitting method             : " & vbTab & "Poly2/30%", Text)
                            Near(1000 * SpecimenFor(70), ValueAfter(Text.Substring(Text.IndexOf("E IT (")), " = "), 0.003)
+                           ' Force/loading time/hold/unloading time: the ten unloading rows span 10 s.
+                           Assert.Matches("H IT \(\w+\) [\d.]+/[\d.]+/[\d.]+/10\.00 = ", Text)
                            Text = Report(Frm.optCommentSummary)
                            Assert.Contains("T.000" & vbTab & "Silica", Text)
                            Text = Report(Frm.optOPfC)
