@@ -47,8 +47,6 @@ Partial Module mod_Analysis
             ' Copy "Load" columns from garrReadData into analysis array garrAnalaysis
             i = 1
             For KK = 1 To UBound(garrReadData, 2)
-                ' "Max Hold" rows go into the fit, but the write-back loop below does not take
-                ' them.
                 If Mid(garrReadData(0, KK), 1, 7) = "Maximum" Or Mid(garrReadData(0, KK), 1, 7) = "Loading" Or Mid(garrReadData(0, KK), 1, 9) = "Unloading" Or Mid(garrReadData(0, KK), 1, 8) = "Max Hold" Then
                     ReDim Preserve garrAnalysisData(2, i)
                     garrAnalysisData(0, i) = garrReadData(8, KK) 'applied load
@@ -95,7 +93,7 @@ Partial Module mod_Analysis
                 If gblProcessCancelled = False Then
                     i = 1
                     For j = 1 To UBound(garrReadData, 2)
-                        If Mid(garrReadData(0, j), 1, 7) = "Maximum" Or Mid(garrReadData(0, j), 1, 7) = "Loading" Or Mid(garrReadData(0, j), 1, 9) = "Unloading" Then
+                        If Mid(garrReadData(0, j), 1, 7) = "Maximum" Or Mid(garrReadData(0, j), 1, 7) = "Loading" Or Mid(garrReadData(0, j), 1, 9) = "Unloading" Or Mid(garrReadData(0, j), 1, 8) = "Max Hold" Then
                             ' Column 7 takes the fit column, with i walking the analysis rows from
                             ' 1 in copy order.
                             garrReadData(7, j) = garrAnalysisData(2, i)

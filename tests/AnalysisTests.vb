@@ -294,11 +294,12 @@ Public Class AnalysisTests
                        Try
                            NewTest()
                            Test.IndenterType = "ForceCal"
-                           ' Calibrator reading (column 2) against the force sensor (column 3).
+                           ' Calibrator reading (column 2) against the force sensor (column 3),
+                           ' with a hold at the maximum and an unload.
                            Dim Rows As New List(Of Object())
-                           For i As Integer = 1 To 8
-                               Dim P As Double = i * 1.5
-                               Rows.Add(Row(If(i = 8, "Maximum", "Loading"), i, 0.05 + 1.02 * P, P))
+                           For i As Integer = 1 To 11
+                               Dim P As Double = If(i <= 8, i * 1.5, 12 - 3 * (i - 9))
+                               Rows.Add(Row(If(i < 8, "Loading", If(i = 8, "Maximum", If(i = 9, "Max Hold", "Unloading"))), i, 0.05 + 1.02 * P, P))
                            Next
                            WriteDataFile("T.000", Rows)
                            Dim Frm = OpenAnalysis()
@@ -310,6 +311,10 @@ Public Class AnalysisTests
                            Near(1.02, D(13, 8), 0.001)
                            Near(0.05, D(14, 8), 0.01)
                            Near(1, Val(Field(D, 5)), 0.001)
+                           ' Each row's column 7 holds the fit at its own sensor reading.
+                           For r As Integer = 1 To 11
+                               Near(0.05 + 1.02 * CDbl(D(8, r)), D(7, r), 0.001)
+                           Next
                            Assert.Equal("True", Field(D, 10))
                            Assert.Contains("Calibration Analysis completed.", Log())
                        Finally
