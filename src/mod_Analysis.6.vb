@@ -61,8 +61,7 @@ Error_Handler:
             StringTemp = ReadRecord(garrReadData(0, 0), 2, ";")
             Temp = Test.Analysis_Cf
 
-            ' Starts at row 2, so row 1 gets no compliance correction.
-            For l = 2 To UBound(garrReadData, 2)
+            For l = 1 To UBound(garrReadData, 2)
                 ' With column 7 at 10, a factor of 1 and Cf at 0.5, the depth drops by 5.
                 garrReadData(8, l) = garrReadData(8, l) - (garrReadData(7, l) * ApplyFactor * Temp)
             Next l

@@ -360,11 +360,10 @@ Public Class AnalysisTests
                            Near(0.002, Val(Field(D, 5)), 0.001)
                            Assert.Equal(0, Val(Field(D, 3)))
                            Near(0.001, Val(Field(D, 11)), 0.001)
-                           ' DriftApply took the rate from field 5, CfApply the compliance.
-                           For r As Integer = 2 To UBound(D, 2)
+                           ' DriftApply took the rate from field 5, CfApply the compliance, on every row.
+                           For r As Integer = 1 To UBound(D, 2)
                                Near(CDbl(D(3, r)) - 0.002 * CDbl(D(1, r)) - 0.001 * CDbl(D(7, r)), D(8, r), 0.0001)
                            Next
-                           Near(CDbl(D(3, 1)) - 0.002 * CDbl(D(1, 1)), D(8, 1), 0.0001)
                            ' The report reads the rate back from field 5 and the compliance from 11.
                            Frm.cmdTabResults.PerformClick()
                            Frm.optDetailed.Checked = True
@@ -380,7 +379,7 @@ Public Class AnalysisTests
                            D = ReadBack("T.000")
                            Near(0.003, Val(Field(D, 3)), 0.001)
                            Assert.Equal(0, Val(Field(D, 5)))
-                           For r As Integer = 2 To UBound(D, 2)
+                           For r As Integer = 1 To UBound(D, 2)
                                Near(CDbl(D(3, r)) - 0.003 * CDbl(D(1, r)) - 0.001 * CDbl(D(7, r)), D(8, r), 0.0001)
                            Next
                            Assert.Contains("Corrections completed.", Log())
