@@ -62,9 +62,7 @@ Partial Friend Class frmAnalysis
         ReDim garrReadData(30, 0)
         FileNumber = CountTestDataFile(State.TestParameterFile, DataStep)
 
-        ' This branch needs more than one entry in the list; with one or none the user is told no
-        ' files are selected.
-        If lstFiles.Items.Count > 1 Then     'Process all files?
+        If lstFiles.Items.Count > 0 Then     'Process all files?
             State.NumberOfFilesRead = 0
             For i = 0 To lstFiles.Items.Count - 1 ' look for file to
                 If lstFiles.GetSelected(i) = True Then ' correct

@@ -948,6 +948,28 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
+    ' With only one data file in the folder the corrected file is made from it.
+    <Fact>
+    Public Sub CorrectedFileFromTheOnlyDataFile()
+        Behind.Run(Sub()
+                       Try
+                           NewTest()
+                           WriteDataFile("T.000", Indentation(9, 70, 0.5))
+                           Dim Frm = OpenAnalysis()
+                           Frm.cmdSelectAll.PerformClick()
+                           Frm.cmbhpRegression.Text = "Poly2"
+                           Frm.cmdAnalysis.PerformClick()
+                           Maths(Frm, Frm.optCreateCorrected)
+                           Assert.DoesNotContain("No files selected.", Messages)
+                           Dim A = ReadBack("T.000"), C = ReadBack("T.001")
+                           Dim m As Integer = FindMax(A)
+                           Near(A(26, m), C(8, m), 0.0001)
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub TipRadiusRecalculatedFromTheAreaFunction()
         Behind.Run(Sub()
