@@ -77,6 +77,7 @@ Partial Module mod_Analysis
         garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), 0, 7, ";")
         garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), False, 10, ";")
         garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), 0, 14, ";")
+        garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), 0, 15, ";")
         garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), 0, 17, ";")
 
         ClearDataArray = True

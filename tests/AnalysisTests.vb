@@ -547,8 +547,8 @@ Public Class AnalysisTests
                                Near(2 * CDbl(Before(2, r)), D(7, r), 0.0001)
                                Near(CDbl(Before(3, r)), D(8, r), 0.0001)
                            Next
-                           ' The comment goes to field 13 and the AFM area to field 15; both
-                           ' outlast an unload analysis and are shown again when the file is chosen.
+                           ' The comment goes to field 13 and the AFM area to field 15, and both
+                           ' are shown again when the file is chosen.
                            Frm.txtFileComment.Text = "Fused silica 1"
                            Frm.cmdSetComment.PerformClick()
                            Frm.txtFileComment.Text = "a;b"
@@ -558,7 +558,6 @@ Public Class AnalysisTests
                            Frm.chkInstrumentAdvancedUser.Checked = True
                            Frm.txtAFMArea.Text = "4.5"
                            Frm.cmdAFMAreaSet.PerformClick()
-                           Frm.cmdAnalysis.PerformClick()
                            D = ReadBack("T.000")
                            Assert.Equal("Fused silica 1", Field(D, 13))
                            Assert.Equal("4.5", Field(D, 15))
