@@ -57,7 +57,7 @@ Partial Friend Class frmModelling
             WriteModelTable(ConstraintsFile, Links)
             WriteModelTable(FreedomsFile, Freedoms)
 
-            ' The first line is a heading; the last (film strain index) is not read back.
+            ' The first line is a heading.
             FEModelFile = My.Computer.FileSystem.OpenTextFileWriter(MaterialsFile, False)
             FEModelFile.WriteLine("Material,Value")
             FEModelFile.WriteLine("Indenter modulus," & Test.IndenterModulus)

@@ -220,8 +220,8 @@ Partial Friend Class frmModelling
 				Test.FilmPoissonsRatio = Val(ReadRecord(ThisLine, 2, ","))
 				ThisLine = ThisFile.ReadLine
 				Test.FilmYieldStress = Val(ReadRecord(ThisLine, 2, ","))
-				' The line read here is not used.
 				ThisLine = ThisFile.ReadLine
+				Test.FilmStrainIndex = Val(ReadRecord(ThisLine, 2, ","))
 
 				ThisFile.Close()
 

@@ -77,6 +77,8 @@ Public Class ModellingTests
         CloseModelling(F)
 
         ReadTestParameters(State.TestParameterFile, True)
+        ' The test file holds no film strain index: the opened model alone gives it.
+        Test.FilmStrainIndex = 0
         F = OpenModelling(Program)
         Files.Enqueue(Path.Combine(Folder, "Model." & Program))
         F.cmdOpen.PerformClick()
@@ -141,6 +143,7 @@ Public Class ModellingTests
                        Dim Folder = NewFolder()
                        Dim F = BuildAndReopen("FEA", Folder)
                        Near(1.5, Test.SpecimenStrainIndex)
+                       Near(0.5, Test.FilmStrainIndex)
                        Dim Plates = Table(F, "Plates")
                        For i = 1 To UBound(Plates, 2)
                            Assert.Equal(If(i <= 4, 3, 2), CInt(Plates(3, i)))
