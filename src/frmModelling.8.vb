@@ -112,11 +112,12 @@ Partial Friend Class frmModelling
                     ' starts at 0, so elements before any TYPE line are skipped.
                     M = Val(ReadRecord(InputLine, 2, ","))
 
+                ElseIf Mid$(InputLine, 1, 4) = "MAT," Then
+                    ' The material of the elements that follow: 2 for the specimen, 3 for the film.
+                    N = CInt(Val(ReadRecord(InputLine, 2, ",")))
+
                 ElseIf Mid$(InputLine, 1, 2) = "E," And M = 1 Then     'Element  (filter)
                     L = L + 1
-                    ' N is set to 2 and stored as Plates(3) for every element. N is reused below
-                    ' as the material part number.
-                    N = 2
                     ' Val before CInt turns a non-numeric field into 0 instead of raising an
                     ' error. The node fields at the top use CInt directly and do raise one.
                     C = CInt(Val(ReadRecord(InputLine, 2, ",")))
@@ -124,7 +125,7 @@ Partial Friend Class frmModelling
                     e = CInt(Val(ReadRecord(InputLine, 4, ",")))
                     F = CInt(Val(ReadRecord(InputLine, 5, ",")))
 
-                    ' Plates columns are 0 = 4, 1 = element sequence count L, 2 = 1, 3 = 2, 4 to 7
+                    ' Plates columns are 0 = 4, 1 = element sequence count L, 2 = 1, 3 = material, 4 to 7
                     ' = the four node fields, and 8 = the stiffness flag.
                     ReDim Preserve Plates(8, UBound(Plates, 2) + 1)
                     Plates(0, UBound(Plates, 2)) = 4

@@ -162,6 +162,11 @@ Public Class ModellingTests
                        Dim F = BuildAndReopen("ASY", Folder)
                        Near(1.5, Test.SpecimenStrainIndex)
                        Near(0.5, Test.FilmStrainIndex)
+                       ' Each plate takes the material of the MAT line before it: film plates stay film.
+                       Dim Plates = Table(F, "Plates")
+                       For i = 1 To UBound(Plates, 2)
+                           Assert.Equal(If(i <= 4, 3, 2), CInt(Plates(3, i)))
+                       Next
                        Assert.Contains("/input," & Folder, File.ReadAllText(Path.Combine(Folder, "Model_CREATE.MAC")).Replace("\", "/"))
                        CloseModelling(F)
                    End Sub)
