@@ -578,10 +578,9 @@ Partial Friend Class frmModelling
                                             End If
                                             garrReadData(0, UBound(garrReadData, 2)) = "Unloading"
                                         End If
-                                        ' LoadCase is not advanced in this loop. Unless an earlier
-                                        ' load-case loop ran, it is still 0, so every record gets
-                                        ' 1.
-                                        garrReadData(1, UBound(garrReadData, 2)) = LoadCase + 1
+                                        ' The time column counts the load steps: 1, 2, 3... after the IC point at 0.
+                                        LoadCase = LoadCase + 1
+                                        garrReadData(1, UBound(garrReadData, 2)) = LoadCase
                                         garrReadData(2, UBound(garrReadData, 2)) = ForceSensor.ValuePresent
                                         garrReadData(3, UBound(garrReadData, 2)) = DepthSensor.ValuePresent
                                         garrReadData(7, UBound(garrReadData, 2)) = ForceSensor.ValuePresent

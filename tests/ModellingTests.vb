@@ -275,6 +275,8 @@ Public Class ModellingTests
                        Assert.Contains("Data file created: " & Path.Combine(Folder, "Run.001"), Messages)
                        Dim Data = File.ReadAllLines(Path.Combine(Folder, "Run.001"))
                        Assert.Equal({"IC", "Loading", "Loading", "Loading", "Maximum", "Unloading", "Unloading"}, Data.Skip(Data.Length - 7).Select(Function(L) ReadRecord(L, 1, ",")).ToArray())
+                       ' The time column counts the load steps after the IC point.
+                       Assert.Equal({0.0, 1, 2, 3, 4, 5, 6}, Data.Skip(Data.Length - 7).Select(Function(L) Val(ReadRecord(L, 2, ","))).ToArray())
                        Assert.Equal(10.0, Val(ReadRecord(Data(Data.Length - 3), 3, ",")))
                        CloseModelling(F)
                    End Sub)
