@@ -671,7 +671,8 @@ Partial Friend Class frmModelling
                     End If
 
                     If optPh.Checked Then
-                        CreateGrapherFile(OutputFile, GrapherFile, 1, 2, ReadRecord(NumberFormat, 1, ","), ReadRecord(NumberFormat, 2, ","), Math.Abs(LoadCaseFinish - LoadCaseStart) + 1, False, 1, TextLine, True)
+                        ' The P-h file is one curve, h and P, whatever the load-case range.
+                        CreateGrapherFile(OutputFile, GrapherFile, 1, 2, ReadRecord(NumberFormat, 1, ","), ReadRecord(NumberFormat, 2, ","), 1, False, 1, TextLine, True)
                     End If
 
                     LogActivity("Results saved: " & GrapherFile, False, False, False, State.LogTextColour)

@@ -230,6 +230,11 @@ Public Class ModellingTests
                            Assert.Equal(Val(ReadRecord(Ph(i), 2, ",")), Val(ReadRecord(Curve(i), 2, ",")))
                        Next
                        Assert.Contains("Results written to text file: " & Path.Combine(Folder, "Curve.txt"), Messages.Select(Function(m) m.Replace("\", "/")))
+                       ' To Grapher: one curve of the file's two columns, h and P.
+                       CreateResult(F, F.optPh, F.optGrapher, Path.Combine(Folder, "Curve.grf"))
+                       Dim Graph = File.ReadAllText(Path.Combine(Folder, "Curve.grf"))
+                       Assert.Contains("Line/Symbol Plot0", Graph)
+                       Assert.DoesNotContain("Line/Symbol Plot1", Graph)
                        CloseModelling(F)
                    End Sub)
     End Sub
