@@ -173,11 +173,11 @@ Partial Friend Class frmModelling
                     cmdCreateResult.Enabled = False
                 End If
             Else
+                cmdCalculate.Enabled = False
                 cmdCreateResult.Enabled = False
             End If
 
             cmdStop.Enabled = False
-            cmdCalculate.Enabled = False
             lblPleaseWait.Visible = False
             If (Trim(Test.AreaFunctionFile) <> "") Then
                 chkProbeCorrection.Checked = Test.Analysis_AonAiEnable

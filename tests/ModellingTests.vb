@@ -401,6 +401,23 @@ Public Class ModellingTests
     End Sub
 
     <Fact>
+    Public Sub WindowOpensOnTheTestsOwnBuiltModelReadyToSolve()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       Dim F = OpenModelling("FEA")
+                       Files.Enqueue(Path.Combine(Folder, "Sample.FEA"))
+                       F.cmdBuild.PerformClick()
+                       CloseModelling(F)
+                       ' The window opens on the model beside the test file, which can be solved at once.
+                       State.TestParameterFile = Path.Combine(Folder, "Sample.tst")
+                       F = OpenModelling("FEA")
+                       Assert.Equal(Path.Combine(Folder, "Sample.FEA"), State.FEModelFile.Replace("\", "/"))
+                       Assert.True(F.cmdCalculate.Enabled)
+                       CloseModelling(F)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub OnlyLicensedProgramsAreOffered()
         Behind.Run(Sub()
                        Dim F = OpenModelling("ST7", "STT")
