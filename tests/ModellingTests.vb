@@ -77,6 +77,8 @@ Public Class ModellingTests
         CloseModelling(F)
 
         ReadTestParameters(State.TestParameterFile, True)
+        ' The test file holds no film strain index: the opened model alone gives it.
+        Test.FilmStrainIndex = 0
         F = OpenModelling(Program)
         Files.Enqueue(Path.Combine(Folder, "Model." & Program))
         F.cmdOpen.PerformClick()
@@ -141,6 +143,7 @@ Public Class ModellingTests
                        Dim Folder = NewFolder()
                        Dim F = BuildAndReopen("FEA", Folder)
                        Near(1.5, Test.SpecimenStrainIndex)
+                       Near(0.5, Test.FilmStrainIndex)
                        Dim Plates = Table(F, "Plates")
                        For i = 1 To UBound(Plates, 2)
                            Assert.Equal(If(i <= 4, 3, 2), CInt(Plates(3, i)))
@@ -159,6 +162,11 @@ Public Class ModellingTests
                        Dim F = BuildAndReopen("ASY", Folder)
                        Near(1.5, Test.SpecimenStrainIndex)
                        Near(0.5, Test.FilmStrainIndex)
+                       ' Each plate takes the material of the MAT line before it: film plates stay film.
+                       Dim Plates = Table(F, "Plates")
+                       For i = 1 To UBound(Plates, 2)
+                           Assert.Equal(If(i <= 4, 3, 2), CInt(Plates(3, i)))
+                       Next
                        Assert.Contains("/input," & Folder, File.ReadAllText(Path.Combine(Folder, "Model_CREATE.MAC")).Replace("\", "/"))
                        CloseModelling(F)
                    End Sub)
@@ -222,6 +230,11 @@ Public Class ModellingTests
                            Assert.Equal(Val(ReadRecord(Ph(i), 2, ",")), Val(ReadRecord(Curve(i), 2, ",")))
                        Next
                        Assert.Contains("Results written to text file: " & Path.Combine(Folder, "Curve.txt"), Messages.Select(Function(m) m.Replace("\", "/")))
+                       ' To Grapher: one curve of the file's two columns, h and P.
+                       CreateResult(F, F.optPh, F.optGrapher, Path.Combine(Folder, "Curve.grf"))
+                       Dim Graph = File.ReadAllText(Path.Combine(Folder, "Curve.grf"))
+                       Assert.Contains("Line/Symbol Plot0", Graph)
+                       Assert.DoesNotContain("Line/Symbol Plot1", Graph)
                        CloseModelling(F)
                    End Sub)
     End Sub
@@ -267,6 +280,8 @@ Public Class ModellingTests
                        Assert.Contains("Data file created: " & Path.Combine(Folder, "Run.001"), Messages)
                        Dim Data = File.ReadAllLines(Path.Combine(Folder, "Run.001"))
                        Assert.Equal({"IC", "Loading", "Loading", "Loading", "Maximum", "Unloading", "Unloading"}, Data.Skip(Data.Length - 7).Select(Function(L) ReadRecord(L, 1, ",")).ToArray())
+                       ' The time column counts the load steps after the IC point.
+                       Assert.Equal({0.0, 1, 2, 3, 4, 5, 6}, Data.Skip(Data.Length - 7).Select(Function(L) Val(ReadRecord(L, 2, ","))).ToArray())
                        Assert.Equal(10.0, Val(ReadRecord(Data(Data.Length - 3), 3, ",")))
                        CloseModelling(F)
                    End Sub)
@@ -381,6 +396,23 @@ Public Class ModellingTests
                        ' The next solve starts by clearing the abort.
                        Solve(F)
                        Assert.False(File.Exists(Path.Combine(Folder, "Model.ABT")))
+                       CloseModelling(F)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WindowOpensOnTheTestsOwnBuiltModelReadyToSolve()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       Dim F = OpenModelling("FEA")
+                       Files.Enqueue(Path.Combine(Folder, "Sample.FEA"))
+                       F.cmdBuild.PerformClick()
+                       CloseModelling(F)
+                       ' The window opens on the model beside the test file, which can be solved at once.
+                       State.TestParameterFile = Path.Combine(Folder, "Sample.tst")
+                       F = OpenModelling("FEA")
+                       Assert.Equal(Path.Combine(Folder, "Sample.FEA"), State.FEModelFile.Replace("\", "/"))
+                       Assert.True(F.cmdCalculate.Enabled)
                        CloseModelling(F)
                    End Sub)
     End Sub
