@@ -232,7 +232,7 @@ localErr:
                 ' The window voltage is taken as a fraction of the full span (2 × IORefVolts).
                 ' E.g. 1 V, ref 10 V, range 500, gain 1 gives 1/20 × 500 × 1000 = 25000, shown as
                 ' "+-25.00 mN".
-                tmpForce = Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts) * Val(txtForceRange.Text) / Actuator.ComparatorGain * 1000
+                tmpForce = ForceSensor.ControlMethodAdjustment * (Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts)) * Val(txtForceRange.Text) / Actuator.ComparatorGain * 1000
                 If tmpForce > 1000 Then
                     lblComparatorWindow.Text = VB6.Format(tmpForce / 1000, "+-##0.00") & " mN"
                 Else
@@ -241,7 +241,7 @@ localErr:
             End If
 
             If DepthSensor.ChannelAmpGain <> 0 Then
-                tmpDepth = Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts) * Val(txtDepthRange.Text) / Actuator.ComparatorGain * 1000
+                tmpDepth = DepthSensor.ControlMethodAdjustment * (Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts)) * Val(txtDepthRange.Text) / Actuator.ComparatorGain * 1000
                 ' Depth is appended to the force text, so force must be written first. With a zero
                 ' force gain it is appended to whatever the label already held.
                 lblComparatorWindow.Text = lblComparatorWindow.Text & " " & VB6.Format(tmpDepth, "+-#0.000") & " nm"
@@ -301,8 +301,7 @@ localErr:
 
         If Not IsInitializing Then
             If ForceSensor.ChannelAmpGain <> 0 Then
-                ' Unlike the force range handler, this one scales by ControlMethodAdjustment and
-                ' always shows force in uN.
+                ' Unlike the force range handler, this one always shows force in uN.
                 tmpForce = ForceSensor.ControlMethodAdjustment * (Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts)) * Val(txtForceRange.Text) / Actuator.ComparatorGain * 1000
                 lblComparatorWindow.Text = VB6.Format(tmpForce, "+-#0.000") & " uN"
             End If

@@ -230,6 +230,9 @@ Public Class SetupTests
                            Assert.Equal("+-25.000 uN +-50.000 nm", Form.lblComparatorWindow.Text)
                            Form.txtForceCalFactorB.Text = "2"
                            Assert.EndsWith("1000.0 mN", Form.lblmaxForce.Text)
+                           ' A new force range shows the same window, depth adjusted by 5 too.
+                           Form.txtForceRange.Text = "100"
+                           Assert.Equal("+-50.000 uN +-50.000 nm", Form.lblComparatorWindow.Text)
 
                            Form.cmbActuatorType.Text = "P290"
                            Assert.Equal({"900", "9.5"}, {Form.txtActuatorStroke.Text, Form.txtActuatorDriverVoltageRange.Text})
