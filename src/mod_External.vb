@@ -28,7 +28,7 @@ Module mod_External
         Dim LimitInInches As Single
         Dim rTop As Single, rBottom As Single
         Dim zLeft As Single, zRight As Single
-        Dim Scalex As Integer, Scaley As Integer
+        Dim Scalex As Single, Scaley As Single
         Dim TotEp As Integer
         Dim Pos2, TFStatus As String
         Dim NumEp As Integer
@@ -211,9 +211,6 @@ Module mod_External
 
                     na.Select(Pos2)
 
-                    ' Scalex and Scaley are Integer, so each 2.5-inch step is rounded half to
-                    ' even: 10 - 2.5 = 7.5 becomes 8, then 6, 4 and 2. From 2 the step falls below
-                    ' 0.5, so Scalex wraps to 8 and Scaley becomes 1 + 2.5 = 3.5, stored as 4.
                     If gathertickstring = 1 Then
                         If Scalex - LimitInInches < 0.5 Then
                             Scalex = 10.5 - LimitInInches

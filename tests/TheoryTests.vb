@@ -157,6 +157,8 @@ Public Class TheoryTests
                                       ' Each map draws its own column's grid.
                                       Assert.Equal({"map_1.grd", "map_2.grd"}, Maps.Select(Function(L) Path.GetFileName(L.Split(vbTab)(1))).ToArray())
                                       Assert.EndsWith("map.srf saved.", Behind.Messages.Last())
+                                      ' Each 2.5-inch map is placed 2.5 inches below the last, not overlapping it.
+                                      Assert.Equal({"7.5", "5"}, File.ReadAllLines(Folder & "map.srf").Where(Function(L) L.StartsWith("TransformSel")).Select(Function(L) L.Split(vbTab)(3)).Distinct().ToArray())
 
                                       ' Grapher draws contours along one axis only: z/a = 0 gives SR against r/a.
                                       frm.optGrapher.Checked = True
