@@ -540,7 +540,7 @@ Partial Friend Class frmDiagnostics
                             optDepthControl.Enabled = True
                             optMemsControl.Enabled = True
                             optRheologyControl.Enabled = True
-                            chkDepthRangeHigh.Enabled = False
+                            chkDepthRangeHigh.Enabled = True
                             chkForceRangeHigh.Enabled = True
                         End If
                     End If

@@ -370,6 +370,8 @@ Public Class DiagnosticsTests
                            Assert.False(Diag.optRheologyControl.Visible)
                            Click(Diag.optDepthControl)
                            Assert.Equal("Depth", Test.AcquisitionControlMethod)
+                           ' Away from the surface both ranges may be switched, as on the main menu.
+                           Assert.True(Diag.chkDepthRangeHigh.Enabled And Diag.chkForceRangeHigh.Enabled)
                            ' Zero switches the controller to the chosen method: bit 0 of port A.
                            Diag.cmdZero.PerformClick()
                            Assert.Equal("Depth", State.TestControlMethod)
