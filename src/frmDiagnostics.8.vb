@@ -139,6 +139,7 @@ Partial Friend Class frmDiagnostics
 			System.Windows.Forms.Application.DoEvents()
 			If gblProcessCancelled Then Exit Do
 			
+			flags = 0
 			If chkCR.Checked Then flags = flags + 1
             If chkLF.Checked Then flags = flags + 1
 			

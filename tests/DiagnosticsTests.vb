@@ -93,6 +93,31 @@ Public Class DiagnosticsTests
         Call New DigitalSingleChannelWriter(Source.Stream).WriteSingleSamplePort(True, Value)
     End Sub
 
+    ' A serial line on a pseudo-terminal. Mono opens no pseudo-terminal as a serial port (its DTR
+    ' ioctl fails there), so the main menu's port is given the stream Open would give it, on the
+    ' line's far end; the near end (returned) reads what the program sent.
+    Private Declare Function PtyOpen Lib "libc" Alias "posix_openpt" (ByVal Flags As Integer) As Integer
+    Private Declare Function PtyGrant Lib "libc" Alias "grantpt" (ByVal Fd As Integer) As Integer
+    Private Declare Function PtyUnlock Lib "libc" Alias "unlockpt" (ByVal Fd As Integer) As Integer
+    Private Declare Function PtyName Lib "libc" Alias "ptsname" (ByVal Fd As Integer) As IntPtr
+    Private Declare Function FdOpen Lib "libc" Alias "open" (ByVal Path As String, ByVal Flags As Integer) As Integer
+    Private Declare Function FdRead Lib "libc" Alias "read" (ByVal Fd As Integer, ByVal Buffer As Byte(), ByVal Count As IntPtr) As IntPtr
+    Private Declare Function FdClose Lib "libc" Alias "close" (ByVal Fd As Integer) As Integer
+
+    Private Shared Function SerialLine() As Integer
+        Dim Near = PtyOpen(&H902) ' O_RDWR, O_NOCTTY, O_NONBLOCK
+        PtyGrant(Near) : PtyUnlock(Near)
+        Dim Port = Menu().SerialPort1
+        Dim Line = Runtime.Serialization.FormatterServices.GetUninitializedObject(Port.GetType().Assembly.GetType("System.IO.Ports.SerialPortStream"))
+        Line.GetType().GetField("fd", Hidden).SetValue(Line, FdOpen(Runtime.InteropServices.Marshal.PtrToStringAnsi(PtyName(Near)), &H102))
+        ' Nothing answers on the line, so a read gives up at once instead of waiting for ever.
+        Line.GetType().GetField("read_timeout", Hidden).SetValue(Line, 0)
+        Line.GetType().GetField("write_timeout", Hidden).SetValue(Line, -1)
+        Port.GetType().GetField("stream", Hidden).SetValue(Port, Line)
+        Port.GetType().GetField("is_open", Hidden).SetValue(Port, True)
+        Return Near
+    End Function
+
     ' ============================================================================================
     ' frmDiagnostics
     ' ============================================================================================
@@ -463,6 +488,35 @@ Public Class DiagnosticsTests
                            Diag.cmdClear.PerformClick()
                            Assert.Equal("", Diag.txtResponse.Text)
                        Finally
+                           Done()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CalibratorTerminalSendsEveryContinuousCommandWithItsOwnTerminator()
+        Behind.Run(Sub()
+                       Dim Near As Integer = -1
+                       Try
+                           Fitted()
+                           Dim Diag = OpenDiagnostics()
+                           Diag.SSTab1.SelectedIndex = 4
+                           ' The general port sends "VE" with CR alone; Continuous repeats it until
+                           ' cancelled, here after two or three sends.
+                           Diag.cmbCalibrator.SelectedItem = "Serial Port"
+                           Near = SerialLine()
+                           Diag.chkContinuous.Checked = True
+                           Diag.txtDelay.Text = "0"
+                           Dim Cancel As New Timer With {.Interval = 1200, .Enabled = True}
+                           AddHandler Cancel.Tick, Sub() gblProcessCancelled = True
+                           Diag.cmdSend.PerformClick()
+                           Cancel.Dispose()
+                           Dim Sent(4095) As Byte
+                           Dim Count = FdRead(Near, Sent, New IntPtr(4096)).ToInt32()
+                           Assert.Matches("^(VE\r){2,}$", Text.Encoding.ASCII.GetString(Sent, 0, Math.Max(Count, 0)))
+                       Finally
+                           Menu().SerialPort1.Close()
+                           If Near >= 0 Then FdClose(Near)
                            Done()
                        End Try
                    End Sub)
