@@ -139,6 +139,7 @@ Partial Friend Class frmDiagnostics
 			System.Windows.Forms.Application.DoEvents()
 			If gblProcessCancelled Then Exit Do
 			
+			flags = 0
 			If chkCR.Checked Then flags = flags + 1
             If chkLF.Checked Then flags = flags + 1
 			
@@ -540,7 +541,7 @@ Partial Friend Class frmDiagnostics
                             optDepthControl.Enabled = True
                             optMemsControl.Enabled = True
                             optRheologyControl.Enabled = True
-                            chkDepthRangeHigh.Enabled = False
+                            chkDepthRangeHigh.Enabled = True
                             chkForceRangeHigh.Enabled = True
                         End If
                     End If
