@@ -224,10 +224,10 @@ Partial Friend Class frmDiagnostics
 		End If
 		' MEMS and Rheology both run under the depth control method.
 		If optMemsControl.Checked Then
-			SetAcquisitionControlMethod("MEMS") ' or depth control method.
+			SetAcquisitionControlMethod("Depth") ' or depth control method.
 		End If
 		If optRheologyControl.Checked Then
-			SetAcquisitionControlMethod("Rheology") ' or depth control method.
+			SetAcquisitionControlMethod("Depth") ' or depth control method.
 		End If
 		
 		SetButtonPermissions(False)

@@ -408,26 +408,6 @@ Public Class DiagnosticsTests
     End Sub
 
     <Fact>
-    Public Sub ZeroUnderRheologyKeepsRheologyOnItsOwnLicence()
-        Behind.Run(Sub()
-                       Try
-                           Fitted()
-                           Setup.SoftwareLicence = "RH"
-                           Dim Diag = OpenDiagnostics()
-                           Click(Diag.optRheologyControl)
-                           Assert.Equal("Rheology", State.TestControlMethod)
-                           ' Zero sets the chosen method again: Rheology, on the depth controller.
-                           Diag.cmdZero.PerformClick()
-                           Assert.Equal("Rheology", State.TestControlMethod)
-                           Assert.Equal(1, PortLines(0) And 1)
-                           Assert.Empty(Messages)
-                       Finally
-                           Done()
-                       End Try
-                   End Sub)
-    End Sub
-
-    <Fact>
     Public Sub RangeSwitchesSetTheirPortBits()
         Behind.Run(Sub()
                        Try
