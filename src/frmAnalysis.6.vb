@@ -226,9 +226,7 @@ Partial Friend Class frmAnalysis
                                             End If
                                         End If
 
-                                        ' This stores the running total of sngX at this row, not
-                                        ' the term for this row alone.
-                                        garrAreaFunction(5, cc) = sngX
+                                        garrAreaFunction(5, cc) = sngDiagL * ((1 / (1 - Math.Sin(System.Math.PI / 180 * sngEC))) - 1)
                                     End If
                                 Else
                                 End If

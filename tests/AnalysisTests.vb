@@ -634,9 +634,12 @@ Public Class AnalysisTests
                            Frm.cmdAreaCreate.PerformClick()
                            Assert.Equal(3, UBound(garrAreaFunction, 2))
                            Assert.Equal("BE", ReadRecord(garrAreaFunction(0, 0), 2, ";"))
+                           ' Each row's tip radius is its own hc·(√1.21 − 1)·(1/(1 − sin θ) − 1).
+                           Dim Cone As Double = 1 / (1 - Math.Sin(Math.PI / 180 * EquivalentConeAngle(Test.IndenterAngle, Test.IndenterType))) - 1
                            For r As Integer = 1 To 3
                                Near(Depths(r - 1), garrAreaFunction(1, r), 0.001)
                                Near(1.21, garrAreaFunction(2, r), 0.003)
+                               Near(Depths(r - 1) * 0.1 * Cone, garrAreaFunction(5, r), 0.03)
                            Next
                            ' Plot
                            Frm.cmdAreaFunction.PerformClick()
