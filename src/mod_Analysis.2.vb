@@ -556,7 +556,7 @@ Partial Module mod_Analysis
                                                 IndenterAngleReal = Test.IndenterAngle
                                                 sngBetaSphere = 0
                                             End If
-                                            sngMaxTestDisplacement = 2 * Math.PI * Test.IndenterAngle / sngProjectedArea + sngAlphaStar
+                                            sngMaxTestDisplacement = sngProjectedArea / (2 * Math.PI * Test.IndenterAngle) + sngAlphaStar
                                             sngVickersHardness = 0
                                             sngMartensHardness = 0
                                         Else

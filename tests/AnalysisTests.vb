@@ -181,6 +181,29 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
+    ' A sphere of radius 10 um, no area correction: the test displacement (column 26) is the depth
+    ' whose ideal area 2π·R·h is the contact area, plus ε·Pmax/S, so hc + (hmax − hc) = hmax.
+    <Fact>
+    Public Sub SphereUnloadTestDisplacementIsTheMaximumDepth()
+        Behind.Run(Sub()
+                       Try
+                           NewTest()
+                           Test.IndenterType = "Sphere"
+                           Test.IndenterAngle = 10
+                           WriteDataFile("T.000", Indentation(9, 70, 0.5))
+                           Dim Frm = OpenAnalysis()
+                           Frm.cmdSelectAll.PerformClick()
+                           Frm.cmbhpRegression.Text = "Poly2"
+                           Frm.cmdAnalysis.PerformClick()
+                           Dim D = ReadBack("T.000")
+                           Dim m As Integer = FindMax(D)
+                           Near(D(8, m), D(26, m), 0.001)
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub UnloadFitChoicesAndAutoAnalyse()
         Behind.Run(Sub()
