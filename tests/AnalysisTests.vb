@@ -181,6 +181,29 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
+    ' A sphere of radius 10 um, no area correction: the test displacement (column 26) is the depth
+    ' whose ideal area 2π·R·h is the contact area, plus ε·Pmax/S, so hc + (hmax − hc) = hmax.
+    <Fact>
+    Public Sub SphereUnloadTestDisplacementIsTheMaximumDepth()
+        Behind.Run(Sub()
+                       Try
+                           NewTest()
+                           Test.IndenterType = "Sphere"
+                           Test.IndenterAngle = 10
+                           WriteDataFile("T.000", Indentation(9, 70, 0.5))
+                           Dim Frm = OpenAnalysis()
+                           Frm.cmdSelectAll.PerformClick()
+                           Frm.cmbhpRegression.Text = "Poly2"
+                           Frm.cmdAnalysis.PerformClick()
+                           Dim D = ReadBack("T.000")
+                           Dim m As Integer = FindMax(D)
+                           Near(D(8, m), D(26, m), 0.001)
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub UnloadFitChoicesAndAutoAnalyse()
         Behind.Run(Sub()
@@ -634,9 +657,12 @@ Public Class AnalysisTests
                            Frm.cmdAreaCreate.PerformClick()
                            Assert.Equal(3, UBound(garrAreaFunction, 2))
                            Assert.Equal("BE", ReadRecord(garrAreaFunction(0, 0), 2, ";"))
+                           ' Each row's tip radius is its own hc·(√1.21 − 1)·(1/(1 − sin θ) − 1).
+                           Dim Cone As Double = 1 / (1 - Math.Sin(Math.PI / 180 * EquivalentConeAngle(Test.IndenterAngle, Test.IndenterType))) - 1
                            For r As Integer = 1 To 3
                                Near(Depths(r - 1), garrAreaFunction(1, r), 0.001)
                                Near(1.21, garrAreaFunction(2, r), 0.003)
+                               Near(Depths(r - 1) * 0.1 * Cone, garrAreaFunction(5, r), 0.03)
                            Next
                            ' Plot
                            Frm.cmdAreaFunction.PerformClick()
