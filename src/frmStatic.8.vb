@@ -67,6 +67,7 @@ Partial Friend Class frmStatic
                 gblUserCancelled = False
 
                 dtmTimeBefore = TimeOfDay
+                varTimeRemaining = DurationofTest()
 
                 'find the next filename to use
                 intCount = 0

@@ -941,7 +941,7 @@ Partial Module mod_ScheduledTest
                                                 Select Case Test.AcquisitionControlMethod
                                                     Case "Force"
                                                         Call ShowProgress(, CounterScratchPasses, TestLoadSteps, 0, 0, "Scheduled Test", "Hold at Max Force: " & VB6.Format(ForceSensor.ValuePresent, "###0.000") & " mN " & "Depth: " & VB6.Format(DepthSensor.ValuePresent, "##0.000") & " um", VB6.Format(CounterScratchPasses, "##0"))
-                                                        Call LogActivity(State.TestForceApplication & " at " & VB6.Format(ParameterPickOffSetting + 1, "####0.0") & "s at " & VB6.Format(ForceSensor.ValuePresent, "###0.000") & " mN", , , , State.LogTextColour)
+                                                        Call LogActivity(State.TestForceApplication & " at " & VB6.Format(ParameterPickOffSetting, "####0.0") & "s at " & VB6.Format(ForceSensor.ValuePresent, "###0.000") & " mN", , , , State.LogTextColour)
                                                     Case "Depth"
                                                         If TestLoadSteps < 100 Then
                                                             Call ShowProgress(, CounterScratchPasses, TestLoadSteps, 0, 0, "Scheduled Test", "Hold at Max Depth: " & VB6.Format(ForceSensor.ValuePresent, "###0.000") & " mN " & "Depth: " & VB6.Format(DepthSensor.ValuePresent, "##0.000") & " um", VB6.Format(CounterScratchPasses, "##0"))
@@ -1289,7 +1289,7 @@ Partial Module mod_ScheduledTest
                             End If
 
                             '************************************************* DATA CAPTURE OF THE UNLOAD HOLD
-                            If State.TestForceApplication = "Unload Hold" Then
+                            If State.TestForceApplication = "Unload Hold" Or State.TestForceApplication = "Partial Unload Hold" Then
 
                                 ParameterPickOffSetting = 0
                                 ' A hold of 0 skips this loop entirely. Without points at

@@ -81,6 +81,34 @@ Public Class StaticTests
     End Sub
 
     <Fact>
+    Public Sub UnloadingOnIncrementsHoldsAfterEachPartialUnloadAndLogsTheHoldTimes()
+        Behind.Run(Sub()
+                       Dim Folder As String = NewFolder()
+                       Dim Frm As frmStatic = OpenStatic()
+                       EnterShortTest(Frm, 1)
+                       Frm.chkAcquisitionUnloadOnIncrements.Checked = True
+                       Frm.txtAcquisitionHoldAtMinimum.Text = "0.4"
+                       Frm.txtAcquisitionPointsAtMinimum.Text = "1"
+                       SaveAs(Frm, Folder & "Run.tst")
+                       Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
+
+                       Frm.cmdStaticTest.PerformClick()
+
+                       ' Every script line gives its reading, the partial unload hold too, one point each.
+                       Dim Script As String()() = Rows(AppFolder & "Ibis.scp").Skip(1).ToArray()
+                       Assert.Contains("Partial Unload Hold", Script.Select(Function(S) S(0)))
+                       Assert.Equal(Script.Select(Function(S) S(0)), Rows(Folder & "Run.000").Skip(1).Select(Function(R) R(0)))
+                       ' A 0.2 s hold at one point is logged at its end, 0.2 s.
+                       Dim Activity As String = Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text
+                       Assert.Contains("Partial Hold at 0.2s at", Activity)
+                       Assert.Contains("Max Hold at 0.2s at", Activity)
+                       ' The estimate counts the holds of the indent: 0.2 s + 0.4 s, at least a second.
+                       Assert.NotEqual("00:00:00", Frm.lblEstimatedTimeForTest.Text)
+                       Frm.Close()
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StopEndsTheIndentAndTheRestOfTheLayout()
         Behind.Run(Sub()
                        Dim Folder As String = NewFolder()
