@@ -181,7 +181,7 @@ Partial Friend Class frmStatic
         txtPositionOffsetY.Text = VB6.Format(Test.PositionOffsetY, "##0.0")
         txtPositionOffsetAutoFind.Text = VB6.Format(Test.PositionOffsetAutoFind, "##0.0")
 
-        If Test.PositionDirection = "Accumulated" Then
+        If Test.PositionRecordedPosition = "Accumulated" Then
             cmbPositionRecordedPosition.Text = Test.PositionRecordedPosition
         Else
             ' Only Accumulated keeps the stored recorded position. Left maps to X; any other

@@ -155,6 +155,7 @@ Public Class StaticTests
                        Frm.cmdTabAcquisition.PerformClick()
                        Frm.chkForceRangeHigh.CheckState = CheckState.Checked
                        Frm.optArea.Checked = True
+                       Frm.cmbPositionRecordedPosition.Text = "Accumulated"
                        SaveAs(Frm, Folder & "A.tst")
                        Assert.Equal(Folder & "A.tst", State.TestParameterFile)
                        Assert.True(File.Exists(Folder & "A.tst"))
@@ -174,6 +175,8 @@ Public Class StaticTests
                        Assert.Equal(4, Test.AcquisitionNumberOfIncrements)
                        Assert.Equal(ForceSensor.RangeMultiplierB, Test.AcquisitionForceRangeSwitch)
                        Assert.Equal("Area", Test.PositionMethod)
+                       ' The window opened on the file shows the recorded position the file holds.
+                       Assert.Equal("Accumulated", OpenStatic().cmbPositionRecordedPosition.Text)
                    End Sub)
     End Sub
 
