@@ -123,11 +123,7 @@ Module mod_Sensors
                                             If Test.CreepModel = "Maxwell" Then D3 = ((0.75 * ForceValue / Sqrt(Test.IndenterAngle)) * (t1 / Visc1)) ^ (2 / 3) 'correction depth delta h
 
                                             Depth = Depth + D3
-                                            ' Each Max Hold call adds its own D3, which is
-                                            ' computed from the total time since the hold began.
-                                            ' The running total therefore depends on how many
-                                            ' calls are made as well as on elapsed time.
-                                            State.AnalysisCreepDepth = State.AnalysisCreepDepth + D3 'total creep depth
+                                            State.AnalysisCreepDepth = D3 'total creep depth
 
                                         End If
 
@@ -236,7 +232,7 @@ Module mod_Sensors
                                             If Test.CreepModel = "Maxwell" Then D3 = Sqrt(PI / 2 * ForceValue / (Tan(2 * PI * Epsilon / 360)) * (t1 / Visc1))
 
                                             Depth = Depth + D3
-                                            State.AnalysisCreepDepth = State.AnalysisCreepDepth + D3 'total creep depth
+                                            State.AnalysisCreepDepth = D3 'total creep depth
 
                                         End If
 
@@ -330,7 +326,7 @@ Module mod_Sensors
                                             If Test.CreepModel = "Maxwell" Then D3 = Sqrt(PI / 2 * ForceValue / (Tan(2 * PI * Epsilon / 360)) * (t1 / Visc1))
 
                                             Depth = Depth + D3
-                                            State.AnalysisCreepDepth = State.AnalysisCreepDepth + D3 'total creep depth
+                                            State.AnalysisCreepDepth = D3 'total creep depth
 
                                         End If
 

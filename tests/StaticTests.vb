@@ -334,6 +334,36 @@ Public Class StaticTests
     End Sub
 
     <Fact>
+    Public Sub CreepOfTheHoldCarriesIntoTheUnloadingOnce()
+        Behind.Run(Sub()
+                       Dim Folder As String = NewFolder()
+                       File.WriteAllText(Folder & "creep.scp", "Label,Time,Load,Displacement" & vbCrLf & "IC,0,0,0" & vbCrLf & "Loading,0,0.5,0" & vbCrLf & "Max Hold,0.6,1,0" & vbCrLf & "Maximum,0,1,0" & vbCrLf & "Unloading,0 ,1,0" & vbCrLf)
+                       Dim Frm As frmStatic = OpenStatic()
+                       EnterShortTest(Frm, 1)
+                       Frm.txtAcquisitionHoldAtMaximum.Text = "0.6"
+                       Frm.txtAcquisitionPointsAtMaximum.Text = "3"
+                       Test.CreepModel = "Maxwell"
+                       Test.CreepViscosity1 = 10
+                       SaveAs(Frm, Folder & "Run.tst")
+                       Frm.cmdTabAcquisition.PerformClick()
+                       Frm.chkInstrumentAdvancedUser.CheckState = CheckState.Checked
+                       Files.Enqueue(Folder & "creep.scp")
+                       Frm.cmdBrowseAcquisitionScriptFile.PerformClick()
+                       Answers.Enqueue("cmdYes")
+                       Frm.cmdStaticTest.PerformClick()
+
+                       ' Unloading at the maximum force starts where the hold ended: the creep depth
+                       ' reached at the hold's last reading, not the sum of every reading's creep.
+                       Dim Data As String()() = Rows(Folder & "Run.000")
+                       Dim Hold = Data.Where(Function(R) R(0) = "Max Hold").ToArray()
+                       Assert.True(Hold.Length > 1)
+                       Assert.True(Val(Hold.Last()(3)) > Val(Data.First(Function(R) R(0) = "Maximum")(3)))
+                       Assert.Equal(Val(Hold.Last()(3)), Val(Data.First(Function(R) R(0) = "Unloading")(3)), 4)
+                       Frm.Close()
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TareReportsValidInSimulationAndFailedWhenStopped()
         Behind.Run(Sub()
                        Assert.Equal("Valid", ForceSensor.Tare("DAC", "C", ForceSensor.TareTolerance, True))
