@@ -1371,13 +1371,13 @@ Trouble:
 
         If AxisParameters(StageToAxis("T")).StagePolarity = 1 Then
             ' Forward positive.
-            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 2)
-            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 1)
+            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 128)
+            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 64)
         End If
         If AxisParameters(StageToAxis("T")).StagePolarity = -1 Then
             ' Reverse positive.
-            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 1)
-            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 2)
+            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 64)
+            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 128)
         End If
 
         ' Two decimals; for example, 12.3456 shows as "12.35".

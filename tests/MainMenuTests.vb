@@ -223,10 +223,11 @@ Public Class MainMenuTests
     Public Sub TAxisLampsShowTheTLimitSwitches()
         Job(Sub()
                 Dim Instrument = Controller()
-                ' While a jog runs the lamps show the switches last read.
+                ' While a jog runs the lamps show the switches last read; the T axis owns bits 64
+                ' (reverse) and 128 (forward) of the limit byte.
                 State.StageStatus = "Jogging"
                 State.LimitSwitchX = 0
-                State.LimitSwitchT = 2
+                State.LimitSwitchT = 128
                 Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
                 Dim Red As Label = If(AxisParameters(StageToAxis("T")).StagePolarity = 1, Instrument.lblTRight, Instrument.lblTLeft)
                 Dim Black As Label = If(Red Is Instrument.lblTRight, Instrument.lblTLeft, Instrument.lblTRight)
