@@ -1322,12 +1322,12 @@ Trouble:
 
         End If
 
-        ' The green branch also hides the indicator. The red branch sets the colour but does not
-        ' make it visible again.
+        ' The green branch also hides the indicator; the red branch shows it again.
         If State.PANICSWITCH Then
             '  All buttons such as Single and triple point analysis will not function and the user will not be 
             '  able to analysis data as the SetROI returns an error.
             frmInstrument.optPanic.BackColor = Color.Red
+            frmInstrument.optPanic.Visible = True
         Else
             frmInstrument.optPanic.BackColor = Color.Green
             frmInstrument.optPanic.Visible = False

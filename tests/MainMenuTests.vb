@@ -239,6 +239,24 @@ Public Class MainMenuTests
     End Sub
 
     <Fact>
+    Public Sub PanicLampShowsRedWhileThePanicSwitchIsSet()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
+                Assert.False(Instrument.optPanic.Visible)
+                ' The panic switch latched (CheckPanicSwitch leaves it so in simulation).
+                State.PANICSWITCH = True
+                Try
+                    Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
+                    Assert.True(Instrument.optPanic.Visible)
+                    Assert.Equal(Color.Red, Instrument.optPanic.BackColor)
+                Finally
+                    State.PANICSWITCH = False
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RangeBoxesSwitchTheSensorsAndTheTestRange()
         Job(Sub()
                 Menu.chkForceRangeHigh.Checked = True
