@@ -1322,12 +1322,12 @@ Trouble:
 
         End If
 
-        ' The green branch also hides the indicator. The red branch sets the colour but does not
-        ' make it visible again.
+        ' The green branch also hides the indicator; the red branch shows it again.
         If State.PANICSWITCH Then
             '  All buttons such as Single and triple point analysis will not function and the user will not be 
             '  able to analysis data as the SetROI returns an error.
             frmInstrument.optPanic.BackColor = Color.Red
+            frmInstrument.optPanic.Visible = True
         Else
             frmInstrument.optPanic.BackColor = Color.Green
             frmInstrument.optPanic.Visible = False
@@ -1371,13 +1371,13 @@ Trouble:
 
         If AxisParameters(StageToAxis("T")).StagePolarity = 1 Then
             ' Forward positive.
-            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 2)
-            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 1)
+            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 128)
+            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 64)
         End If
         If AxisParameters(StageToAxis("T")).StagePolarity = -1 Then
             ' Reverse positive.
-            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 1)
-            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 2)
+            frmInstrument.lblTRight.ForeColor = TestLimitSwitch(State.LimitSwitchT, 64)
+            frmInstrument.lblTLeft.ForeColor = TestLimitSwitch(State.LimitSwitchT, 128)
         End If
 
         ' Two decimals; for example, 12.3456 shows as "12.35".

@@ -223,10 +223,11 @@ Public Class MainMenuTests
     Public Sub TAxisLampsShowTheTLimitSwitches()
         Job(Sub()
                 Dim Instrument = Controller()
-                ' While a jog runs the lamps show the switches last read.
+                ' While a jog runs the lamps show the switches last read; the T axis owns bits 64
+                ' (reverse) and 128 (forward) of the limit byte.
                 State.StageStatus = "Jogging"
                 State.LimitSwitchX = 0
-                State.LimitSwitchT = 2
+                State.LimitSwitchT = 128
                 Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
                 Dim Red As Label = If(AxisParameters(StageToAxis("T")).StagePolarity = 1, Instrument.lblTRight, Instrument.lblTLeft)
                 Dim Black As Label = If(Red Is Instrument.lblTRight, Instrument.lblTLeft, Instrument.lblTRight)
@@ -234,6 +235,24 @@ Public Class MainMenuTests
                 Assert.Equal(Color.Black, Black.ForeColor)
                 Assert.Equal(Color.Black, Instrument.lblXLeft.ForeColor)
                 State.StageStatus = "Idle"
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PanicLampShowsRedWhileThePanicSwitchIsSet()
+        Job(Sub()
+                Dim Instrument = Controller()
+                Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
+                Assert.False(Instrument.optPanic.Visible)
+                ' The panic switch latched (CheckPanicSwitch leaves it so in simulation).
+                State.PANICSWITCH = True
+                Try
+                    Menu.tmrInstrument_Tick(Menu.tmrInstrument, EventArgs.Empty)
+                    Assert.True(Instrument.optPanic.Visible)
+                    Assert.Equal(Color.Red, Instrument.optPanic.BackColor)
+                Finally
+                    State.PANICSWITCH = False
+                End Try
             End Sub)
     End Sub
 
