@@ -102,8 +102,8 @@ Module mod_Sensors
 
                                         If Test.AcquisitionHoldAtMaximum > 0 And ContactMode = "Max Hold" Then
                                             Epsilon = EquivalentConeAngle(Test.IndenterAngle, Test.IndenterType) 'convert spherical tip into equivalent cone angle
-                                            E1 = CompositeModulus(Test.CreepE1, Test.SpecimenElasticModulus, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E1
-                                            E2 = CompositeModulus(Test.CreepE2, Test.SpecimenElasticModulus, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E2
+                                            E1 = CompositeModulus(Test.CreepE1, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E1
+                                            E2 = CompositeModulus(Test.CreepE2, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E2
                                             Visc1 = Test.CreepViscosity1
                                             N2 = Test.CreepViscosity2
 
@@ -213,10 +213,10 @@ Module mod_Sensors
 
                                         If Test.AcquisitionHoldAtMaximum > 0 And ContactMode = "Max Hold" Then
                                             Epsilon = EquivalentConeAngle(Test.IndenterAngle, Test.IndenterType) 'convert angle to equivalent cone angle
-                                            E1 = CompositeModulus(Test.CreepE1, Test.SpecimenElasticModulus, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E1
+                                            E1 = CompositeModulus(Test.CreepE1, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E1
                                             ' These tips build E2 from half of CreepE2, while the
                                             ' spherical branch uses CreepE2 as it is.
-                                            E2 = CompositeModulus(Test.CreepE2 / 2, Test.SpecimenElasticModulus, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E2
+                                            E2 = CompositeModulus(Test.CreepE2 / 2, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E2
                                             Visc1 = Test.CreepViscosity1 'Pa s; Shell: 1 segment
                                             N2 = Test.CreepViscosity2 '1/Pa s; Springs: 1 or 2 segments
 
@@ -313,8 +313,8 @@ Module mod_Sensors
 
                                         If Test.AcquisitionHoldAtMaximum > 0 And ContactMode = "Max Hold" Then
                                             Epsilon = EquivalentConeAngle(Test.IndenterAngle, Test.IndenterType) 'convert angle to equivalent cone angle
-                                            E1 = CompositeModulus(Test.CreepE1, Test.SpecimenElasticModulus, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E1
-                                            E2 = CompositeModulus(Test.CreepE2 / 2, Test.SpecimenElasticModulus, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E2
+                                            E1 = CompositeModulus(Test.CreepE1, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E1
+                                            E2 = CompositeModulus(Test.CreepE2 / 2, Test.SpecimenPoissonsRatio, Test.IndenterModulus, Test.IndenterPoissonsRatio) 'calculate composite modulus E2
                                             Visc1 = Test.CreepViscosity1 'Pa s; Shell: 1 segment
                                             N2 = Test.CreepViscosity2 '1/Pa s; Springs: 1 or 2 segments
 

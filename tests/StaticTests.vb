@@ -364,8 +364,9 @@ Public Class StaticTests
                    End Sub)
     End Sub
 
-    <Fact>
-    Public Sub CreepOfTheHoldCarriesIntoTheUnloadingOnce()
+    ' A static test whose script holds 0.6 s at the maximum, with the given creep model.
+    Private Shared Function CreepRun(Model As String, Viscosity As Single) As String()()
+        Dim Data As String()() = Nothing
         Behind.Run(Sub()
                        Dim Folder As String = NewFolder()
                        File.WriteAllText(Folder & "creep.scp", "Label,Time,Load,Displacement" & vbCrLf & "IC,0,0,0" & vbCrLf & "Loading,0,0.5,0" & vbCrLf & "Max Hold,0.6,1,0" & vbCrLf & "Maximum,0,1,0" & vbCrLf & "Unloading,0 ,1,0" & vbCrLf)
@@ -373,8 +374,9 @@ Public Class StaticTests
                        EnterShortTest(Frm, 1)
                        Frm.txtAcquisitionHoldAtMaximum.Text = "0.6"
                        Frm.txtAcquisitionPointsAtMaximum.Text = "3"
-                       Test.CreepModel = "Maxwell"
-                       Test.CreepViscosity1 = 10
+                       Test.CreepModel = Model
+                       Test.CreepViscosity1 = Viscosity
+                       Test.CreepE2 = 100
                        SaveAs(Frm, Folder & "Run.tst")
                        Frm.cmdTabAcquisition.PerformClick()
                        Frm.chkInstrumentAdvancedUser.CheckState = CheckState.Checked
@@ -382,16 +384,31 @@ Public Class StaticTests
                        Frm.cmdBrowseAcquisitionScriptFile.PerformClick()
                        Answers.Enqueue("cmdYes")
                        Frm.cmdStaticTest.PerformClick()
-
-                       ' Unloading at the maximum force starts where the hold ended: the creep depth
-                       ' reached at the hold's last reading, not the sum of every reading's creep.
-                       Dim Data As String()() = Rows(Folder & "Run.000")
-                       Dim Hold = Data.Where(Function(R) R(0) = "Max Hold").ToArray()
-                       Assert.True(Hold.Length > 1)
-                       Assert.True(Val(Hold.Last()(3)) > Val(Data.First(Function(R) R(0) = "Maximum")(3)))
-                       Assert.Equal(Val(Hold.Last()(3)), Val(Data.First(Function(R) R(0) = "Unloading")(3)), 4)
                        Frm.Close()
+                       Data = Rows(Folder & "Run.000")
                    End Sub)
+        Return Data
+    End Function
+
+    <Fact>
+    Public Sub CreepOfTheHoldCarriesIntoTheUnloadingOnce()
+        Dim Data As String()() = CreepRun("Maxwell", 10)
+        ' Unloading at the maximum force starts where the hold ended: the creep depth reached at
+        ' the hold's last reading, not the sum of every reading's creep.
+        Dim Hold = Data.Where(Function(R) R(0) = "Max Hold").ToArray()
+        Assert.True(Hold.Length > 1)
+        Assert.True(Val(Hold.Last()(3)) > Val(Data.First(Function(R) R(0) = "Maximum")(3)))
+        Assert.Equal(Val(Hold.Last()(3)), Val(Data.First(Function(R) R(0) = "Unloading")(3)), 4)
+    End Sub
+
+    <Fact>
+    Public Sub VoigtCreepOfTheHoldLevelsOff()
+        ' The hold's clock starts at its first reading. With E2 / viscosity about 50 per second the
+        ' Voigt creep has reached its limit by the next, so the later depths stay put; a modulus
+        ' taken with a wrong Poisson's ratio let them grow.
+        Dim Hold = CreepRun("Voigt-3", 1).Where(Function(R) R(0) = "Max Hold").ToArray()
+        Assert.True(Hold.Length > 2)
+        Assert.Equal(Val(Hold(1)(3)), Val(Hold.Last()(3)), 4)
     End Sub
 
     <Fact>
