@@ -280,8 +280,8 @@ L0:
             Chr6 = ReadRecord(garrAreaFunction(3, 0), 5, ";")
 
             ' Rebuilds the header in the "AF;" layout from the semicolon fields of the old
-            ' metadata cell, with the third field left empty.
-            garrAreaFunction(0, 0) = "AF;" & Chr2 & ";" & Chr3 & ";;" & Chr5 & ";" & Chr6 & ";"
+            ' metadata cell.
+            garrAreaFunction(0, 0) = "AF;" & Chr2 & ";" & Chr3 & ";" & Chr4 & ";" & Chr5 & ";" & Chr6 & ";"
             garrAreaFunction(1, 0) = "hc"
             garrAreaFunction(2, 0) = "A/Ai(Raw)"
             garrAreaFunction(3, 0) = "A/Ai(Fitted)"
