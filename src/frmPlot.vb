@@ -374,12 +374,12 @@ Public Class frmPlot
                 If button = 2 Then
                     ' Right-drag zooms out. Both ratios are computed before any limit changes, and
                     ' tempx/tempy keep the old minimum for every conversion.
-                    RatioX = 1 / (ConvertToValue(0, ZoomX2 - ZoomX1, XOrigin, tempx, ScaleFactorX) / (XAxisMax - tempx))
-                    RatioY = 1 / (ConvertToValue(picPlot.Height, ZoomY2 - ZoomY1, YOrigin, tempy, ScaleFactorY) / (YAxisMax - tempy))
+                    RatioX = 1 / ((ZoomX2 - ZoomX1) / ScaleFactorX / (XAxisMax - tempx))
+                    RatioY = 1 / ((ZoomY2 - ZoomY1) / ScaleFactorY / (YAxisMax - tempy))
                     XAxisMin = XAxisMin - (ConvertToValue(0, ZoomX1, XOrigin, tempx, ScaleFactorX) - tempx) * RatioX
                     XAxisMax = XAxisMax + (XAxisMax - ConvertToValue(0, ZoomX2, XOrigin, tempx, ScaleFactorX)) * RatioX
-                    YAxisMin = YAxisMin - (ConvertToValue(picPlot.Height, -ZoomY1, YOrigin, tempy, ScaleFactorY) - tempy) * RatioY
-                    YAxisMax = YAxisMax + (YAxisMax - ConvertToValue(picPlot.Height, -ZoomY2, YOrigin, tempy, ScaleFactorY)) * RatioY
+                    YAxisMin = YAxisMin - (ConvertToValue(picPlot.Height, -ZoomY2, YOrigin, tempy, ScaleFactorY) - tempy) * RatioY
+                    YAxisMax = YAxisMax + (YAxisMax - ConvertToValue(picPlot.Height, -ZoomY1, YOrigin, tempy, ScaleFactorY)) * RatioY
                 End If
                 ' The scale factors are recomputed only after all four limits change, so every
                 ' conversion above uses the old scale.

@@ -51,6 +51,10 @@ Public Class PlotTests
                 Drag(Plot, MouseButtons.Right, 150, 100, 300, 250)
                 Dim Out() As Single = Limits(Plot)
                 Assert.True(Out(0) < Zoomed(0) And Out(1) > Zoomed(1) And Out(2) < Zoomed(2) And Out(3) > Zoomed(3))
+                ' Zooming out on the same box puts the zoomed view back into that box.
+                For i As Integer = 0 To 3
+                    Assert.Equal(Auto(i), Out(i), 2)
+                Next
 
                 Click(Plot.cmdResetScale)
                 Assert.Equal(Auto, Limits(Plot))
