@@ -106,10 +106,8 @@ Partial Module mod_FileIO
                     End If
                     n = n + 1
                 Loop While n <= 999
-                ' This logs the three digit number of the last copied file, not a count: copying
-                ' .000 and .002 logs "002". State.TestDataFile is left naming that last target
-                ' file.
-                LogActivity(Right(State.TestDataFile, 3) & " data files saved. ", False, False, False, State.LogTextColour)
+                ' State.TestDataFile is left naming the last target file.
+                LogActivity(CStr(TotFiles) & " data files saved. ", False, False, False, State.LogTextColour)
 
                 ShowProgress(0, 0, 0, 0, 0, "", "", "", False)
             End If

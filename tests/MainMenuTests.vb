@@ -119,6 +119,7 @@ Public Class MainMenuTests
                 Assert.True(File.Exists(Folder & "Copy.tst"))
                 Assert.EndsWith("Copy.tst", Menu.lblCaption.Text)
                 Assert.Contains("A,3,4", File.ReadAllText(Folder & "Copy.001"))
+                Assert.Contains("2 data files saved. ", Menu.txtActivityLog.Lines)
                 Assert.True(File.Exists(Folder & "Run.001"))
             End Sub)
     End Sub
