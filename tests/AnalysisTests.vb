@@ -756,23 +756,6 @@ Public Class AnalysisTests
     End Sub
 
     <Fact>
-    Public Sub OldAreaFunctionKeepsItsTipRadius()
-        Behind.Run(Sub()
-                       Try
-                           Dim Folder = NewTest()
-                           ' The old layout: hc, A/Ai(fitted), A/Ai(raw), then type;angle;tip;truncation;plastic depth.
-                           File.WriteAllLines(Folder & "Old.afn", {"hc,A/Ai,A/Ai,BE;65.3;0.15;0.02;0.01;,,", "0.1,1.2,1.3,0,0,0", "0.5,1.1,1.2,0,0,0"})
-                           Dim Frm = OpenAnalysis()
-                           Files.Enqueue(Folder & "Old.afn")
-                           Frm.cmdBrowseAreaFunctionFile.PerformClick()
-                           Assert.Equal("AF;BE;65.3;0.15;0.02;0.01;", garrAreaFunction(0, 0))
-                       Finally
-                           CloseForms()
-                       End Try
-                   End Sub)
-    End Sub
-
-    <Fact>
     Public Sub AreaFitChoices()
         Behind.Run(Sub()
                        Try

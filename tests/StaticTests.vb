@@ -165,8 +165,9 @@ Public Class StaticTests
 
                        Files.Enqueue(Folder & "old.afn")
                        Frm.cmdBrowseAreaFunctionFile.PerformClick()
-                       ' Brought to the current layout, and its Berkovich type fits the indenter: no warning.
-                       Assert.Equal("AF;BE;1;;3;4;", garrAreaFunction(0, 0))
+                       ' Brought to the current layout, each field one place on (the tip in field 4), and its
+                       ' Berkovich type fits the indenter: no warning.
+                       Assert.Equal("AF;BE;1;2;3;4;", garrAreaFunction(0, 0))
                        Assert.Equal({0.1!, 1.4!, 1.5!}, {garrAreaFunction(1, 1), garrAreaFunction(2, 1), garrAreaFunction(3, 1)})
                        Assert.Empty(Messages)
                        Assert.EndsWith("old.afn", Test.AreaFunctionFile)
