@@ -226,9 +226,9 @@ Exit_Here:
             'Load the map file
             Call InitialiseMap("Map", cmbPositionDirection.Text, CSng(Val(txtPositionPerLine.Text)), CSng(Val(txtPositionInterval.Text)), CSng(Val(txtAcquisitionMaximum.Text)), CSng(Val(txtAcquisitionDelta.Text)), Test.PositionMapFile)
 
-            ' With more than one position, show the force of the last position. Otherwise fall
+            ' With any position, show the force of the last position. Otherwise fall
             ' back to the test's maximum.
-            If UBound(garrLayout, 2) > 1 Then
+            If UBound(garrLayout, 2) > 0 Then
                 txtMapFileForce.Text = garrLayout(4, UBound(garrLayout, 2))
             Else
                 txtMapFileForce.Text = Test.AcquisitionMaximum

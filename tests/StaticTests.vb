@@ -279,6 +279,20 @@ Public Class StaticTests
     End Sub
 
     <Fact>
+    Public Sub AOnePointMapShowsItsForce()
+        Behind.Run(Sub()
+                       Dim Folder As String = NewFolder()
+                       Dim Frm As frmStatic = OpenStatic()
+                       Frm.cmdTabPosition.PerformClick()
+                       File.WriteAllText(Folder & "one.map", "MD;No,X,Y,Z,Force,-" & vbCrLf & "0,5,0,0,3,0" & vbCrLf)
+                       Files.Enqueue(Folder & "one.map")
+                       Frm.cmdBrowsePositionMapFile.PerformClick()
+                       Assert.Equal("3", Frm.txtMapFileForce.Text)
+                       Frm.Close()
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ProjectedCurveFollowsTheIndentersAnalyticDepthAndIsPlotted()
         Behind.Run(Sub()
                        Dim Frm As frmStatic = OpenStatic()
