@@ -74,9 +74,8 @@ Partial Friend Class frmStatic
             Call InitialiseMap("Map", cmbPositionDirection.Text, CSng(Val(txtPositionPerLine.Text)), CSng(Val(txtPositionInterval.Text)), CSng(Val(txtAcquisitionMaximum.Text)), CSng(Val(txtAcquisitionDelta.Text)), Test.PositionMapFile)
         End If
 
-        ' Stepping needs more than one layout column. Index 1 is the first position, and a
-        ' single-column layout counts as "cannot move".
-        If UBound(garrLayout, 2) > 1 Then
+        ' Stepping needs a position after the header column. Index 1 is the first position.
+        If UBound(garrLayout, 2) > 0 Then
             If DisplayMessage("About to move stage according to " & Test.PositionMethod, MsgBoxStyle.OkCancel, "Attention") = MsgBoxResult.Ok Then
 
                 ' Rows 1 to 3 of each column are passed to the move, and row 4 holds the force

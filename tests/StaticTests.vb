@@ -279,7 +279,7 @@ Public Class StaticTests
     End Sub
 
     <Fact>
-    Public Sub AOnePointMapShowsItsForce()
+    Public Sub AOnePointMapShowsItsForceAndIsReviewed()
         Behind.Run(Sub()
                        Dim Folder As String = NewFolder()
                        Dim Frm As frmStatic = OpenStatic()
@@ -288,6 +288,9 @@ Public Class StaticTests
                        Files.Enqueue(Folder & "one.map")
                        Frm.cmdBrowsePositionMapFile.PerformClick()
                        Assert.Equal("3", Frm.txtMapFileForce.Text)
+                       Frm.cmdReview.PerformClick()
+                       Assert.Equal("Review Map completed. ", Messages.Last())
+                       Assert.Equal(5.0!, State.CurrentX, 1)
                        Frm.Close()
                    End Sub)
     End Sub
