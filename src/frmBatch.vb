@@ -214,10 +214,9 @@ OpenError:
                     If UCase(VB.Right(State.TestParameterFile, 3)) = "AFN" Or UCase(VB.Right(State.TestParameterFile, 3)) = "TXT" Or UCase(VB.Right(State.TestParameterFile, 3)) = "DAT" Then
                         InstrumentTimer("Disabled")
                         fmode = UCase(VB.Right(State.TestParameterFile, 3))
-                        ' Only the first selected item copies its header into column 0. Later
-                        ' files add data rows only. This is the first selected item of any type,
-                        ' so if a TST file comes first, no AFN/TXT/DAT header is copied.
-                        If RunIndex = 0 Then 'Use this definition only for first test file
+                        ' Only the first AFN/TXT/DAT item copies its header into column 0. Later
+                        ' files add data rows only.
+                        If UBound(garrAreaFunction, 2) = 0 Then 'Use this definition only for first test file
                             ReadArray2FromFile(garrLayout, State.TestParameterFile, True)
                             'redefine the area function array here, because ReadArray2FromFile sub does not work with garrAreaFunction() array
                             garrAreaFunction(0, 0) = garrLayout(0, 0)

@@ -192,4 +192,22 @@ Public Class BatchTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AreaFunctionsListedAfterATestKeepTheirHeader()
+        Behind.Run(Sub()
+                       Dim Folder As String = StaticTests.NewFolder()
+                       WriteShortTest(Folder & "A.tst", 1)
+                       File.WriteAllText(Folder & "b.afn", "AF;SP;10;0.7;0.05;x;,hc,A/Ai(Raw),A/Ai(Fitted),dPdh/E/b,Tip radius" & vbCrLf & ",0.2,1.3,1.3,0,0" & vbCrLf & ",0.1,1.5,1.5,0,0" & vbCrLf)
+                       Dim Frm As frmBatch = OpenBatch()
+                       AddAllFiles(Frm, Folder)
+                       Files.Enqueue(Folder & "run.lst")
+                       Frm.cmdSave.PerformClick()
+
+                       Frm.cmdRun.PerformClick()
+
+                       Assert.StartsWith("AF;SP;10;0.700;0.05;", StaticTests.Rows(Folder & "run.afn")(0)(0))
+                       Frm.Close()
+                   End Sub)
+    End Sub
+
 End Class
