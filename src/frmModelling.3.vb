@@ -293,9 +293,7 @@ Partial Friend Class frmModelling
 				PreparePlotData(0, Nodes, Plot0.XAxis, Plot0.YAxis, True, Plot0.Mask)
 				ShowPlotData(0, True, True, True, True)
 			End If
-			' The node count adds one for index 0, for example UBound 99 gives 100. The plate
-			' count does not add one.
-			LogActivity("Total Nodes after reading:" & Str(UBound(Nodes, 2) + 1), False, False, False, State.LogTextColour)
+			LogActivity("Total Nodes after reading:" & Str(UBound(Nodes, 2)), False, False, False, State.LogTextColour)
 			LogActivity("Total plates after reading:" & Str(UBound(Plates, 2)), False, False, False, State.LogTextColour)
 			LogActivity("Number of load steps:" & Str(NumberOfLoadCases), False, False, False, State.LogTextColour)
 		Else

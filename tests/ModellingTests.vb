@@ -81,7 +81,10 @@ Public Class ModellingTests
         Test.FilmStrainIndex = 0
         F = OpenModelling(Program)
         Files.Enqueue(Path.Combine(Folder, "Model." & Program))
+        Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
         F.cmdOpen.PerformClick()
+        ' The node table's record 0 is its heading: the log counts the nodes alone.
+        Assert.Contains("Total Nodes after reading: 25", Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text)
         Assert.Equal(Path.Combine(Folder, "Model." & Program), State.FEModelFile)
         Assert.True(F.cmdCalculate.Enabled)
         ' The specimen below the surface, as opened: the contact nodes the build added above it are left out.
