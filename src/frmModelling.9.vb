@@ -265,7 +265,7 @@ Partial Friend Class frmModelling
                 Freedom = 0
                 ' Bounds are taken before the loop, so contact nodes appended inside it are never
                 ' visited as candidates.
-                nNode = UBound(Nodes, 2) - 1
+                nNode = UBound(Nodes, 2)
                 nBeam = UBound(Beams, 2) - 1
 
                 LogActivity("Adding indenter nodes...", False, False, False, State.LogTextColour)

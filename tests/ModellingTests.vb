@@ -159,6 +159,27 @@ Public Class ModellingTests
     End Sub
 
     <Fact>
+    Public Sub BuildGivesTheLastNodeOfTheMeshItsContactToo()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       ' The default FEA mesh with its surface node at r = 1 listed last.
+                       For Each Extension In {"FEA", "MTR", "PLT"}
+                           File.Copy(AppFolder & "FEA/Default." & Extension, Path.Combine(Folder, "Mesh." & Extension))
+                       Next
+                       Dim NodeLines = File.ReadAllLines(AppFolder & "FEA/Default.NOD")
+                       File.WriteAllLines(Path.Combine(Folder, "Mesh.NOD"), NodeLines.Where(Function(L) L <> "2,1,0").Concat({"2,1,0"}))
+                       Dim F = OpenModelling("FEA")
+                       Files.Enqueue(Path.Combine(Folder, "Mesh.FEA"))
+                       F.cmdOpen.PerformClick()
+                       Files.Enqueue(Path.Combine(Folder, "Model.FEA"))
+                       F.cmdBuild.PerformClick()
+                       ' The cone (within a quarter of r = 10) meets the surface nodes at r = 1 and 2: the heading and a link each.
+                       Assert.Equal(3, File.ReadAllLines(Path.Combine(Folder, "Model.CTR")).Count(Function(L) L <> ""))
+                       CloseModelling(F)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AsyModelBuiltOpensAgainWithItsMeshAndSettings()
         Behind.Run(Sub()
                        Dim Folder = NewFolder()
