@@ -81,7 +81,10 @@ Public Class ModellingTests
         Test.FilmStrainIndex = 0
         F = OpenModelling(Program)
         Files.Enqueue(Path.Combine(Folder, "Model." & Program))
+        Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
         F.cmdOpen.PerformClick()
+        ' The node table's record 0 is its heading: the log counts the nodes alone.
+        Assert.Contains("Total Nodes after reading: 25", Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text)
         Assert.Equal(Path.Combine(Folder, "Model." & Program), State.FEModelFile)
         Assert.True(F.cmdCalculate.Enabled)
         ' The specimen below the surface, as opened: the contact nodes the build added above it are left out.
@@ -151,6 +154,27 @@ Public Class ModellingTests
                        For Each Extension In {"NOD", "PLT", "MTR", "BEM", "CTR", "FRE"}
                            Assert.True(File.Exists(Path.Combine(Folder, "Model." & Extension)), Extension)
                        Next
+                       CloseModelling(F)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BuildGivesTheLastNodeOfTheMeshItsContactToo()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       ' The default FEA mesh with its surface node at r = 1 listed last.
+                       For Each Extension In {"FEA", "MTR", "PLT"}
+                           File.Copy(AppFolder & "FEA/Default." & Extension, Path.Combine(Folder, "Mesh." & Extension))
+                       Next
+                       Dim NodeLines = File.ReadAllLines(AppFolder & "FEA/Default.NOD")
+                       File.WriteAllLines(Path.Combine(Folder, "Mesh.NOD"), NodeLines.Where(Function(L) L <> "2,1,0").Concat({"2,1,0"}))
+                       Dim F = OpenModelling("FEA")
+                       Files.Enqueue(Path.Combine(Folder, "Mesh.FEA"))
+                       F.cmdOpen.PerformClick()
+                       Files.Enqueue(Path.Combine(Folder, "Model.FEA"))
+                       F.cmdBuild.PerformClick()
+                       ' The cone (within a quarter of r = 10) meets the surface nodes at r = 1 and 2: the heading and a link each.
+                       Assert.Equal(3, File.ReadAllLines(Path.Combine(Folder, "Model.CTR")).Count(Function(L) L <> ""))
                        CloseModelling(F)
                    End Sub)
     End Sub
