@@ -415,7 +415,7 @@ Partial Friend Class frmDynamic
             If LicenceGranted("ME") Then
                 If Test.AcquisitionControlMethod = "MEMS" Then
                     optForceControl.Checked = False
-                    optDepthControl.Checked = True
+                    optDepthControl.Checked = False
                     optMEMSControl.Checked = True
                     optRheologyControl.Checked = False
                 End If

@@ -242,6 +242,26 @@ Public Class DynamicTests
     End Sub
 
     <Fact>
+    Public Sub MemsControlOnTheSurfaceKeepsItsOwnOptionWithoutComplaint()
+        Behind.Run(Sub()
+                       NewFolder()
+                       Try
+                           Setup.SoftwareLicence = "DC ME N"
+                           Dim frm = OpenWindow()
+                           frm.optMEMSControl.Checked = True
+                           frm.txtSetPoint.Text = "1"
+                           frm.cmdSurfaceApproach.PerformClick()
+                           Assert.Equal("Surface", State.IndenterPosition)
+                           Assert.True(frm.optMEMSControl.Checked)
+                           Assert.Equal("MEMS", Test.AcquisitionControlMethod)
+                           Assert.DoesNotContain(Messages, Function(Text) Text.Contains("Not available"))
+                       Finally
+                           CloseWindows()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub OpeningTwoScanFilesSavesTheirMeanAndItsTransferFunction()
         Behind.Run(Sub()
                        Dim Folder = NewFolder()
