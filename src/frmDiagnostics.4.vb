@@ -226,15 +226,8 @@ Partial Friend Class frmDiagnostics
                                 garrTimeData(1, UBound(garrTimeData, 2)) = DepthSensor.ValuePresent * 1000
                             End If
                             If optPlotForce.Checked Then
-                                ' Forces of 1 mN or less are plotted in uN, so the unit label can
-                                ' change from one sample to the next.
-                                If ForceSensor.ValuePresent > 1 Then
-                                    garrTimeData(1, 0) = "(mN)"
-                                    garrTimeData(1, UBound(garrTimeData, 2)) = ForceSensor.ValuePresent
-                                Else
-                                    garrTimeData(1, 0) = "(uN)"
-                                    garrTimeData(1, UBound(garrTimeData, 2)) = ForceSensor.ValuePresent * 1000
-                                End If
+                                garrTimeData(1, 0) = "(mN)"
+                                garrTimeData(1, UBound(garrTimeData, 2)) = ForceSensor.ValuePresent
                             End If
                             If optPlotDrive.Checked Then
                                 garrTimeData(1, 0) = "(V)"

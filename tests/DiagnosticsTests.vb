@@ -189,6 +189,14 @@ Public Class DiagnosticsTests
                            Assert.Equal(2, UBound(garrTimeData, 2))
                            Assert.Equal("(nm)", garrTimeData(1, 0))
                            Assert.Equal(DepthSensor.ValuePresent * 1000, CSng(garrTimeData(1, 2)))
+                           ' A force trace keeps one unit for every sample: 0.5 mN then 2 mN.
+                           Diag.optPlotForce.Checked = True
+                           ForceSensor.SensorInitialised = True
+                           ForceSensor.ValuePresent = 0.5 : Tick(Diag, 0)
+                           ForceSensor.ValuePresent = 2 : Tick(Diag, 0)
+                           Assert.Equal("(mN)", garrTimeData(1, 0))
+                           Assert.Equal(0.5F, CSng(garrTimeData(1, 3)))
+                           Assert.Equal(2.0F, CSng(garrTimeData(1, 4)))
                        Finally
                            Done()
                        End Try
