@@ -78,15 +78,15 @@ Partial Friend Class frmDiagnostics
 									
                                     If Actuator.RampApply("Force", ForceStep, "Closed Loop", 0, False) = "Valid" Then
                                         
-                                        If ToForce > 1000 Then
-                                            Message = VB6.Format(VB6.Format(ToForce / 1000, "###0.000"), "@@@@@@@@@") & " N achieved. " : LogActivity((Message), , , , State.LogTextColour)
-                                        ElseIf ToForce > 10 Then
-                                            Message = VB6.Format(VB6.Format(ToForce, "###0.000"), "@@@@@@@@") & " mN achieved. " : LogActivity((Message), , , , State.LogTextColour)
+                                        If ForceStep > 1000 Then
+                                            Message = VB6.Format(VB6.Format(ForceStep / 1000, "###0.000"), "@@@@@@@@@") & " N achieved. " : LogActivity((Message), , , , State.LogTextColour)
+                                        ElseIf ForceStep > 10 Then
+                                            Message = VB6.Format(VB6.Format(ForceStep, "###0.000"), "@@@@@@@@") & " mN achieved. " : LogActivity((Message), , , , State.LogTextColour)
                                         Else
-                                            Message = VB6.Format(VB6.Format(ToForce, "##0.000"), "@@@@@@@") & " mN achieved. " : LogActivity((Message), , , , State.LogTextColour)
+                                            Message = VB6.Format(VB6.Format(ForceStep, "##0.000"), "@@@@@@@") & " mN achieved. " : LogActivity((Message), , , , State.LogTextColour)
                                         End If
                                     Else
-                                        Message = "Could not achieve Set Point: " & ToForce : LogActivity((Message), , , , Color.Red)
+                                        Message = "Could not achieve Set Point: " & ForceStep : LogActivity((Message), , , , Color.Red)
                                     End If
 									
 									

@@ -391,6 +391,28 @@ Public Class DiagnosticsTests
     End Sub
 
     <Fact>
+    Public Sub SetForceRampOnTheSurfaceLogsEachStepItReaches()
+        Behind.Run(Sub()
+                       Try
+                           Fitted()
+                           Dim Diag = OpenDiagnostics()
+                           ' Each set point is taken as reached at once without the hardware.
+                           Setup.InstrumentHardwareFitted = False
+                           State.IndenterPosition = "Surface" : State.TestControlMethod = "Force"
+                           ForceSensor.SensorInitialised = True
+                           Diag.txtSetForceFrom.Text = "10" : Diag.txtSetForceTo.Text = "20"
+                           Menu().txtActivityLog.Clear()
+                           Diag.cmdSetForce.PerformClick()
+                           ' Ten steps from 10 to 20 mN: the log ends at 20 mN, not 10 mN again.
+                           Assert.Contains("15.000 mN achieved.", Menu().txtActivityLog.Text)
+                           Assert.Contains("20.000 mN achieved.", Menu().txtActivityLog.Text)
+                       Finally
+                           Done()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ControlMethodsOfferedFollowTheLicence()
         Behind.Run(Sub()
                        Try
