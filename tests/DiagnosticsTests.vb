@@ -189,6 +189,14 @@ Public Class DiagnosticsTests
                            Assert.Equal(2, UBound(garrTimeData, 2))
                            Assert.Equal("(nm)", garrTimeData(1, 0))
                            Assert.Equal(DepthSensor.ValuePresent * 1000, CSng(garrTimeData(1, 2)))
+                           ' A force trace keeps one unit for every sample: 0.5 mN then 2 mN.
+                           Diag.optPlotForce.Checked = True
+                           ForceSensor.SensorInitialised = True
+                           ForceSensor.ValuePresent = 0.5 : Tick(Diag, 0)
+                           ForceSensor.ValuePresent = 2 : Tick(Diag, 0)
+                           Assert.Equal("(mN)", garrTimeData(1, 0))
+                           Assert.Equal(0.5F, CSng(garrTimeData(1, 3)))
+                           Assert.Equal(2.0F, CSng(garrTimeData(1, 4)))
                        Finally
                            Done()
                        End Try
@@ -376,6 +384,28 @@ Public Class DiagnosticsTests
                            Assert.Equal("WorkingD", State.IndenterPosition)
                            Assert.Equal(0, PortLines(0) And 2)
                            Assert.True(Diag.cmdSetForce.Enabled)
+                       Finally
+                           Done()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SetForceRampOnTheSurfaceLogsEachStepItReaches()
+        Behind.Run(Sub()
+                       Try
+                           Fitted()
+                           Dim Diag = OpenDiagnostics()
+                           ' Each set point is taken as reached at once without the hardware.
+                           Setup.InstrumentHardwareFitted = False
+                           State.IndenterPosition = "Surface" : State.TestControlMethod = "Force"
+                           ForceSensor.SensorInitialised = True
+                           Diag.txtSetForceFrom.Text = "10" : Diag.txtSetForceTo.Text = "20"
+                           Menu().txtActivityLog.Clear()
+                           Diag.cmdSetForce.PerformClick()
+                           ' Ten steps from 10 to 20 mN: the log ends at 20 mN, not 10 mN again.
+                           Assert.Contains("15.000 mN achieved.", Menu().txtActivityLog.Text)
+                           Assert.Contains("20.000 mN achieved.", Menu().txtActivityLog.Text)
                        Finally
                            Done()
                        End Try
