@@ -579,7 +579,7 @@ Partial Friend Class frmAnalysis
 
                             retitle = ReadRecord(garrReadData(0, 0), 2, ";")
 
-                            For row = 1 To UBound(garrReadData, 2)
+                            For row = 0 To UBound(garrReadData, 2)
                                 If garrReadData(0, row) = "Loading" Or garrReadData(0, row) = "Maximum" Or row = 0 Then
                                     ' The header line is written only once per report. NULL_Line
                                     ' starts empty, and only the first selected file can trigger

@@ -1055,6 +1055,11 @@ Public Class AnalysisTests
                            Near(SpecimenFor(70), ValueAfter(Text, "Elastic modulus (E)  : "), 0.003)
                            Text = Report(Frm.optLineSummary)
                            Assert.Contains("T.000,0,0,", Text)
+                           ' With unload on increments each of the nine Loading rows and the Maximum get a line.
+                           Test.AcquisitionUnloadOnIncrements = True
+                           Text = Report(Frm.optLineSummary)
+                           Test.AcquisitionUnloadOnIncrements = False
+                           Assert.Equal(10, System.Text.RegularExpressions.Regex.Matches(Text, "(?m)^T\.000,").Count)
                            Text = Report(Frm.optISO14577)
                            Assert.Contains("Indentation Test According to ISO 14577", Text)
                            Assert.Contains("Fitting method             : " & vbTab & "Poly2/30%", Text)
