@@ -15,6 +15,7 @@ Partial Module mod_FileIO
         Dim Response As Integer
         Dim NewFile As String
 
+        gblProcessCancelled = False
         If My.Computer.FileSystem.FileExists(ReadFile) = True Then
 
 
@@ -416,8 +417,6 @@ Partial Module mod_FileIO
 
         End If
 
-        ' This flag is only ever set to True in this procedure, never cleared. A True value left
-        ' by an earlier step also stops the file from being remembered here.
         If Not gblProcessCancelled Then
             State.TestParameterFile = ReadFile
             ' The log name is built from the parameter file's name as returned by GetBaseName with

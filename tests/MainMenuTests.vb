@@ -358,8 +358,12 @@ Public Class MainMenuTests
                 Assert.Contains("Do you wish to create one?", Messages.Single())
                 Assert.False(File.Exists(Folder & "No.tst"))
                 Assert.EndsWith("Default.tst", State.TestParameterFile)
+                ' The No does not stop a later opened .par from being taken as its .tst.
+                File.WriteAllLines(Folder & "Umis.par", {"UMIS run,"})
+                Files.Enqueue(Folder & "Umis.par")
+                Click(Menu.cmdOpen)
+                Assert.Equal(Folder & "Umis.tst", State.TestParameterFile)
 
-                gblProcessCancelled = False
                 Answers.Enqueue("cmdYes")
                 ReadTestParameters(Folder & "Yes.tst", True)
                 Assert.True(File.Exists(Folder & "Yes.tst"))
