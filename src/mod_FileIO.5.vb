@@ -72,6 +72,7 @@ Partial Module mod_FileIO
 		default_par_filename = "Motion.par"
 		Comment = ""
 		
+		gblProcessCancelled = False
 		If Not My.Computer.FileSystem.FileExists(ReadFile) Then
 			' A missing .ini falls back to the .par of the same name, e.g. "Stage.ini" becomes
 			' "Stage.par". Left keeps the dot.
@@ -87,8 +88,6 @@ Partial Module mod_FileIO
 			End If
 		End If
 		
-		' The flag is set here but never cleared, so a cancellation already raised elsewhere also
-		' skips the read.
 		If Not gblProcessCancelled Then
 			
 			MotionParameterFile = My.Computer.FileSystem.OpenTextFileReader(ReadFile)

@@ -688,6 +688,8 @@ Public Class DiagnosticsTests
                            Assert.Equal("2," & vbTab & "28. Velocity Cal Factor (>0)", Saved(27))
                            Motion.txtKp.Text = "9"
                            Assert.Equal(9S, AxisParameters(StageToAxis("X")).kp)
+                           ' A cancel left by an earlier question (e.g. a declined copy) does not stop the revert.
+                           gblProcessCancelled = True
                            Motion.cmdRevert.PerformClick()
                            Assert.Equal(7S, AxisParameters(StageToAxis("X")).kp)
                            Assert.Equal("7", Motion.txtKp.Text)
