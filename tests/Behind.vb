@@ -78,6 +78,8 @@ Public Module Behind
         Printer.Pages.Clear()
         gblProcessCancelled = False
         gblUserCancelled = False
+        ' As at the start, no contact is recorded (an earlier test may have left the indenter on the surface).
+        State.IndenterPosition = ""
         ' SetupMainProgram, in the order it runs, less the splash and the check itself.
         InitialiseSoftwareInterface()
         My.Computer.FileSystem.CurrentDirectory = AppFolder
