@@ -132,22 +132,7 @@ Public Class BatchTests
                        WriteShortTest(Folder & "B.tst", 2)
                        Dim Frm As frmBatch = OpenBatch()
                        AddAllFiles(Frm, Folder)
-                       ' Stop is pressed once the first indent has made contact (the log is cleared to watch this run only).
-                       Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
-                       Dim Pressed As Boolean = False
-                       Dim Watch As New System.Windows.Forms.Timer With {.Interval = 20}
-                       AddHandler Watch.Tick, Sub()
-                                                  If Not Pressed And Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text.Contains("Logging data for IC") Then
-                                                      Pressed = True
-                                                      Frm.cmdStop.PerformClick()
-                                                  End If
-                                              End Sub
-                       Watch.Enabled = True
-
-                       Frm.cmdRun.PerformClick()
-                       Watch.Dispose()
-
-                       Assert.True(Pressed)
+                       Assert.True(StaticTests.StoppedAtFirstContact(Frm.cmdRun, Frm.cmdStop))
                        Assert.Empty(Directory.GetFiles(Folder, "?.0*"))
                        Assert.Contains("A.tst Cancelled.", File.ReadAllText(Folder & "A.log"))
                        Assert.False(File.Exists(Folder & "B.log"))

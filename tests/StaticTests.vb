@@ -5,6 +5,24 @@
 Public Class StaticTests
 
     ''' <summary>A fresh folder for the files a test makes, ending with "/".</summary>
+    ' Presses Start, and Stop once the first indent has made contact (the log is cleared to watch
+    ' this run only); tells whether Stop was pressed.
+    Friend Shared Function StoppedAtFirstContact(StartButton As Button, StopButton As Button) As Boolean
+        Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
+        Dim Pressed As Boolean = False
+        Dim Watch As New System.Windows.Forms.Timer With {.Interval = 20}
+        AddHandler Watch.Tick, Sub()
+                                   If Not Pressed And Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text.Contains("Logging data for IC") Then
+                                       Pressed = True
+                                       StopButton.PerformClick()
+                                   End If
+                               End Sub
+        Watch.Enabled = True
+        StartButton.PerformClick()
+        Watch.Dispose()
+        Return Pressed
+    End Function
+
     Friend Shared Function NewFolder() As String
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "static" & Guid.NewGuid().ToString("N")) & "/"
         Directory.CreateDirectory(Folder)
@@ -115,22 +133,7 @@ Public Class StaticTests
                        Dim Frm As frmStatic = OpenStatic()
                        EnterShortTest(Frm, 2)
                        SaveAs(Frm, Folder & "Run.tst")
-                       ' Stop is pressed once the first indent has made contact (the log is cleared to watch this run only).
-                       Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
-                       Dim Pressed As Boolean = False
-                       Dim Watch As New System.Windows.Forms.Timer With {.Interval = 20}
-                       AddHandler Watch.Tick, Sub()
-                                                  If Not Pressed And Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text.Contains("Logging data for IC") Then
-                                                      Pressed = True
-                                                      Frm.cmdTestStop.PerformClick()
-                                                  End If
-                                              End Sub
-                       Watch.Enabled = True
-
-                       Frm.cmdStaticTest.PerformClick()
-                       Watch.Dispose()
-
-                       Assert.True(Pressed)
+                       Assert.True(StoppedAtFirstContact(Frm.cmdStaticTest, Frm.cmdTestStop))
                        Assert.Contains("Test CANCELLED.", Messages)
                        Assert.Empty(Directory.GetFiles(Folder, "Run.0*"))
                        ' The first point is marked failed (1); the second was never reached.
