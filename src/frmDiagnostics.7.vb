@@ -12,6 +12,7 @@ Partial Friend Class frmDiagnostics
 		Dim FromForce, ToForce As Single
 		Dim Message As String
 		Dim ForceStep As Single
+		Dim StepNumber As Integer
 		Dim Response As String
 		
 		' The buttons are locked out during the operation and released at the end.
@@ -72,7 +73,8 @@ Partial Friend Class frmDiagnostics
                                 ' The ramp takes ten equal steps. For example, 10 to 50 mN gives a
                                 ' step of 4, so the set points are 10, 14, 18 and on up to 50. A
                                 ' negative step ramps downward.
-                                For ForceStep = ToForce To FromForce Step (FromForce - ToForce) / 10
+                                For StepNumber = 0 To 10
+                                    ForceStep = ToForce + (FromForce - ToForce) * StepNumber / 10
 									
 									ShowProgress(ToForce, ForceStep, FromForce, 0, 0, "Set force", "Data point " & VB6.Format(ForceStep, "###0.000"), "", False)
 									
@@ -98,7 +100,7 @@ Partial Friend Class frmDiagnostics
 										Exit For
 									End If
 									
-                                Next ForceStep
+                                Next StepNumber
 								
 								ShowProgress(0, 0, 0, 0, 0, "", "", "", False)
 								

@@ -989,9 +989,9 @@ err_Renamed:
                 Select Case Test.AcquisitionControlMethod
                     Case "Force"
                         For iscanpoint = 1 To UBound(garrScanData, 2)
-                            ' Adds the present force reading as a baseline and clips to plus or
-                            ' minus SensorRange; the computed depth is taken as in depth control.
-                            garrScanData(1, iscanpoint) = Maximum(Minimum((garrScanData(1, iscanpoint) + ForceSensor.ValuePresent), ForceSensor.SensorRange), -ForceSensor.SensorRange)
+                            ' Clips the force to plus or minus SensorRange; neither signal carries a
+                            ' baseline, and the computed depth is taken as in depth control.
+                            garrScanData(1, iscanpoint) = Maximum(Minimum(garrScanData(1, iscanpoint), ForceSensor.SensorRange), -ForceSensor.SensorRange)
                             garrScanData(2, iscanpoint) = garrScanData(13, iscanpoint)
                         Next
                     Case "Depth"

@@ -400,12 +400,13 @@ Public Class DiagnosticsTests
                            Setup.InstrumentHardwareFitted = False
                            State.IndenterPosition = "Surface" : State.TestControlMethod = "Force"
                            ForceSensor.SensorInitialised = True
-                           Diag.txtSetForceFrom.Text = "10" : Diag.txtSetForceTo.Text = "20"
+                           Diag.txtSetForceFrom.Text = "2" : Diag.txtSetForceTo.Text = "6"
                            Menu().txtActivityLog.Clear()
                            Diag.cmdSetForce.PerformClick()
-                           ' Ten steps from 10 to 20 mN: the log ends at 20 mN, not 10 mN again.
-                           Assert.Contains("15.000 mN achieved.", Menu().txtActivityLog.Text)
-                           Assert.Contains("20.000 mN achieved.", Menu().txtActivityLog.Text)
+                           ' Ten steps from 2 to 6 mN: the log ends at 6 mN, not 2 mN again, though
+                           ' a step of 0.4 is not exact in Single.
+                           Assert.Contains("4.000 mN achieved.", Menu().txtActivityLog.Text)
+                           Assert.Contains("6.000 mN achieved.", Menu().txtActivityLog.Text)
                        Finally
                            Done()
                        End Try

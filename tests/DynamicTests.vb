@@ -136,6 +136,9 @@ Public Class DynamicTests
                                Near(80, CSng(garrScanData(16, Point)))
                                Near(12, CSng(garrScanData(17, Point)))
                            Next
+                           ' The 0 Hz bin holds no static force against a zero static depth: the
+                           ' spring's static stiffness (E'^2 + E''^2) / E'.
+                           Near((80 * 80 + 12 * 12) / 80, CSng(garrScanData(16, 1)))
                        Finally
                            CloseWindows()
                        End Try
