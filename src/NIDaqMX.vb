@@ -133,10 +133,11 @@ Module NIDaqMX
 
 
             ' All listed channels share one single-ended range of plus or minus IORefVolts, so
-            ' every input must stay inside it. Any failure here is swallowed and the function
-            ' still returns True.
+            ' every input must stay inside it. Any failure here makes the function return
+            ' False.
             NI_AIRead_Task.AIChannels.CreateVoltageChannel(strChannels, "", AITerminalConfiguration.Rse, Setup.IORefVolts * -1, Setup.IORefVolts, AIVoltageUnits.Volts)
         Catch
+            Exit Function
         End Try
 
         ' 
@@ -217,6 +218,7 @@ Module NIDaqMX
             ' again.
             NI_AIRead_Task.WaitUntilDone()
         Catch
+            Exit Function
         End Try
 
         ' Averaging of readings for each channel (max of 8 samples/channel)
@@ -371,6 +373,7 @@ Module NIDaqMX
             NI_AIScan_Task.WaitUntilDone()
 
         Catch
+            Exit Function
         End Try
 
         ' *** To speed up data acquisition the first datum for each channel is not thrown away since the delay for reading successive 
@@ -427,6 +430,7 @@ Module NIDaqMX
                         ' Get Task Ready for Output
                         'UPGRADE_WARNING: Couldn't resolve default property of object NI_Wave_Task.Stream. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                         NI_Wave_Task.Stop()
+                        NI_Wave_Task.Triggers.StartTrigger.ConfigureNone()
                         ' Continuous mode regenerates the written buffer, so one period repeats
                         ' until the task is aborted. The True argument to WriteMultiSample starts
                         ' the task after the write.
@@ -443,6 +447,7 @@ Module NIDaqMX
                     Try
 
                         NI_Raster_Task.Stop()
+                        NI_Raster_Task.Triggers.StartTrigger.ConfigureNone()
                         NI_Raster_Task.Timing.ConfigureSampleClock("", tSampleRate, SampleClockActiveEdge.Rising, SampleQuantityMode.ContinuousSamples, UBound(garrWaveFormVB9) + 1)
 
                         'UPGRADE_WARNING: Couldn't resolve default property of object RasterWriter. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
@@ -586,6 +591,7 @@ Module NIDaqMX
                 NI_CTR1_Task.Stop()
                 CTR_1Active = False
             End If
+            NIDaqMXStopCounter = True
         Catch
         End Try
 

@@ -146,6 +146,8 @@ Namespace NationalInstruments.DAQmx
     Public Class StartTrigger
         Public Sub ConfigureDigitalEdgeTrigger(Source As String, Edge As DigitalEdgeStartTriggerEdge)
         End Sub
+        Public Sub ConfigureNone()
+        End Sub
     End Class
 
     ' Sample s of each channel is sample s of what its output holds, repeated if shorter.
