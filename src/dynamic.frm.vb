@@ -105,8 +105,8 @@ Partial Friend Class frmDynamic
 									' request set gblProcessCancelled before the blocking scan.
 									System.Windows.Forms.Application.DoEvents()
 
-									' A failed scan only shows a warning. The calculations below
-									' still run on whatever garrScanData currently holds.
+									' A failed scan shows a warning and cancels the test, so the
+									' calculations below do not run on stale garrScanData.
 									Try
 
 										' Scan the sensors
@@ -119,6 +119,8 @@ Partial Friend Class frmDynamic
 
 										strData = "Scan data collection error"
 										Call DisplayMessage((strData), 0, "Warning")
+										gblProcessCancelled = True
+										Continue Do
 									End Try
 
 									lblProgress.Text = "Calculating..."
@@ -582,7 +584,8 @@ Partial Friend Class frmDynamic
 				If State.IndenterPosition <> "Surface" And State.IndenterPosition <> "Gap" Then
 
 					' Here only the recorded method changes; SetAcquisitionControlMethod is not
-					' called.
+					' called: the approach runs under force control, and zeroing depth on the
+					' surface switches to depth control (CommandZeroDepth).
 					Test.AcquisitionControlMethod = "Depth"
 
 					' Update trackbar and set data
