@@ -58,7 +58,7 @@ Partial Friend Class frmAnalysis
             ShowProgress(0, 0, 0, 0, 0, "", "", "", False)
 
             'sort the points according to the low magnification size
-            If UBound(garrAnalysisData, 2) = 1 Then
+            If UBound(garrAnalysisData, 2) <= 1 Then
                 If Verbose = True Then DisplayMessage("Insufficient number of data points.", 0, "Attention")
                 State.Msg_AbortMessage = State.Msg_AbortMessage & "Insufficient number of data points." & VB.Chr(10) & VB.Chr(13)
                 gblProcessCancelled = True
