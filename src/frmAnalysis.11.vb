@@ -12,8 +12,8 @@ Partial Friend Class frmAnalysis
     Public Sub DisplayResults(ByRef DisplayMode As String, ByRef AppendOrOverwrite As String)
 
         ' Any runtime error jumps to the handler below, which resumes at the next statement. A
-        ' failed read, bad index or bad format then only drops that line from the output, and the
-        ' loop keeps going.
+        ' bad index or bad format then only drops that line from the output, a value that is not a
+        ' number leaves that file out of the average, and the loop keeps going.
         On Error GoTo LocalErrorHandler
         Dim tmpString As String
         Dim strForm As String
@@ -38,6 +38,7 @@ Partial Friend Class frmAnalysis
         Dim Cm As Single
         Dim Ar As Single
         Dim Keep As String
+        Dim BadValue As Boolean
 
         ' The flag is reset so that a cancel from an earlier run does not stop this one.
         gblProcessCancelled = False
@@ -118,9 +119,10 @@ Partial Friend Class frmAnalysis
                                 End If
                                 ' j counts the files that enter the summary. The sum and the sum
                                 ' of squares feed the statistics after the loop.
+                                BadValue = False
                                 AvgY = AvgY + garrReadData(Math.Abs(ColNumber), TMax)
                                 SumOfSquares = SumOfSquares + garrReadData(Math.Abs(ColNumber), TMax) ^ 2
-                                j = j + 1
+                                If Not BadValue Then j = j + 1
                             Else
                                 tmpString = garrReadData(0, 0)
                                 ColNo = 2
@@ -376,6 +378,7 @@ Partial Friend Class frmAnalysis
         Exit Sub
 
 LocalErrorHandler:
+        BadValue = True
         Resume Next
     End Sub
 
