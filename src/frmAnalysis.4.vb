@@ -218,7 +218,7 @@ Public Function PlotResults(ByVal ActiveOnly As Boolean, ByVal Mask As String, B
         If (Plot2.Visible) Then Call ShowPlotData(2, True, True, True, True) : optPlot2.Text = Plot2.Title
     End If
     If (Plot3.IsActive And ActiveOnly) Or Not (ActiveOnly) Then
-        Call ShowPlotData(3, True, True, True, True) : optPlot3.Text = Plot3.Title
+        If (Plot3.Visible) Then Call ShowPlotData(3, True, True, True, True) : optPlot3.Text = Plot3.Title
     End If
     Call ShowProgress(0, 0, 0, 0, 0, "", "", "", False)
 
