@@ -188,6 +188,8 @@ ErrorHandler:
         ' processed.
         lstFiles.Enabled = False
 
+        State.Msg_ErrorsNoted = ""
+
         'carry out Maths calculations
         If optAverage.Checked = True Then
             'lets average the selected data files
@@ -315,8 +317,8 @@ ErrorHandler:
         cmdMaths.Enabled = True
         lstFiles.Enabled = True
 
-        ' Msg_ErrorsNoted is not reset in this handler, so whatever it held on entry is logged
-        ' together with this run's messages.
+        ' Msg_ErrorsNoted is cleared at the start of this handler, so only this run's messages
+        ' are logged.
         If State.Msg_ErrorsNoted <> "" Then
             LogActivity(State.Msg_ErrorsNoted, False, False, False, State.LogTextColour)
         End If
@@ -414,7 +416,7 @@ ErrorHandler:
                     CheckAFNVersion()
                 Else
                     'set value Warning for no area function file for area correction to be applied
-                    State.Msg_ErrorsNoted = "Area file not found."
+                    State.Msg_ErrorsNoted = "Area file not found." & vbNewLine
                     Test.Analysis_AonAiEnable = False
                     chkAreaCorrection.Checked = False
                 End If
@@ -521,7 +523,7 @@ ErrorHandler:
                                 txtViscosity.Text = Test.CreepViscosity1
                                 txtViscosity2.Text = Test.CreepViscosity2
                             Else
-                                State.Msg_AbortMessage = State.Msg_ErrorsNoted & "Error in creep analysis."
+                                State.Msg_AbortMessage = State.Msg_AbortMessage & vbNewLine & "Error in creep analysis."
                             End If
                         Else
                             If Verbose Then DisplayMessage("Creep at Max Load has been disabled.", 0, "Error")
@@ -633,7 +635,7 @@ ErrorHandler:
 
         'mark any errors noted
         If State.Msg_AbortMessage <> "" Then
-            State.Msg_AbortMessage = Mid(State.Msg_AbortMessage, 1, Len(State.Msg_AbortMessage) - 2)
+            State.Msg_AbortMessage = State.Msg_AbortMessage.Trim(Chr(13), Chr(10))
             LogActivity("**Problems Encountered: " & AnalysisAction, False, True, False, Color.Red)
             LogActivity(State.Msg_AbortMessage, False, True, False, Color.Red)
             If Verbose Then
