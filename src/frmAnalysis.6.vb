@@ -129,7 +129,7 @@ Partial Friend Class frmAnalysis
                                                     ' equals i*(sqrt(dblBrr)-1)*(1/(1-sin EC)-1). For
                                                     ' example, i=100, dblBrr=1.21 and EC=30 degrees give
                                                     ' 100*0.1*1 = 10.
-                                                    sngX = sngX + (((Math.Sqrt(Math.Pow(i, 2) * dblBrr)) - (i)) * ((1 / (1 - Math.Sin(System.Math.PI / 180 * sngEC))) - 1))
+                                                    If Hardness = False Then sngX = sngX + (((Math.Sqrt(Math.Pow(i, 2) * dblBrr)) - (i)) * ((1 / (1 - Math.Sin(System.Math.PI / 180 * sngEC))) - 1))
                                                     sngDiagL = Math.Sqrt((Math.Pow(i, 2) * dblBrr)) - i
                                                 End If
                                                 If Hardness = True Then
