@@ -83,6 +83,7 @@ Partial Friend Class frmAnalysis
                                 ScriptStream = My.Computer.FileSystem.OpenTextFileWriter(CurrentDataFile, False)
 
                                 ' get maximum load
+                                MaximumLoadValue = 0
                                 For CurrentRow = 1 To UBound(garrReadData, 2)
                                     If (garrReadData(0, CurrentRow) = "Maximum") Then
                                         ' Only the first row labelled Maximum is used. Its column
@@ -132,9 +133,11 @@ Partial Friend Class frmAnalysis
         Exit Sub
 
 
-' Any runtime error ends the sub here without a message, and files after the failing one are not
-' processed.
+' Any runtime error ends the sub here. The error is reported and an open script file is closed,
+' and files after the failing one are not processed.
 ErrorHandler:
+        ProcessError(Err.Number, Err.Description, Err.Source, "creating script file")
+        If Not ScriptStream Is Nothing Then ScriptStream.Close()
 
     End Sub
     ''' <summary>
@@ -345,7 +348,7 @@ ErrorHandler:
 
             End If
 
-            If gblProcessCancelled = False Then
+            If gblProcessCancelled = False And State.NumberOfFilesRead > 0 Then
 
                 ' ****************************************************************************************************
                 ' ****************************************************************************************************
@@ -361,13 +364,13 @@ ErrorHandler:
                     ' header names its own file.
                     garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), State.TestDataFile, 2, ";")
                     SaveArray2ToFile(garrReadData, State.TestDataFile, True)
+
+                    ' set result code
+                    CalculateAverage = True
                 Else
                     State.Msg_AbortMessage = State.Msg_AbortMessage & "File limit exceeded." & vbCrLf
                     gblProcessCancelled = True
                 End If
-
-                ' set result code
-                CalculateAverage = True
             End If
 
             If gblProcessCancelled Then
