@@ -420,6 +420,7 @@ BatchProcessError:
 	Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
         Dim tstfn As String
         Dim index As Integer
+        Dim previousBatFile As String = State.TestBatFile
         On Error GoTo BatchSaveError
         gblProcessCancelled = False
 
@@ -445,6 +446,9 @@ BatchProcessError:
         UpdateWindowCaptions()
         Exit Sub
 BatchSaveError:
+        State.TestBatFile = previousBatFile
+        DisplayMessage("Batch file could not be saved: " & Err.Description, MsgBoxStyle.OkOnly, "Attention")
+        UpdateWindowCaptions()
 	End Sub
 	
 	Private Sub cmdSelectAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSelectAll.Click
@@ -480,7 +484,7 @@ cmdSelectAllError:
 		If (State.SoftwareProgramKey = "Unregistered version" Or State.SoftwareProgramKey = "Analysis version") Then
 			lstParFiles.Pattern = "*.afn;*.txt"
 		Else
-			lstParFiles.Pattern = "*.tst;*.afn;*.txt"
+			lstParFiles.Pattern = "*.tst;*.afn;*.dat;*.txt;*.scn"
 		End If
         lstParFiles.Path = CurDir()
         lstParFiles.Refresh()
