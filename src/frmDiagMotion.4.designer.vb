@@ -1579,7 +1579,7 @@ Partial Class frmDiagMotion
 		'
 		'frmDiagMotion
 		'
-		Me.AcceptButton = Me.cmdClose
+		Me.AcceptButton = Nothing
 		Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
 		Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
