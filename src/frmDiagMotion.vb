@@ -491,7 +491,7 @@ Partial Friend Class frmDiagMotion
 		
 		' Velocity is only sampled for moves of more than 5 steps, and only with the plot shown.
 		If System.Math.Abs(Rem_Renamed) > 5 And Plot0.Visible = True Then
-			tmrPlot.Interval = Int(System.Math.Abs(Maximum(Rem_Renamed, 1000)) / 1000)
+			tmrPlot.Interval = Int(Maximum(System.Math.Abs(Rem_Renamed), 1000) / 1000)
 			tmrPlot.Enabled = True
 		End If
 		
