@@ -43,13 +43,13 @@ Partial Friend Class frmDiagnostics
         ' every box is cleared and the labels are left unchanged.
         Select Case PortNumber
             Case "A"
-                DigitalTempValue = VB6.Format(Hex(mbytPortA), "00")
+                DigitalTempValue = Hex(mbytPortA).PadLeft(2, "0"c)
             Case "C"
-                DigitalTempValue = VB6.Format(Hex(mbytPortC), "00")
+                DigitalTempValue = Hex(mbytPortC).PadLeft(2, "0"c)
             Case "DH"
-                DigitalTempValue = VB6.Format(Hex(mbytPortDH), "00")
+                DigitalTempValue = Hex(mbytPortDH).PadLeft(2, "0"c)
             Case "DL"
-                DigitalTempValue = VB6.Format(Hex(mbytPortDL), "00")
+                DigitalTempValue = Hex(mbytPortDL).PadLeft(2, "0"c)
         End Select
 
         ' Hex returns uppercase digits, and the split expects exactly two characters: the first is
@@ -370,7 +370,7 @@ Partial Friend Class frmDiagnostics
 
         ' The same two-character split as in InitialisePort: the first digit is bits 7 to 4, the
         ' second bits 3 to 0.
-        DigitalTempValue = VB6.Format(Hex(mbytPortB), "00")
+        DigitalTempValue = Hex(mbytPortB).PadLeft(2, "0"c)
         Dim DigitalHighByte As String = Mid(DigitalTempValue, 1, 1)
         Dim DigitalLowByte As String = Mid(DigitalTempValue, 2, 1)
 
