@@ -1509,7 +1509,7 @@ Partial Class frmDynamic
         '
         'frmDynamic
         '
-        Me.AcceptButton = Me.cmdClose
+        Me.AcceptButton = Nothing
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window
