@@ -119,7 +119,7 @@ Partial Friend Class frmDynamic
                     Plot0.Points = True
                 End If
                 If optCommand.Checked = True Then
-                    If Test.OscillateMaxFrequency <> 0 Then
+                    If Test.OscillateMinFrequency <> 0 Then
                         Plot0.XAxisMax = 1 / Test.OscillateMinFrequency
                     Else
                         Plot0.XAxisMax = 1
@@ -353,8 +353,10 @@ Partial Friend Class frmDynamic
         Try
             FilesOpened = OpenDiskFiles("File (*.scn)|*.scn", State.TestScanFile, "", True, False)
             OpenDynamicScanFile(FilesOpened)
-        Catch
+        Catch ex As Exception
             ReDim FilesOpened(0)
+            DisplayMessage(ex.Message, 0, "Warning")
+            If Not (FormOpen("Analysis") Or FormOpen("Modelling") Or FormOpen("Theory")) Then InstrumentTimer("Enabled")
         End Try
     End Sub
 
