@@ -65,8 +65,8 @@ Partial Friend Class frmDynamic
                     Test.DynamicRefTransImag = 0
                     DisplayMessage(("Note: 0Hz Spring reference stiffness: " & vbNewLine & VB6.Format(Test.DynamicRefTransReal, "###0.000#") & " mN/um"), 0, "Warning")
                     UpdateScanHeader()      'Rewritten 06/02/2005
-                    ' Only the Case Else branch passes True to include the header; Spring and
-                    ' Fluid pass False.
+                    ' UpdateScanHeader puts the header into row 0, which every branch saves. Spring
+                    ' and Fluid have shown their note, so they save without the "saved" message.
                     SaveArray2ToFile(garrScanData, State.TestScanFile, False)
                 Case "Fluid"
                     Test.DynamicRefTransReal = 0
@@ -76,7 +76,7 @@ Partial Friend Class frmDynamic
                     SaveArray2ToFile(garrScanData, State.TestScanFile, False)
                 Case Else
                     UpdateScanHeader()      'Rewritten 06/02/2005
-                    SaveArray2ToFile(garrScanData, State.TestScanFile, True) 'Include the header
+                    SaveArray2ToFile(garrScanData, State.TestScanFile, True) 'Say it is saved
             End Select
 
             UpdateWindowCaptions()
@@ -204,6 +204,12 @@ Partial Friend Class frmDynamic
         ' If the global Max Frequency is not in the Max Frequency box then choose a suitable alternative value
         If Test.OscillateMaxFrequency >= 1024 * Test.OscillateResolution Then
             Test.OscillateMaxFrequency = 1024 * Test.OscillateResolution
+        ElseIf Test.OscillateMaxFrequency >= 896 * Test.OscillateResolution Then
+            Test.OscillateMaxFrequency = 896 * Test.OscillateResolution
+        ElseIf Test.OscillateMaxFrequency >= 768 * Test.OscillateResolution Then
+            Test.OscillateMaxFrequency = 768 * Test.OscillateResolution
+        ElseIf Test.OscillateMaxFrequency >= 640 * Test.OscillateResolution Then
+            Test.OscillateMaxFrequency = 640 * Test.OscillateResolution
         ElseIf Test.OscillateMaxFrequency >= 512 * Test.OscillateResolution Then
             Test.OscillateMaxFrequency = 512 * Test.OscillateResolution
         ElseIf Test.OscillateMaxFrequency >= 256 * Test.OscillateResolution Then
@@ -212,12 +218,8 @@ Partial Friend Class frmDynamic
             Test.OscillateMaxFrequency = 128 * Test.OscillateResolution
         ElseIf Test.OscillateMaxFrequency >= 96 * Test.OscillateResolution Then
             Test.OscillateMaxFrequency = 96 * Test.OscillateResolution
-        ElseIf Test.OscillateMaxFrequency >= 72 * Test.OscillateResolution Then
-            Test.OscillateMaxFrequency = 72 * Test.OscillateResolution
         ElseIf Test.OscillateMaxFrequency >= 64 * Test.OscillateResolution Then
             Test.OscillateMaxFrequency = 64 * Test.OscillateResolution
-        ElseIf Test.OscillateMaxFrequency >= 48 * Test.OscillateResolution Then
-            Test.OscillateMaxFrequency = 48 * Test.OscillateResolution
         ElseIf Test.OscillateMaxFrequency >= 32 * Test.OscillateResolution Then
             Test.OscillateMaxFrequency = 32 * Test.OscillateResolution
         ElseIf Test.OscillateMaxFrequency >= 16 * Test.OscillateResolution Then
