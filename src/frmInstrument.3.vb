@@ -79,7 +79,7 @@ Partial Public Class frmInstrument
             sngTemp = Maximum(AxisParameters(StageToAxis("X")).StepSize, 0.1)
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 1, "#####0.00"))
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 2, "#####0.0"))
-            cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 5, "#####0"))
+            cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 5, "#####0.0"))
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 10, "#####0"))
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 100, "#####0")) '1mm =1000um, 100um = 0.1 mm
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 1000, "#####0"))
@@ -103,7 +103,7 @@ Partial Public Class frmInstrument
             sngTemp = Maximum(AxisParameters(StageToAxis("Y")).StepSize, 0.1)
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 1, "#####0.00"))
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 2, "#####0.0"))
-            cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 5, "#####0"))
+            cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 5, "#####0.0"))
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 10, "#####0"))
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 100, "#####0")) '1mm =1000um, 100um = 0.1 mm
             cmbStepSizeX.Items.Add(VB6.Format(sngTemp * 1000, "#####0"))
