@@ -379,6 +379,7 @@ Partial Public Class frmMainMenu
                             Call Wait(0.1)
                         Else
                             Call DisplayMessage("Default parameters file not found." & vbCrLf & "Cannot continue.", 0, "Error")
+                            SetupMainProgram = "Default parameters file not found."
                         End If
                     Else
                         State.SoftwareProgramKey = "Unsupported User"
@@ -801,6 +802,12 @@ Trouble:
         Exit Sub
 
 Trouble:
+        Call DisplayMessage("Could not open test parameter file." & vbCrLf & Err.Description, 0, "Attention")
+        If FormOpen("Analysis") Or FormOpen("Modelling") Or FormOpen("Theory") Then
+        Else
+            Call InstrumentTimer("Enabled")
+        End If
+        cmdOpen.Enabled = True
     End Sub
 
     Private Sub cmdCloseTest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCloseTest.Click
