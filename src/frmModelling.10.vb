@@ -41,9 +41,9 @@ Partial Friend Class frmModelling
                 ReferenceString = Test.DetailSpecimenReference & " ;" & Test.FEProbeType & ";" & Test.FEIndenterAngle & ";" & Test.FilmThickness & ";" & rExtent & ";" & zExtent & ";" & 0 & ";" & 0 & ";" & Test.FilmResidualStress & ";" & Test.FEScriptFile & ";" & Test.FEMaxLoad & ";" & Test.IndenterFriction & ";" & NumberOfLoadCases & ";" & LoadCaseMaximum
                 AuthorString = Test.DetailOperator
                 iErr = St7SetTitle(State.FEModelNumber, 0, ModelString)
-                iErr = St7SetTitle(State.FEModelNumber, 1, ProjectString)
-                iErr = St7SetTitle(State.FEModelNumber, 2, ReferenceString)
-                iErr = St7SetTitle(State.FEModelNumber, 3, AuthorString)
+                If iErr = 0 Then iErr = St7SetTitle(State.FEModelNumber, 1, ProjectString)
+                If iErr = 0 Then iErr = St7SetTitle(State.FEModelNumber, 2, ReferenceString)
+                If iErr = 0 Then iErr = St7SetTitle(State.FEModelNumber, 3, AuthorString)
             End If
             If iErr = 0 Then 'Create the nodes
                 ShowProgress(0, 7, 15, 0, 0, "", "Creating " & VB6.Format(UBound(Nodes, 2), "####0") & " nodes....", "", False)
@@ -90,14 +90,14 @@ Partial Friend Class frmModelling
                                 Connections(4) = Plates(7, i)  'Node 4
                                 iErr = St7SetElementConnection(State.FEModelNumber, 2, nPlateNumber, PropertyType, Connections(0)) 'Set the quad connections
                                 AttributeDoubles(0) = Plates(8, i)   'Local x angle
-                                iErr = St7SetPlateXAngle1(State.FEModelNumber, nPlateNumber, AttributeDoubles(0))
+                                If iErr = 0 Then iErr = St7SetPlateXAngle1(State.FEModelNumber, nPlateNumber, AttributeDoubles(0))
                                 If Plates(3, i) = 3 Then
                                     ' LoadDoubles(0) is shared by the prestress and the pressure
                                     ' load, so it is reset to the residual stress on every plate
                                     ' before the prestress call. Property 3 is the film plate
                                     ' property created below.
                                     LoadDoubles(0) = Test.FilmResidualStress
-                                    iErr = St7SetPlatePreStress3(State.FEModelNumber, nPlateNumber, nPressureLoad, LoadDoubles(0))
+                                    If iErr = 0 Then iErr = St7SetPlatePreStress3(State.FEModelNumber, nPlateNumber, nPressureLoad, LoadDoubles(0))
                                 End If
                                 If Test.FEProbeType = "Pressure" Then
                                     ' Each qualifying plate gets the negated maximum load as a
@@ -114,7 +114,7 @@ Partial Friend Class frmModelling
                                         ' radius for the pressure probe.
                                         If (N1 = Nodes(0, j) Or N2 = Nodes(0, j) Or N3 = Nodes(0, j) Or N4 = Nodes(0, j)) And N4 <> 0 Then
                                             If Abs(Nodes(2, j)) = 0 And Nodes(1, j) <= Test.FEIndenterAngle Then
-                                                iErr = St7SetPlateEdgePressure1(State.FEModelNumber, nPlateNumber, nPressureLoad, 3, LoadDoubles(0)) 'Set the plate pressure load
+                                                If iErr = 0 Then iErr = St7SetPlateEdgePressure1(State.FEModelNumber, nPlateNumber, nPressureLoad, 3, LoadDoubles(0)) 'Set the plate pressure load
                                                 If Nodes(1, j) > IndenterContactRadius Then
                                                     IndenterContactRadius = Nodes(1, j)
                                                 End If
@@ -129,6 +129,7 @@ Partial Friend Class frmModelling
 
                                     Next j
                                 End If
+                                If iErr <> 0 Then Exit For
                             Next
                             If Test.FEProbeType = "Pressure" Then
                                 ' For the pressure probe FEIndenterAngle is replaced by the
@@ -148,11 +149,12 @@ Partial Friend Class frmModelling
                                     Connections(4) = 0
                                     BeamNumber = Beams(0, i) 'New beam number from the vector
                                     PropertyType = Beams(2, i)
-                                    ' Beams whose first node is 0 are skipped.
-                                    If Beams(3, i) = 0 Or Beams(3, i) = 0 Then
+                                    ' Beams whose first or second node is 0 are skipped.
+                                    If Beams(3, i) = 0 Or Beams(4, i) = 0 Then
                                     Else
                                         iErr = St7SetElementConnection(State.FEModelNumber, 1, BeamNumber, PropertyType, Connections(0)) 'Set 3D truss element connections
                                     End If
+                                    If iErr <> 0 Then Exit For
                                 Next i
                                 If iErr = 0 Then
                                     ShowProgress(0, 10, 15, 0, 0, "", "Creating links....", "", False)
@@ -417,7 +419,7 @@ Partial Friend Class frmModelling
                         MaterialsDoubles(6) = 0
                         MaterialsDoubles(7) = 0
 
-                        iErr = St7SetPlateIsotropicMaterial(State.FEModelNumber, PropertyType, MaterialsDoubles(0))
+                        If iErr = 0 Then iErr = St7SetPlateIsotropicMaterial(State.FEModelNumber, PropertyType, MaterialsDoubles(0))
 
                         If iErr = 0 Then
                             'Nonlinear analysis set here
@@ -454,14 +456,14 @@ Partial Friend Class frmModelling
                     PropertyString = "Film"
                     PropertyType = 3
 
-                    iErr = St7NewPlateProperty(State.FEModelNumber, PropertyType, 3, 1, PropertyString)
+                    If iErr = 0 Then iErr = St7NewPlateProperty(State.FEModelNumber, PropertyType, 3, 1, PropertyString)
 
                     ' Only the modulus and Poisson's ratio are set here. Entries 2 to 7 keep the
                     ' zeros written for the specimen.
                     MaterialsDoubles(0) = Test.FilmElasticModulus
                     MaterialsDoubles(1) = Test.FilmPoissonsRatio
 
-                    iErr = St7SetPlateIsotropicMaterial(State.FEModelNumber, PropertyType, MaterialsDoubles(0))
+                    If iErr = 0 Then iErr = St7SetPlateIsotropicMaterial(State.FEModelNumber, PropertyType, MaterialsDoubles(0))
 
                     If iErr = 0 Then
                         If Test.FilmYieldStress <> 0 And optElasticPlastic.Checked = True Then
@@ -545,29 +547,29 @@ Partial Friend Class frmModelling
                                 If chkGeometry.Checked Then
 
                                     iValue = 1
-                                    iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 4, iValue)
+                                    If iErr = 0 Then iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 4, iValue)
                                 Else
                                     iValue = 0
-                                    iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 4, iValue)
+                                    If iErr = 0 Then iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 4, iValue)
                                 End If
 
                                 If optElastic.Checked Then
                                     iValue = 0
-                                    iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 2, iValue)
+                                    If iErr = 0 Then iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 2, iValue)
                                 End If
 
                                 ' Parameter 2 follows the material option buttons. If neither is
                                 ' checked it keeps its current setting.
                                 If optElasticPlastic.Checked Then
                                     iValue = 1
-                                    iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 2, iValue)
+                                    If iErr = 0 Then iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 2, iValue)
                                 End If
 
                                 iValue = 0 'Turning create or delete link stiffness array off (fast solver)
-                                iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 6, iValue)
+                                If iErr = 0 Then iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 6, iValue)
 
                                 iValue = 1 'Allow for possible singular matrix (constraint stabilisation) [Pastor, Int J. Num. Meth. Eng 2009]
-                                iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 19, iValue)
+                                If iErr = 0 Then iErr = St7SetSolverLogicalParameter(State.FEModelNumber, 19, iValue)
 
                                 'Solver tolerances (Increases speed)
                                 MaximumIterations = Setup.FEMaximumIterations
@@ -575,9 +577,9 @@ Partial Friend Class frmModelling
                                 ResidualTolerance = Setup.FEResidualTolerance
                                 ZipTolerance = Setup.FEZipTolerance
 
-                                iErr = St7SetSolverIntegerParameter(State.FEModelNumber, 5, MaximumIterations)
-                                iErr = St7SetSolverDoubleParameter(State.FEModelNumber, 4, DisplacementTolerance)
-                                iErr = St7SetSolverDoubleParameter(State.FEModelNumber, 5, ResidualTolerance)
+                                If iErr = 0 Then iErr = St7SetSolverIntegerParameter(State.FEModelNumber, 5, MaximumIterations)
+                                If iErr = 0 Then iErr = St7SetSolverDoubleParameter(State.FEModelNumber, 4, DisplacementTolerance)
+                                If iErr = 0 Then iErr = St7SetSolverDoubleParameter(State.FEModelNumber, 5, ResidualTolerance)
 
                                 If iErr = 0 Then 'Save the file
                                     LogActivity("Saving file.....", False, False, False, State.LogTextColour)
@@ -605,6 +607,7 @@ Partial Friend Class frmModelling
                                 LogActivity("Load steps error", False, False, False, Color.Red)
                             End If
                         Else
+                            iErr = 1
                             LogActivity("Script file error: " & Test.FEScriptFile, False, False, False, Color.Red)
                         End If
                     Else
