@@ -149,10 +149,12 @@ Partial Friend Class frmModelling
                                     Next
                                     ' nc counts only the plate results read without error, so
                                     ' failed reads do not dilute the average.
-                                    x = x / nc
-                                    y = y / nc
-                                    z = z / nc
-                                    nxyz = nxyz / nc
+                                    If nc > 0 Then
+                                        x = x / nc
+                                        y = y / nc
+                                        z = z / nc
+                                        nxyz = nxyz / nc
+                                    End If
                                     ' The inner Format builds the number text and the outer "@"
                                     ' mask right-aligns it. Node numbers are padded to 8
                                     ' characters and values to 12 to match the header columns.
@@ -161,7 +163,7 @@ Partial Friend Class frmModelling
                                     VB6.Format(VB6.Format(y, "0.00000E+00"), "@@@@@@@@@@@@") & _
                                     VB6.Format(VB6.Format(z, "0.00000E+00"), "@@@@@@@@@@@@") & _
                                     VB6.Format(VB6.Format(nxyz, "0.00000E+00"), "@@@@@@@@@@@@") & _
-                                    VB6.Format(0, "0.00000E+00") & _
+                                    VB6.Format(VB6.Format(0, "0.00000E+00"), "@@@@@@@@@@@@") & _
                                     VB6.Format(VB6.Format(0, "#0.00000E+00"), "@@@@@@@@@@@@"))
                                 Next
                                 FileWrite.Close()
@@ -253,7 +255,7 @@ Partial Friend Class frmModelling
 
             Else
                 mErr = St7GetSolverErrorString(iErr, eStr, 255)
-                LogActivity("Solver return error: " & eStr, False, False, False, State.LogTextColour)
+                LogActivity("Solver not run. Previous solution kept.", False, False, False, State.LogTextColour)
 
             End If
         End If
