@@ -120,7 +120,6 @@ PROC_ERR:
         End If
 
         If State.FEProgram = "ASY" Then
-            iErr = SolveModelASY()
             'Delete an abort calculation file, in case it is there from a previous unsuccessful run.
             AbortFile = ""
             ' Must give the same path that cmdStop_Click writes: the model file's folder and base
@@ -129,6 +128,7 @@ PROC_ERR:
             If My.Computer.FileSystem.FileExists(AbortFile) Then
                 My.Computer.FileSystem.DeleteFile(AbortFile)
             End If
+            iErr = SolveModelASY()
         End If
 
         ' iErr is a form-level field. For ST7 and STT it is not assigned in this handler, so the
@@ -187,6 +187,7 @@ PROC_ERR:
         If IsInitializing Then Return
         If eventSender.Checked Then
             If optSurfer.Checked Then optText.Checked = True
+            If optIBIS.Checked Then optText.Checked = True
             optSurfer.Enabled = False
             optGrapher.Enabled = True
             optIBIS.Enabled = False
@@ -289,6 +290,7 @@ PROC_ERR:
         If IsInitializing Then Return
         If eventSender.Checked Then
             If optSurfer.Checked Then optText.Checked = True
+            If optIBIS.Checked Then optText.Checked = True
             optSurfer.Enabled = False
             optGrapher.Enabled = True
             optIBIS.Enabled = False
