@@ -357,9 +357,11 @@ Partial Friend Class frmModelling
                         If FileName <> My.Application.Info.DirectoryPath & "\Strand7\Default.st7" Then
 
                             ' Here the specimen table replaces the modulus read from the plate
-                            ' material.
-                            Test.SpecimenElasticModulus = SpecimenStress1 / SpecimenStrain1
-                            Test.SpecimenYieldStress = SpecimenStress1
+                            ' material, unless its row-2 strain is zero.
+                            If SpecimenStrain1 <> 0 Then
+                                Test.SpecimenElasticModulus = SpecimenStress1 / SpecimenStrain1
+                                Test.SpecimenYieldStress = SpecimenStress1
+                            End If
 
                             ' The strain index changes only when both stress and strain differ
                             ' between rows 2 and 3. Otherwise it keeps its prior value.
