@@ -12,7 +12,7 @@ Partial Friend Class frmModelling
 #Region "Open S/T Model File"
 	''' <summary>
 	''' Loads the fixed-column model file into the node, beam, plate, link and restraint tables and
-	''' the test settings. Returns False only when the open fails, as shown by iErr.
+	''' the test settings. Returns False only when the open fails, as shown by iErr or by the reader not opening.
 	''' </summary>
 	Private Function OpenSTTModelFile(ByRef FileName As String) As Boolean
         Dim k As Integer, ks As Integer, ls As Integer, lc As Integer, ns As Integer
@@ -43,8 +43,14 @@ Partial Friend Class frmModelling
         ' leaves the arrays empty.
         InitialiseArrays(True, True, True, True, True)     'Nodes, Links, Freedoms, Beams, Plates
 
-        ofile = My.Computer.FileSystem.OpenTextFileReader(State.FEModelFile)
-        If iErr = 0 Then                                        'OK
+        ofile = Nothing
+        Try
+            ofile = My.Computer.FileSystem.OpenTextFileReader(State.FEModelFile)
+        Catch ex As Exception
+            ofile = Nothing
+        End Try
+        If iErr = 0 AndAlso ofile IsNot Nothing Then                                        'OK
+            Try
             messg = "Model file opened: " & Trim(State.FEModelFile)
             LogActivity(messg, False, False, False, State.LogTextColour)
 
@@ -257,7 +263,6 @@ Partial Friend Class frmModelling
                         Case "/ PLATE LO"
                             pn = 0
                             tline = ofile.ReadLine      'read first line
-                            nPlate = 0
                             Do While True
                                 tline = ofile.ReadLine      'read line
                                 If tline = "" Then Exit Do
@@ -469,8 +474,10 @@ Partial Friend Class frmModelling
                 Loop
             End If
 
-            ofile.Close()
-            ofile = Nothing
+            Finally
+                ofile.Close()
+                ofile = Nothing
+            End Try
 
             success = True              'signal OK
         Else                                    'Open failed
