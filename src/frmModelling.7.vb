@@ -80,6 +80,7 @@ Partial Friend Class frmModelling
 			If My.Computer.FileSystem.FileExists(NodeFile) Then
 				ThisFile = My.Computer.FileSystem.OpenTextFileReader(NodeFile)
 				LogActivity("Node file opened: " & Trim(NodeFile), False, False, False, State.LogTextColour)
+				Try
 				nNode = 0
 				Dim i, nh As Integer
 				Dim Y, Z As Single
@@ -130,7 +131,9 @@ Partial Friend Class frmModelling
 				For nh = 1 To UBound(Nodes, 2)
 					If Nodes(0, nh) > MaxNodeNumber Then MaxNodeNumber = Nodes(0, nh)
 				Next nh
+				Finally
 				ThisFile.Close()
+				End Try
 			End If
 
 			'    put the model data into array         'Plates'
