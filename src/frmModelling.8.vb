@@ -81,6 +81,7 @@ Partial Friend Class frmModelling
             nNode = 0
             L = 0
             nPlate = 0
+            Try
             Do While LogText.EndOfStream = False
                 InputLine = LogText.ReadLine
                 If InputLine = "" Then       'Blank (filter)
@@ -195,7 +196,9 @@ Partial Friend Class frmModelling
 
                 End If
             Loop
-            LogText.Close()
+            Finally
+                LogText.Close()
+            End Try
 
             'Get the maximum Node Number
             MaxNodeNumber = 0
@@ -244,7 +247,7 @@ Partial Friend Class frmModelling
 
         If My.Computer.FileSystem.FileExists(ScriptFile) Then 'open the script file (external file) and read it line by line
 
-            My.Computer.FileSystem.CopyFile(ScriptFile, Test.FEScriptFile, True)
+            If Not String.Equals(System.IO.Path.GetFullPath(ScriptFile), System.IO.Path.GetFullPath(Test.FEScriptFile), StringComparison.OrdinalIgnoreCase) Then My.Computer.FileSystem.CopyFile(ScriptFile, Test.FEScriptFile, True)
 
             txtFEScriptFile.Text = FormatCaption("", Test.FEScriptFile, 40)
 
