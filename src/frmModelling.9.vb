@@ -224,8 +224,8 @@ Partial Friend Class frmModelling
                     'Now assign film properties
                     PropertyType = 3
                     ' A plate becomes film (property 3) when any one of its nodes lies less than
-                    ' the film thickness from the surface. Plates whose fourth node entry is zero
-                    ' always stay substrate. Every node is scanned for every plate, so the cost is
+                    ' the film thickness from the surface. A fourth node entry of zero is not
+                    ' matched, so three-node plates use their first three nodes. Every node is scanned for every plate, so the cost is
                     ' plates times nodes.
                     For k = 1 To UBound(Plates, 2)
                         ShowProgress(0, 2, 15, 0, 0, "", "Setting plate properties: " & VB6.Format(k, "####0"), "", False)
@@ -234,7 +234,7 @@ Partial Friend Class frmModelling
                         N3 = Plates(6, k)
                         N4 = Plates(7, k)
                         For C = 1 To UBound(Nodes, 2)
-                            If (N1 = Nodes(0, C) Or N2 = Nodes(0, C) Or N3 = Nodes(0, C) Or N4 = Nodes(0, C)) And N4 <> 0 Then
+                            If N1 = Nodes(0, C) Or N2 = Nodes(0, C) Or N3 = Nodes(0, C) Or (N4 = Nodes(0, C) And N4 <> 0) Then
                                 If Math.Abs(Nodes(2, C)) < Test.FilmThickness Then
                                     Plates(3, k) = PropertyType
                                     Exit For
@@ -466,9 +466,9 @@ Partial Friend Class frmModelling
                 ShowProgress(0, 5, 15, 0, 0, "", "Writing file....", "", False)
             End If
 
-            ' True is returned whenever a model file name is set, and the cancel flag is reset on
-            ' the way out.
-            PrepareModelFile = True
+            ' True is returned when a model file name is set and the build was not cancelled, and
+            ' the cancel flag is reset on the way out.
+            PrepareModelFile = Not gblProcessCancelled
             gblProcessCancelled = False
         Else
             PrepareModelFile = False
