@@ -72,8 +72,8 @@ Partial Friend Class frmModelling
 
         ' The load-case range is clamped to 1..NumberOfLoadCases. A start after the finish is
         ' kept, and the step becomes -1 so the loops run backwards.
-        LoadCaseStart = Maximum(1, Val(txtLoadCaseStart.Text))
-        LoadCaseFinish = Minimum(NumberOfLoadCases, Val(txtLoadCaseFinish.Text))
+        LoadCaseStart = Maximum(1, Minimum(NumberOfLoadCases, Val(txtLoadCaseStart.Text)))
+        LoadCaseFinish = Maximum(1, Minimum(NumberOfLoadCases, Val(txtLoadCaseFinish.Text)))
 
         If LoadCaseStart <= LoadCaseFinish Then
             LoadCaseStep = 1
@@ -348,6 +348,7 @@ Partial Friend Class frmModelling
 
                         Else
                             LogActivity("No load cases found: " & Trim(ResultsFile), False, False, True, Color.Red)
+                            gblProcessCancelled = True
                         End If
                     End If
                     If (optStresses.Checked Or optSurface.Checked Or optAxis.Checked) And iErr = 0 Then
@@ -492,6 +493,7 @@ Partial Friend Class frmModelling
                             iErr = 0
                         Else
                             LogActivity("No load cases found: " & Trim(ResultsFile), False, False, True, Color.Red)
+                            gblProcessCancelled = True
                         End If
                     End If
 
