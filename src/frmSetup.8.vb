@@ -163,7 +163,7 @@ localErr:
 
 		gblProcessCancelled = False
 		frmInstrument.Visible = True
-		frmMainMenu.cmdSetup.Enabled = True
+		frmMainMenu.cmdSetup.Enabled = (State.SoftwareSecurityAccess = "Admin")
 		frmMainMenu.cmdSetup.Focus()
 		InstrumentTimer("Enabled")
 		eventArgs.Cancel = Cancel
@@ -200,7 +200,9 @@ localErr:
                 ' Tolerance is a percent of sensor range over comparator gain, × 1000. E.g. 5%,
                 ' range 100, gain 2 gives "+-2500.0 nm". A zero channel gain leaves the label
                 ' unchanged.
-                lblDepthToleranceBand.Text = VB6.Format(Val(txtDepthTareTolerance.Text) / 100 * DepthSensor.SensorRange / Actuator.ComparatorGain * 1000, "+-##0.0 nm")
+                If DepthSensor.ChannelAmpGain <> 0 Then
+                    lblDepthToleranceBand.Text = VB6.Format(Val(txtDepthTareTolerance.Text) / 100 * DepthSensor.SensorRange / Actuator.ComparatorGain * 1000, "+-##0.0 nm")
+                End If
             Else
                 If DepthSensor.ChannelAmpGain <> 0 Then
                     lblDepthToleranceBand.Text = VB6.Format(Val(txtDepthTareTolerance.Text) / 100 * DepthSensor.SensorRange / Actuator.ComparatorGain * 1000, "+-##0.000 nm")
@@ -243,8 +245,12 @@ localErr:
             If DepthSensor.ChannelAmpGain <> 0 Then
                 tmpDepth = DepthSensor.ControlMethodAdjustment * (Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts)) * Val(txtDepthRange.Text) / Actuator.ComparatorGain * 1000
                 ' Depth is appended to the force text, so force must be written first. With a zero
-                ' force gain it is appended to whatever the label already held.
-                lblComparatorWindow.Text = lblComparatorWindow.Text & " " & VB6.Format(tmpDepth, "+-#0.000") & " nm"
+                ' force gain the depth text stands alone.
+                If ForceSensor.ChannelAmpGain <> 0 Then
+                    lblComparatorWindow.Text = lblComparatorWindow.Text & " " & VB6.Format(tmpDepth, "+-#0.000") & " nm"
+                Else
+                    lblComparatorWindow.Text = VB6.Format(tmpDepth, "+-#0.000") & " nm"
+                End If
             End If
         End If
 
@@ -308,7 +314,11 @@ localErr:
 
             If DepthSensor.ChannelAmpGain <> 0 Then
                 tmpDepth = DepthSensor.ControlMethodAdjustment * (Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts)) * Val(txtDepthRange.Text) / Actuator.ComparatorGain * 1000
-                lblComparatorWindow.Text = lblComparatorWindow.Text & " " & VB6.Format(tmpDepth, "+-#0.000") & " nm"
+                If ForceSensor.ChannelAmpGain <> 0 Then
+                    lblComparatorWindow.Text = lblComparatorWindow.Text & " " & VB6.Format(tmpDepth, "+-#0.000") & " nm"
+                Else
+                    lblComparatorWindow.Text = VB6.Format(tmpDepth, "+-#0.000") & " nm"
+                End If
             End If
         End If
     End Sub
