@@ -76,7 +76,7 @@ Partial Friend Class frmStatic
                     If IsNumeric(txtWearVelocity.Text) Then
                         If Val(txtWearVelocity.Text) <> 0 Then
                             Test.WearVelocity = Val(txtWearVelocity.Text)
-                            txtAcquisitionHoldAtMaximum.Text = Maximum(Int(Math.Abs(Val(txtWearTraverse.Text) / Val(txtWearVelocity.Text)) - 2), 1)
+                            txtAcquisitionHoldAtMaximum.Text = Maximum(Int(Math.Abs(Val(txtWearTraverse.Text) / Val(txtWearVelocity.Text))), 1)
                         End If
                     End If
                 End If
@@ -434,8 +434,8 @@ Partial Friend Class frmStatic
 	Private Sub txtwearTraverse_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtWearTraverse.TextChanged
         If Not IsInitializing Then
             If txtWearTraverse.Text <> "" Then
+                Test.WearTraverse = Val(txtWearTraverse.Text)
                 If Val(txtWearVelocity.Text) <> 0 Then
-                    Test.WearTraverse = Val(txtWearTraverse.Text)
                     If Test.WearTraverse <> 0 Then
                         If Test.WearEnable = True Then
                             ' Wear hold time has no 2-second deduction. Traverse 100 and velocity
