@@ -135,6 +135,17 @@ ErrorHandler:
 		' only at the end.
 		IsInitializing = True
 
+		cmbAcquisitionControlMethod.Items.Clear()
+		cmbAcquisitionProgression.Items.Clear()
+		cmbAcquisitionLoadRateMethod.Items.Clear()
+		cmbPositionDirection.Items.Clear()
+		cmbCantileverType.Items.Clear()
+		cmbScratchDirection.Items.Clear()
+		cmbFReference.Items.Clear()
+		cmbDReference.Items.Clear()
+		cmbPositionRecordedPosition.Items.Clear()
+		cmbIndenterType.Items.Clear()
+
 		' Force is always item 0. The later items depend on licences, so the index of Depth, MEMS
 		' or Rheology is not fixed.
 		cmbAcquisitionControlMethod.Items.Add((("Force")))
