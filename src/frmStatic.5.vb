@@ -52,7 +52,7 @@ Partial Friend Class frmStatic
 
         ' The offsets are applied and then every axis is zeroed, so the offset point becomes the
         ' origin for the map that follows.
-        If Test.PositionOffsetX <> 0 Or Test.PositionOffsetY <> 0 And Test.PositionMethod <> "Map" Then
+        If (Test.PositionOffsetX <> 0 Or Test.PositionOffsetY <> 0) And Test.PositionMethod <> "Map" Then
             If DisplayMessage("Move stages by offset amount?" & Chr(13) & Chr(10) & "X: " & Test.PositionOffsetX & ", Y: " & Test.PositionOffsetY & " um", 4, "Attention") = MsgBoxResult.Yes Then
                 Call MoveStage("X", Test.PositionOffsetX, AxisParameters(StageToAxis("X")).ServoTime, False, True, False, True)
                 Call MoveStage("Y", Test.PositionOffsetY, AxisParameters(StageToAxis("Y")).ServoTime, False, True, False, True)
@@ -94,7 +94,7 @@ Partial Friend Class frmStatic
                     If intIndex = UBound(garrLayout, 2) And Not Test.PositionReturn Then Exit For
 
                     If intIndex < UBound(garrLayout, 2) Then
-                        If DisplayMessage("At location (" & State.CurrentX & "," & State.CurrentY & "," & State.CurrentZ & ")" & Chr(13) & Chr(10) & "Next position is: (" & garrLayout(1, intIndex + 1) & "," & garrLayout(2, intIndex + 1) & "," & garrLayout(4, intIndex + 1) & ")" & Chr(13) & Chr(10) & "Continue or Cancel", MsgBoxStyle.OKCancel, "Map File Review") = MsgBoxResult.Cancel Then
+                        If DisplayMessage("At location (" & State.CurrentX & "," & State.CurrentY & "," & State.CurrentZ & ")" & Chr(13) & Chr(10) & "Next position is: (" & garrLayout(1, intIndex + 1) & "," & garrLayout(2, intIndex + 1) & "," & garrLayout(3, intIndex + 1) & ")" & Chr(13) & Chr(10) & "Continue or Cancel", MsgBoxStyle.OKCancel, "Map File Review") = MsgBoxResult.Cancel Then
                             gblProcessCancelled = True
                             Exit For
                         End If
@@ -242,6 +242,8 @@ Exit_Here:
 
 Err_Handler:
         LogEvent("cmdBrowseMapFile_Click: " & Err.Description, EventLogEntryType.Error)
+        DisplayMessage("Map file could not be loaded: " & Err.Description, 0, "Warning")
+        InstrumentTimer("Enabled")
     End Sub
 
     Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
