@@ -16,6 +16,7 @@ Partial Friend Class frmStatic
 
         ' Switches on the combo text, not on Test.IndenterType. A text with no matching case
         ' leaves the panels, labels and picture as they were.
+        Dim oldImage As System.Drawing.Image = imgIndenter.Image
         Select Case (cmbIndenterType.Text)
 
             Case "Sphere"
@@ -333,6 +334,7 @@ Partial Friend Class frmStatic
                 lblm.Visible = False
 
         End Select
+        If oldImage IsNot Nothing AndAlso oldImage IsNot imgIndenter.Image Then oldImage.Dispose()
 
     End Sub
 
