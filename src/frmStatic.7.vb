@@ -8,7 +8,7 @@ Partial Friend Class frmStatic
 
     Private Function CalculateLoadDisplacementCurve(ByVal ShowPlot As Boolean) As Boolean
         On Error GoTo ErrorHandler
-        ' Set first, so the function returns True on every path, including errors.
+        ' Set first, so the function returns True on every path except errors.
         CalculateLoadDisplacementCurve = True
         If IsInitializing Then Exit Function
         ' The table and the sensor maxima are overwritten, so projection runs only while idle.
@@ -169,6 +169,7 @@ ErrorHandler:
             GotoForcePrev = 0
             scaleFac = 0
         End If
+        CalculateLoadDisplacementCurve = False
         Exit Function
     End Function
 
