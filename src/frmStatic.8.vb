@@ -92,9 +92,9 @@ Partial Friend Class frmStatic
 
                     State.TestIsRunning = True
 
-                    ' The first number comes from the last three characters of the previous data
-                    ' file name. If those are not digits, Val gives 0, and the count stays 0 until
-                    ' an increment succeeds.
+                    ' The first number comes from the last three characters of the data file name
+                    ' that PreparedForTest set to the next free number. If those are not digits,
+                    ' Val gives 0, and the count stays 0 until an increment succeeds.
                     If intCount = 0 Then
                         'Retrieving data so don't have to manually alter the data number
                         'way of finding what number to add onto the end of the filename without using a file counter to keep track of files.
@@ -118,17 +118,17 @@ Partial Friend Class frmStatic
 
                     LogLayoutArray(lngLayoutCounter)
 
-                    'carry out a single test increment
-                    State.TestIsCancelled = Not ScheduledTest(lngLayoutCounter)
-
-                    ' This check follows the test but comes before the save. An increment numbered
-                    ' above 999 is run, but it is neither saved nor flagged in the map.
+                    ' This check comes before the test. An increment numbered above 999 is not
+                    ' run, saved or flagged in the map.
                     If intCount > 999 Then
                         LogActivity("File limit exceeded.", False, True, False, System.Drawing.Color.Red)
                         DisplayMessage("File limit exceeded", 0, "Error")
                         State.TestIsCancelled = True
                         Exit For
                     End If
+
+                    'carry out a single test increment
+                    State.TestIsCancelled = Not ScheduledTest(lngLayoutCounter)
 
                     If Not State.TestIsCancelled Then
 
