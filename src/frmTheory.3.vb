@@ -83,7 +83,7 @@ Partial Friend Class frmTheory
 		' The plastic contact radius follows from hardness = Load / (pi a^2). Example: Load = 10,
 		' hardness = 1 gives about 1.78. It is shown only once the elastic mean pressure reaches
 		' the hardness.
-		If MeanStress >= Test.SpecimenHardness Then
+		If Test.SpecimenHardness > 0 And MeanStress >= Test.SpecimenHardness Then
 			txtPlastica.Text = VB6.Format(Sqrt(Load / Test.SpecimenHardness / System.Math.PI), "Scientific")
 			lblPlasticpm.Text = txtSpecimenHardness.Text
 		Else
@@ -284,7 +284,9 @@ ErrorHandler:
 	''' </summary>
 	Public Function StressAngle(ByRef SigmaR As Single, ByRef SigmaZ As Single, ByRef ShearRZ As Single) As Single
 		
-		If ShearRZ < 0 Then
+		If ShearRZ = 0 Then
+			If SigmaR >= SigmaZ Then StressAngle = 0 Else StressAngle = 90
+		ElseIf ShearRZ < 0 Then
 			StressAngle = System.Math.Atan( - (SigmaR - SigmaZ) / (2 * ShearRZ) - Sqrt(((SigmaR - SigmaZ) / (2 * ShearRZ)) ^ 2 + 1)) * 360 / (2 * System.Math.PI)
 		Else
 			StressAngle = System.Math.Atan( - (SigmaR - SigmaZ) / (2 * ShearRZ) + Sqrt(((SigmaR - SigmaZ) / (2 * ShearRZ)) ^ 2 + 1)) * 360 / (2 * System.Math.PI)
