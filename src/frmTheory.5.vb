@@ -5,7 +5,7 @@ Partial Friend Class frmTheory
 	Inherits System.Windows.Forms.Form
 
     Function CalculateStressMagnitudes(ByRef IndenterType As String, ByRef rVal As Single, ByRef zVal As Single, ByRef SigmaAngle As Single, ByRef WeightingFactor As Single, ByRef ResultString As String) As Boolean
-        ' Any error exits silently, so ResultString may hold only the columns appended before the
+        ' Any error returns False, and ResultString may hold only the columns appended before the
         ' failure.
         On Error GoTo ErrorHandler
 
@@ -76,9 +76,11 @@ Partial Friend Class frmTheory
             ResultString = ResultString & Octahedral & ","
         End If
 
+        CalculateStressMagnitudes = True
         Exit Function
 
 ErrorHandler:
+        CalculateStressMagnitudes = False
 	End Function
 
     Private Sub SSTab1_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SSTab1.SelectedIndexChanged
