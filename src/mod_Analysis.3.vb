@@ -75,10 +75,11 @@ Partial Module mod_Analysis
                             ReDim Params(2)
                             Call PolyRegression(garrAnalysisData, Params, R, "None")
                             C = Params(2) : B = Params(1) : A = Params(0)
-                            ' All-zero coefficients are reported as too few points, but the run is
-                            ' not cancelled and the zero coefficients are still stored.
+                            ' All-zero coefficients are reported as too few points and the run is
+                            ' cancelled, so they are not stored.
                             If Params(2) = 0 And Params(1) = 0 And Params(0) = 0 Then
                                 State.Msg_AbortMessage = State.Msg_AbortMessage & " Step 1. Insufficient number of points for regression." & vbNewLine
+                                gblProcessCancelled = True
                             End If
                         Else
                             State.Msg_AbortMessage = State.Msg_AbortMessage & " Step 1. Insufficient number of points for regression." & vbNewLine
