@@ -186,7 +186,7 @@ Partial Module mod_Analysis
                         frmData.txtData.Text = frmData.txtData.Text & " n2: " & VB6.Format(Test.CreepViscosity2, "0.00E+000") & " GPas" & Chr(13) & Chr(10)
                     End If
                     frmData.txtData.Text = frmData.txtData.Text & " R: " & VB6.Format(Correlation, "0.0###") & Chr(13) & Chr(10)
-                    If CreepModel = "Voigt-3" Or CreepModel = "Voigt-4" Then frmData.txtData.Text = frmData.txtData.Text & " N: " & VB6.Format(n, "0.0###") & Chr(13) & Chr(10)
+                    If CreepModel = "Voigt-3" Or CreepModel = "Voigt-4" Then frmData.txtData.Text = frmData.txtData.Text & " N: " & VB6.Format(Test.CreepIterations, "0.0###") & Chr(13) & Chr(10)
                 End If
                 If Animate Then PrintFittedData(State.PlotCurrent)
                 CreepCalc = True
