@@ -22,7 +22,8 @@ Partial Module mod_Analysis
         Dim PointIndex As Integer
         Dim NumberOfPoints As Integer
         Dim IterCount As Integer
-        Dim IterCount2 As Integer 'counts the optimisation passes
+        Dim IterCount2 As Integer 'picks the method of the optimisation pass
+        Dim PassCount As Integer 'counts the optimisation passes
         Dim [ParamArray]() As Single
         Dim k, m, mn As Single
         Dim skAvg As Single
@@ -487,8 +488,9 @@ Partial Module mod_Analysis
                     End Select
                     'end of analysis selection
 
-                    If Not Optimise Or Optimise And m_Flag Or IterCount2 > 20 Then Exit Do
+                    If Not Optimise Or Optimise And m_Flag Or PassCount > 20 Then Exit Do
                     IterCount2 = IterCount2 + 1
+                    PassCount = PassCount + 1
                 Loop
 
                 If Not gblProcessCancelled Then
