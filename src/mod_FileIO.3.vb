@@ -34,6 +34,7 @@ Partial Module mod_FileIO
                 ' were read before it. Adding, removing or reordering any read, including the
                 ' ignored ones, shifts every later field.
                 Inp = My.Computer.FileSystem.OpenTextFileReader(ReadFile)
+                Try
 
                 '[Detail]
                 Test.DetailTitle = ReadRecord(Inp.ReadLine, 1, ",")
@@ -390,8 +391,10 @@ Partial Module mod_FileIO
                 End If
 
 
+                Finally
                 Inp.Close()
                 Inp = Nothing
+                End Try
 
 
             End If
