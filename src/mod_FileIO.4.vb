@@ -238,9 +238,15 @@ Partial Module mod_FileIO
 
 Err_Handler:
         ' ProcessError's result picks the recovery. A result of 5 carries on with the statement
-        ' after the one that failed. Any other result re-runs the failing statement, so an error
-        ' that keeps recurring repeats until the handler returns 5.
-        If ProcessError(Err.Number, Err.Description, Err.Source, "Test Parameters") = 5 Then Resume Next Else Resume 'Show message, ignore options
+        ' after the one that failed, but when the file could not be opened there is no writer, so
+        ' the save ends there. Any other result re-runs the failing statement, so an error that
+        ' keeps recurring repeats until the handler returns 5.
+        If ProcessError(Err.Number, Err.Description, Err.Source, "Test Parameters") = 5 Then
+            If ProfileFile Is Nothing Then Exit Sub
+            Resume Next
+        Else
+            Resume 'Show message, ignore options
+        End If
     End Sub
 #End Region
 
