@@ -188,10 +188,9 @@ Partial Module mod_FileIO
 						If .StagePolarity = 0 Then .StagePolarity = 1
 					End If
 
-                    ' True only when the missing .ini was replaced by its .par twin, or when
-                    ' ReadFile is literally "Motion.par". A .par file has no second gain set, so
+                    ' True for any .par file. A .par file has no second gain set, so
                     ' the secondary gains copy the primary ones.
-                    If ReadFile = default_par_filename Then
+                    If UCase(Right(ReadFile, 3)) = "PAR" Then
                         .KP2 = .kp
                         .KI2 = .ki
                         .KD2 = .kd
@@ -219,6 +218,10 @@ Partial Module mod_FileIO
 ErrHandler: 
 		
 		ProcessError(Err.Number, Err.Description, Err.Source, catErrHandler)
+		If Not MotionParameterFile Is Nothing Then
+			MotionParameterFile.Close()
+			MotionParameterFile = Nothing
+		End If
 		
 	End Sub
 	
