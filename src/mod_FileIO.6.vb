@@ -110,12 +110,12 @@ Err_Handler:
     'Routine to read contents of file containing a waveform
     '*********************************************************************************************
     Public Function ReadWaveFile(ByRef ReadFile As String) As Boolean
-        ' This always returns True, even when the read fails or ReadFile is empty. An empty name
+        ' This returns the result of the read, and False when ReadFile is empty. An empty name
         ' leaves garrWaveForm unchanged.
-        ReadWaveFile = True
+        ReadWaveFile = False
 
         If ReadFile <> "" Then
-            ReadArray1FromFile(garrWaveForm, ReadFile, True)
+            ReadWaveFile = ReadArray1FromFile(garrWaveForm, ReadFile, True)
         End If
     End Function
 
@@ -213,6 +213,7 @@ Err_Handler:
 Err_Handler:
         ios = mod_Utilities.ProcessError(Err.Number, Err.Description, Err.Source, "Saving plot data")
         If ios = vbIgnore Then Resume Next
+        If Not iosWrite Is Nothing Then iosWrite.Close()
     End Sub
 
     Public Function OpenDiskFile(ByVal FilterString As String, ByVal DefaultFileName As String, Optional ByVal DefaultFolderName As String = "", Optional ByVal MustExist As Boolean = True, Optional ByVal PathReturn As Boolean = True) As String
@@ -348,9 +349,9 @@ Err_Handler:
                 Setup.SoftwareDataFolder = CallingFolder
             End If
         Else
-            ' A cancelled dialog still returns its FileNames, so callers cannot tell a cancel
+            ' A cancelled dialog returns one unset element, so callers can tell a cancel
             ' apart from a selection by checking for Nothing.
-            ReturnValue = frmMainMenu.dlgFileFolderOpen.FileNames()
+            ReturnValue = New String(0) {}
         End If
         If PathReturn = True Then
             'When file path returned, revert to original application data folder
@@ -429,6 +430,7 @@ Err_Handler:
         Dim FileSize As Single
         Dim ios As Integer
 
+        On Error GoTo Err_Handler
         ReadArray1FromFile = False
         If ReadFile <> "" Then
             If My.Computer.FileSystem.FileExists(ReadFile) = True Then
@@ -467,7 +469,7 @@ Err_Handler:
                         Else
                             ' CShort rounds to the nearest even whole number, so "12.5" becomes 12
                             ' and "13.5" becomes 14. A value outside -32768 to 32767, such as
-                            ' "40000", raises an overflow error that passes back to the caller.
+                            ' "40000", raises an overflow error that is handled by Err_Handler.
                             ArrayName(Count) = CShort(Val(CurrentLine))
                         End If
                     End If
@@ -503,6 +505,8 @@ Err_Handler:
 Err_Handler:
         ios = mod_Utilities.ProcessError(Err.Number, Err.Description, Err.Source, "reading file")
         If ios = vbIgnore Then Resume Next
+        ReadArray1FromFile = False
+        If Not MyData Is Nothing Then MyData.Close()
     End Function
 
 End Module
