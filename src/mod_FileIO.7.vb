@@ -163,6 +163,9 @@ ErrorHandler:
                     'read the source file
                     For nR = 0 To FieldCount
                         FromFileRecord = fh.ReadLine
+                        Do While Len(FromFileRecord) = 0 And Not fh.EndOfStream
+                            FromFileRecord = fh.ReadLine
+                        Loop
                         DisplayString = 1
                         If Len(FromFileRecord) Then 'if not a blank line
                             For nL = 0 To LayerCount
@@ -465,6 +468,13 @@ ErrorHandler:
                 GetRelativePath = DirPath
             ElseIf RelativePath = UBound(nf) And nf(RelativePath) = nt(RelativePath) Then
                 RelativeString = ""
+                For ExitCounter = RelativePath + 1 To UBound(nt)
+                    If RelativeString = "" Then
+                        RelativeString = ".."
+                    Else
+                        RelativeString = "..\" + RelativeString
+                    End If
+                Next ExitCounter
             Else
                 For ExitCounter = RelativePath + 1 To UBound(nf)
                     If ExitCounter = RelativePath + 1 Then
@@ -532,9 +542,9 @@ ErrorHandler:
 
         FI = My.Computer.FileSystem.GetFileInfo(FileName)
         ExtensionString = FI.Extension
-        ' This drops the leading dot, so "a.csv" gives "csv". It assumes the name has an
-        ' extension.
-        GetExtensionName = VB.Right(ExtensionString, Len(ExtensionString) - 1)
+        ' This drops the leading dot, so "a.csv" gives "csv". A name without an extension
+        ' gives an empty string.
+        GetExtensionName = Mid(ExtensionString, 2)
 
     End Function
 
