@@ -26,6 +26,7 @@ Partial Module mod_FileIO
             ' including discarded ones, so adding, removing or reordering a read shifts every
             ' later field onto the wrong property.
             fNum = My.Computer.FileSystem.OpenTextFileReader(ReadFile)
+            Try
             Setup.InstrumentOwner = ReadRecord(fNum.ReadLine, 1, ",")
             ''''''''''''''''''''''''''''''''''''''
             'Instrument description block
@@ -160,7 +161,7 @@ Partial Module mod_FileIO
             sngVersion = ReadRecord(fNum.ReadLine, 1, ",") '-----Used only for reading older setup file format
             DepthSensor.VoltsSurface = Val(ReadRecord(fNum.ReadLine, 1, ",")) '--Depth sensor voltage to reference surface level
             Setup.DefaultBatchDelay = ReadRecord(fNum.ReadLine, 1, ",") '---Delay between dips of a multi-dip data file (minutes)
-            DepthSensor.SensorReference = Val(ReadRecord(fNum.ReadLine, 1, ","))
+            DepthSensor.SensorReference = ReadRecord(fNum.ReadLine, 1, ",")
             
             ''''''''''''''''''''''''''''''''''''''
             'Stage information block
@@ -320,7 +321,10 @@ Partial Module mod_FileIO
             End If
             ' The reader is closed before the validation below, which works only on the values
             ' already loaded.
-            fNum.Close(): fNum = Nothing
+            Finally
+                fNum.Close()
+            End Try
+            fNum = Nothing
             'Correct for invalid times for Windows timer control
             If Setup.SensorSettlingTime > 4 Or Setup.SensorSettlingTime < 0 Then
                 If Setup.SoftwareApplication = "UMIS" Then Setup.SensorSettlingTime = 1
