@@ -1602,11 +1602,11 @@ Module mod_IOtech
     For Cntr = 1 To UBound(garrWaveForm)
       garrWaveFormVB6(Cntr - 1) = garrWaveForm(Cntr)
     Next Cntr
-    ' Multiplication binds before the addition, so this is Frequency * (samples - 1) + 1, rounded
-    ' by CInt. For example, 100 samples (UBound 99) at Frequency 10 give 991. The Immediate branch
+    ' This is Frequency times the sample count, rounded by CInt. For example, 100 samples
+    ' (UBound 99) at Frequency 10 give 1000. The Immediate branch
     ' uses it as the wave frequency. The Synchronised branch passes it as the update count of the
     ' wave mode instead.
-    WaveFreq = CInt(Frequency * UBound(garrWaveFormVB6) + 1)
+    WaveFreq = CInt(Frequency * (UBound(garrWaveFormVB6) + 1))
     Status = VBdaqDacSetOutputMode(IHandle, DaqTypeAnalogLocal, DACSpec, 1)
     ' The sample count passed is the full copied length, UBound+1.
     Status = VBdaqDacWaveSetBuffer(IHandle, DaqTypeAnalogLocal, CInt(DACSpec), garrWaveFormVB6, UBound(garrWaveFormVB6) + 1, 0)
