@@ -95,11 +95,11 @@ Module mod_LowLevel
                                 InitialiseAIReaderChannels()
                                 InitialiseAIReader()
                                 InitialiseAIScannerChannels()
+                                OpenIOInterface = True
                             End If
                             If Setup.SoftwareApplication = "UMIS" Then
                                 Call SetReedSwitches("ON")
                             End If
-                            OpenIOInterface = True
                         Else
                             'Fail
                         End If
@@ -303,7 +303,7 @@ Module mod_LowLevel
             Case "NI6221"
                 InitialiseAIScanner = NIDaqMXInitialiseAIScanner(MaxFrequency, MinFrequency, Resolution)
         End Select
-        InitialiseAIScanner = True
+        If Setup.IOBrand = "(None)" Then InitialiseAIScanner = True
 
     End Function
 
