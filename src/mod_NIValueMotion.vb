@@ -129,7 +129,7 @@ ErrorHandler:   'No NI board installed
             PositionMode = True    ' Use relative moves (not Absolute moves)
 
             ' Set Encoder direction for axes
-            Select Case Axis + 1
+            Select Case Axis
                 Case 0 ' X
                     MotorMask = CShort(ServoOn)
 
@@ -508,10 +508,9 @@ ErrorHandler:
         If State.StageError = False Then ' This timer can run while we are in the error handler
             Status = read_lim_stat(gblNIBoardID, LimitSwitchStatus)
 
-            ' Status is a Short. A value outside 0 to 255 makes CByte raise an OverflowException,
-            ' and this function has no error handler.
-            LimitStatus = CByte(Status)
-            If LimitStatus Then ' To prevent subsequent errors
+            ' LimitStatus keeps the switch byte as read, before any flags are ORed in.
+            LimitStatus = LimitSwitchStatus
+            If Status Then ' To prevent subsequent errors
                 State.StageErrorString = "Error reading limit switch status"
                 State.StageError = True
             Else
