@@ -234,7 +234,7 @@ Partial Module mod_ScheduledTest
                                 ' fraction of 0 gives exactly the initial contact. A request
                                 ' whose magnitude falls below the initial contact is raised to
                                 ' it and a warning is logged.
-                                If Math.Abs(OptionRangeValue * (ParameterMaximum - InitialContactForce) + Test.AcquisitionInitialContactForce) < Math.Abs(InitialContactForce) Then
+                                If Math.Abs(OptionRangeValue * (ParameterMaximum - InitialContactForce) + InitialContactForce) < Math.Abs(InitialContactForce) Then
                                     LoadIncrementSetting = InitialContactForce
                                     Call LogActivity("Warning: Requested load < Initial contact.", , False, True, State.LogTextColour)
                                 Else
@@ -1368,7 +1368,7 @@ Partial Module mod_ScheduledTest
                     'Capture data from contact buffer array
                     For CounterContactPoints = 0 To UBound(garrContactBuffer, 2)
                         ' Check for data present
-                        If IsNumeric(garrContactBuffer(0, CounterContactPoints)) Then
+                        If IsNumeric(garrContactBuffer(0, CounterContactPoints)) AndAlso garrContactBuffer(0, CounterContactPoints) <> 0 Then
 
                             CounterScratchPrescanCalibrationPoints = UBound(garrReadData, 2) + 1
                             ReDim Preserve garrReadData(30, CounterScratchPrescanCalibrationPoints)
