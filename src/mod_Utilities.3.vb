@@ -295,9 +295,9 @@ Partial Module mod_Utilities
 
         [DecImal] = NumberToConvert
 
-        ' Hex rounds to a whole number, and the format pads a one-digit result to two digits, so 5
+        ' Hex rounds to a whole number, and a one-digit result is padded to two digits, so 5
         ' gives "05" and then "00000101". Characters outside 0-9 and A-F add nothing.
-        HexNum = VB6.Format(Hex(Val([DecImal])), "##00")
+        HexNum = Hex(Val([DecImal])).PadLeft(2, "0"c)
         HexEnd = Len(HexNum)
         sTemp = ""
 
@@ -504,11 +504,12 @@ Partial Module mod_Utilities
         NumberofDataItems = 0
         ' An empty record still counts as one item.
         If Len(PresentString) = 0 Then NumberofDataItems = 1
-        ' Each item is counted by its closing delimiter, so text after the last delimiter is not
-        ' carried over. Only a one-character Delimiter is ever counted.
+        ' Each item is counted by its closing delimiter, and text after the last delimiter counts
+        ' as one more item. Only a one-character Delimiter is ever counted.
         For i = 1 To Len(PresentString)
             If (Mid(PresentString, i, 1) = Delimiter) Then NumberofDataItems = NumberofDataItems + 1
         Next
+        If Len(PresentString) > 0 AndAlso Mid(PresentString, Len(PresentString), 1) <> Delimiter Then NumberofDataItems = NumberofDataItems + 1
         If NumberofDataItems < Position Then NumberofDataItems = Position
         ReDim ArrayDIS(NumberofDataItems - 1)
         For i = 1 To NumberofDataItems
