@@ -42,6 +42,8 @@ Partial Module mod_Utilities
                     LogSumXY += Math.Log(DataArray(0, j)) * Math.Log(DataArray(1, j))
                     LogSumXSQ += (Math.Log(DataArray(0, j))) ^ 2
                     LogSumYSQ += (Math.Log(DataArray(1, j))) ^ 2
+                Else
+                    NumPoints -= 1
                 End If
             Next
         End If
@@ -99,13 +101,15 @@ Partial Module mod_Utilities
         If UBound(DataArray, 2) > 2 Then
             NumPoints = UBound(DataArray, 2)
             For j = 1 To NumPoints
-                If DataArray(0, j) <> 0 And DataArray(1, j) <> 0 Then
+                If DataArray(1, j) <> 0 Then
                     'linearise  y data only 
                     SumX += DataArray(0, j)
                     SumY += Math.Log(DataArray(1, j))
                     SumXY += DataArray(0, j) * Math.Log(DataArray(1, j))
                     SumXSQ += DataArray(0, j) ^ 2
                     SumYSQ += (Math.Log(DataArray(1, j))) ^ 2
+                Else
+                    NumPoints -= 1
                 End If
             Next
             If (NumPoints * SumXSQ - SumX ^ 2) <> 0 Then
@@ -196,8 +200,8 @@ Partial Module mod_Utilities
         Dim OptIterations As Single
         Dim ObservedValue(), ChiTestVal() As Single
 
-        ' An error anywhere below jumps to Problem, which only restores the progress display and
-        ' cursor. The result stays as last assigned, which is True once the fit has started.
+        ' An error anywhere below jumps to Problem, which restores the progress display and
+        ' cursor and returns False.
         On Error GoTo Problem
 
         SumY = 0
@@ -400,7 +404,7 @@ Partial Module mod_Utilities
                                 DelFDelC(Position(0)) = DelFDelC(Position(0)) + Constraint(0) * ((-1 / (Co ^ 2)))
                             End If
                             If Position(1) >= 0 Then
-                                DelFDelC(Position(1)) = DelFDelC(Position(1)) + Constraint(1) * (1 / C1) * (XValue / C3 * Math.Exp(-(XValue * C1 / C3))) - (1 - Math.Exp(-(XValue * C1 / C3))) * (1 / C1 ^ 2)
+                                DelFDelC(Position(1)) = DelFDelC(Position(1)) + Constraint(1) * ((1 / C1) * (XValue / C3 * Math.Exp(-(XValue * C1 / C3))) - (1 - Math.Exp(-(XValue * C1 / C3))) * (1 / C1 ^ 2))
                             End If
                             If Position(2) >= 0 Then
                                 DelFDelC(Position(2)) = DelFDelC(Position(2)) + Constraint(2) * (-1 / (C2 ^ 2)) * XValue
@@ -580,6 +584,7 @@ Partial Module mod_Utilities
         Exit Function
 
 Problem:
+        NonLinearRegression = False
         ShowProgress(0, 0, 0, 0, 0, "", "", "", False)
         Cursor.Current = Cursors.Default
     End Function
