@@ -181,9 +181,9 @@ Partial Module mod_Utilities
             ' Straight after a restart, dblFirstNum holds column 1, so this comparison is skipped.
             If i <> UBound(ArrayName, 2) Then
                 dblSecondNum = Val(ArrayName(ArrayPosition, i))
-                ' A larger value moves to the higher index, so the columns end in non-decreasing
-                ' order left to right.
-                If dblFirstNum < dblSecondNum Then
+                ' When Ascending, a larger value moves to the higher index, so the columns end in
+                ' non-decreasing order left to right. Otherwise the order is non-increasing.
+                If (Ascending And dblFirstNum < dblSecondNum) Or (Not Ascending And dblFirstNum > dblSecondNum) Then
                     For loopcounter = 0 To UBound(ArrayName, 1)
                         a(loopcounter) = ArrayName(loopcounter, i + 1)
                         ArrayName(loopcounter, i + 1) = ArrayName(loopcounter, i)
@@ -319,6 +319,7 @@ Partial Module mod_Utilities
         Else
             Temp = "Not a square array. Cannot invert. "
             DisplayMessage(Temp, 0, "Error")
+            blnReturn = False
         End If
 
         Return blnReturn
@@ -505,20 +506,20 @@ Partial Module mod_Utilities
             SumA31 = intLastPosition - 1
 
             '+ Set up initial second deriviative for the first two data points
-            One1 = DataX(2) - DataX(1)
+            One1 = DataX(1) - DataX(0)
             ' A repeated x value makes these divisions produce infinite or NaN entries, not an
             ' error.
-            SumA41 = ((DataY(2) - DataY(1)) / (One1)) * 6
+            SumA41 = ((DataY(1) - DataY(0)) / (One1)) * 6
 
             '+ Do the forward sweep
             For intCounter = 0 To SumA21
                 One2 = DataX(intCounter + 2) - DataX(intCounter + 1)
                 SumA52 = DataY(intCounter + 2) - DataY(intCounter + 1)
                 SumA52 = (SumA52 / One2) * 6
-                SumArray(intCounter, 1) = One1
-                SumArray(intCounter, 2) = 2 * (One1 + One2)
-                SumArray(intCounter, 3) = One2
-                SumArray(intCounter, 4) = SumA52 - SumA41
+                SumArray(intCounter, 0) = One1
+                SumArray(intCounter, 1) = 2 * (One1 + One2)
+                SumArray(intCounter, 2) = One2
+                SumArray(intCounter, 3) = SumA52 - SumA41
                 One1 = One2
                 SumA41 = SumA52
             Next intCounter
@@ -546,9 +547,9 @@ Partial Module mod_Utilities
                 SumArray(intCounter, 1) = SumArray(intCounter, 1) - SumArray(intCounter, 0) / SumArray(intCounter - 1, 1) * SumArray(intCounter - 1, 2)
                 SumArray(intCounter, 3) = SumArray(intCounter, 3) - SumArray(intCounter, 0) / SumArray(intCounter - 1, 1) * SumArray(intCounter - 1, 3)
             Next intCounter
-            SumArray(CInt(SumA21), 4) = SumArray(CInt(SumA21), 4) / SumArray(CInt(SumA21), 2)
+            SumArray(CInt(SumA21), 3) = SumArray(CInt(SumA21), 3) / SumArray(CInt(SumA21), 1)
             For intCounter = 1 To SumA21
-                intCounter1 = CInt(SumA31 - intCounter)
+                intCounter1 = CInt(SumA21 - intCounter)
                 SumArray(intCounter1, 3) = (SumArray(intCounter1, 3) - SumArray(intCounter1, 2) * SumArray(intCounter1 + 1, 3)) / SumArray(intCounter1, 1)
             Next intCounter
 
@@ -575,7 +576,7 @@ Partial Module mod_Utilities
             End Select
 
             '+ Save spline coefficients into coefficients array
-            For intCounter = 0 To UBound(Coefficients)
+            For intCounter = 0 To intLastPosition
                 Coefficients(intCounter) = r(intCounter)
             Next intCounter
 
@@ -584,8 +585,8 @@ Partial Module mod_Utilities
                 s = DataArray(0, intCounter + 1) - DataArray(0, intCounter) '(Delta p = alpha-)
                 t = DataArray(1, intCounter) 'y(lower point)
                 u = DataArray(1, intCounter + 1) 'y(upper point)
-                Y = Coefficients(intCounter + 1) 'second derivative (upper point)
-                X = Coefficients(intCounter) 'second derivative (lower point)
+                Y = Coefficients(intCounter) 'second derivative (upper point)
+                X = Coefficients(intCounter - 1) 'second derivative (lower point)
                 One1 = (Y - X) / (6 * s)
                 One2 = X / 2
                 Sum13 = (u - t) / s - (2 * s * X + s * Y) / 6
