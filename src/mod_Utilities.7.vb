@@ -63,10 +63,10 @@ Partial Module mod_Utilities
             ' seconds.
             Case "Stop", "Read"
                 State.TimeStop = My.Computer.Clock.TickCount
-                'check for tickcount overflow and correct
-                If State.TimeStop < State.TimeStart Then State.TimeStop = State.TimeStop + MaxSeconds
                 'calculate elapsed time
-                ElapsedTime = (State.TimeStop - State.TimeStart) / 1000
+                ElapsedTime = (CDbl(State.TimeStop) - CDbl(State.TimeStart)) / 1000
+                'check for tickcount overflow and correct
+                If ElapsedTime < 0 Then ElapsedTime = ElapsedTime + 4294967.296
         End Select
 
         'return value
@@ -524,6 +524,8 @@ LocalError:
         'a central routine to write log messages to the activity log and
         'to a log file, and change font or colour
 
+        On Error GoTo Local_Error
+
         'set up font
         FontBold = New Font("Arial", 8, FontStyle.Bold)
         FontRegular = New Font("Arial", 8, FontStyle.Regular)
@@ -587,6 +589,10 @@ LocalError:
             LogFile.Close()
             LogFile = Nothing
         End If
+
+        ' The selected font stays with the text box; the other two are released.
+        If BoldText = True Then FontRegular.Dispose() Else FontBold.Dispose()
+        FontItalic.Dispose()
 
         'all done
         Exit Sub
