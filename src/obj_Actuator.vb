@@ -537,6 +537,8 @@ Public Class obj_Actuator
                     objSensor.ValuePresent = SetPoint
                 End If
 
+            Else
+                strValidate = "Cancelled"
             End If
 
             ' Timeouts and over-range results still move the indenter to "Surface" or "Gap". Only
@@ -561,6 +563,7 @@ Public Class obj_Actuator
 
         Dim lngLoop As Integer
         Dim flSignMultiplier As Single = 0
+        Dim flScaled As Single
         Dim blnSuccess As Boolean = False
 
         If Setup.InstrumentHardwareFitted = True Then
@@ -577,29 +580,29 @@ Public Class obj_Actuator
 
 
                         For lngLoop = 1 To UBound(garrWaveForm, 1)
-                            If AmplitudeValue * garrWaveForm(lngLoop) <= 32767 And AmplitudeValue * garrWaveForm(lngLoop) >= -32767 Then
+                            flScaled = garrWaveForm(lngLoop) * (AmplitudeValue * 32767 / flSignMultiplier)
+                            If Not (flScaled > 32767 Or flScaled < -32767) Then
                                 ' Scaling maps the peak sample to AmplitudeValue*32767. Example:
                                 ' peak 2 and amplitude 0.5 give a factor of 8191.75, so a sample
-                                ' of 2 becomes 16384. Samples where amplitude times sample passes
+                                ' of 2 becomes 16384. Samples whose scaled value passes
                                 ' ±32767 are clamped.
                                 garrWaveForm(lngLoop) = ConvertShortToVBUnsigned(CShort(garrWaveForm(lngLoop) * (AmplitudeValue * 32767 / flSignMultiplier)), 16)
-                            ElseIf AmplitudeValue * garrWaveForm(lngLoop) <= -32767 Then
+                            ElseIf flScaled <= -32767 Then
                                 garrWaveForm(lngLoop) = ConvertShortToVBUnsigned(-32767, 16)
                             Else
                                 garrWaveForm(lngLoop) = ConvertShortToVBUnsigned(32767, 16)
                             End If
                         Next
+                        blnSuccess = True
                     Else
 
                         ' If the file can't be read, every sample becomes 32767 and the function
-                        ' still returns True.
+                        ' returns False.
                         For lngLoop = 1 To UBound(garrWaveForm, 1)
                             garrWaveForm(lngLoop) = 32767
                         Next
 
                     End If
-
-                    blnSuccess = True
 
                 Else
 
@@ -624,7 +627,8 @@ Public Class obj_Actuator
         End If
 
 
-        ' False only with hardware fitted and either no wave type or an amplitude of 0 or less.
+        ' False only with hardware fitted and either no wave type, an amplitude of 0 or less, or
+        ' an unreadable wave file.
         WavePatternInitialise = blnSuccess
 
     End Function
