@@ -289,6 +289,7 @@ Module NIDaqMX
 
             NI_AIScan_Task.AIChannels.CreateVoltageChannel(strChannels, "", AITerminalConfiguration.Rse, Setup.IORefVolts * -1, Setup.IORefVolts, AIVoltageUnits.Volts)
         Catch
+            Exit Function
         End Try
 
         ' 
