@@ -391,6 +391,21 @@ Public Class DiagnosticsTests
     End Sub
 
     <Fact>
+    Public Sub ARampAskedWhileACancelStandsIsCancelledAndLeavesTheIndenterAway()
+        Behind.Run(Sub()
+                       Try
+                           Fitted()
+                           gblProcessCancelled = True
+                           Assert.Equal("Cancelled", Actuator.RampApply("Force", 5, "(None)", 0, False))
+                           Assert.Equal("WorkingD", State.IndenterPosition)
+                       Finally
+                           gblProcessCancelled = False
+                           Done()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SetForceRampOnTheSurfaceLogsEachStepItReaches()
         Behind.Run(Sub()
                        Try
