@@ -373,7 +373,7 @@ Partial Class frmBatch
         '
         'frmBatch
         '
-        Me.AcceptButton = Me.cmdClose
+        Me.AcceptButton = Nothing
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window
