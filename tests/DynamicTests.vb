@@ -328,6 +328,40 @@ Public Class DynamicTests
     End Sub
 
     <Fact>
+    Public Sub EnterInATextBoxKeepsTheWindowOpenAndACancelledOpenRestartsTheInstrumentTimer()
+        Behind.Run(Sub()
+                       Try
+                           Dim frm = OpenWindow()
+                           frm.txtSetPoint.Focus()
+                           Dim Enter = Message.Create(frm.txtSetPoint.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+                           frm.txtSetPoint.PreProcessMessage(Enter)
+                           Assert.True(frm.Visible)
+
+                           frm.cmdOpen.PerformClick()
+                           Assert.Empty(Messages)
+                           Assert.True(Global.IBIS2.My.MyProject.Forms.frmMainMenu.tmrInstrument.Enabled)
+                       Finally
+                           CloseWindows()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ListedMaximumFrequencyIsKeptWhenTheChoicesAreRebuilt()
+        Behind.Run(Sub()
+                       Try
+                           Dim frm = OpenWindow()
+                           frm.chkHiRes.Checked = True
+                           frm.cmbOscillateMaxFrequency.Text = "89.6"
+                           frm.cmbOscillateWaveType.Text = "Triangle"
+                           Assert.Equal("89.6", frm.cmbOscillateMaxFrequency.Text)
+                       Finally
+                           CloseWindows()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SavingAScanOfAnotherProbeSaysSoAndACancelledSaveForgetsTheScanName()
         Behind.Run(Sub()
                        Dim Folder = NewFolder()
