@@ -46,6 +46,17 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub HalfTheSmallestXStepIsListedAndMovedAsSuch()
+        Job(Sub()
+                AxisParameters(StageToAxis("X")).StepSize = 0.1
+                Dim Instrument = Controller()
+                Instrument.cmbStepSizeX.SelectedIndex = 2
+                Mouse(Instrument.imgStageRight, "MouseUp", MouseButtons.Left)
+                Assert.Equal(0.5, State.CurrentX, 3)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub JogsMoveEachAxisByItsStep()
         Job(Sub()
                 Dim Instrument = Controller()
