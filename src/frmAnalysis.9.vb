@@ -453,7 +453,7 @@ ErrorHandler:
 
             Call ShowProgress()
             ' A single collected point cannot define a line, so the fit is abandoned.
-            If UBound(garrAnalysisData, 2) = 1 Then ''Check if any data points
+            If UBound(garrAnalysisData, 2) <= 1 Then ''Check if any data points
                 If Verbose Then
                     Call DisplayMessage("Insufficient number of data points.", 0, "Attention")
                 End If
