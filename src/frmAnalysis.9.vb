@@ -173,7 +173,7 @@ Partial Friend Class frmAnalysis
 
                         State.Msg_AbortMessage = State.Msg_AbortMessage & "File limit exceeded." & vbNewLine
                         gblProcessCancelled = True
-                        CreateCorrectedDataFile = True
+                        CreateCorrectedDataFile = False
 
                     End If
 
@@ -193,7 +193,7 @@ Partial Friend Class frmAnalysis
                     If Verbose Then
 
                     End If
-                Else
+                ElseIf Not gblProcessCancelled Then
                     CreateCorrectedDataFile = True'OK
                 End If
                 ' Clearing the flag lets the next operation start uncancelled.
