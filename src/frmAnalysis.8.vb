@@ -492,9 +492,7 @@ HandleErr:
                 Else
 
                 End If
-            Else
-                ' This can set True again after the file-limit branch above set False, because
-                ' only Msg_ErrorsNoted is checked.
+            ElseIf Not gblProcessCancelled Then
                 SmoothDataFiles = True
             End If
 
