@@ -239,6 +239,9 @@ Public Class AnalysisTests
                            Assert.False(IsNumeric(R(1)))
                            Assert.Contains("Insufficient number of points for regression", Log())
                            Assert.Contains("**Problems Encountered: Unload Analysis", Log())
+                           ' The collected problems are logged whole: the module's line and the file's.
+                           Assert.Contains(vbLf & "T.000 Step 1.", Log())
+                           Assert.Contains("Error analysing data: T.000" & vbCrLf, Log())
                            ' Auto-analyse tries Poly2 first and shows the method it kept.
                            Frm.chkInstrumentAutoAnalyse.Checked = True
                            R = Result("Linear", "30")
@@ -340,6 +343,14 @@ Public Class AnalysisTests
                            Next
                            Assert.Equal("True", Field(D, 10))
                            Assert.Contains("Calibration Analysis completed.", Log())
+                           ' A parabola through two points gives no calibration, and none is stored.
+                           WriteDataFile("T.001", Rows.GetRange(6, 2))
+                           Frm.lstFiles.Refresh()
+                           Frm.lstFiles.ClearSelected()
+                           Frm.lstFiles.SetSelected(1, True)
+                           Frm.cmbhpRegression.Text = "Poly2"
+                           Frm.cmdAnalysis.PerformClick()
+                           Assert.NotEqual("True", Field(ReadBack("T.001"), 10))
                        Finally
                            CloseForms()
                        End Try
@@ -630,6 +641,10 @@ Public Class AnalysisTests
                            Near(0.01, Test.ScratchSlope, 0.001)
                            Assert.Equal(Plot1.Title, Plot1.lblCaption.Text)
                            Assert.True(Plot1.XAxisMax >= 45, "Plot 2 drawn to x " & Plot1.XAxisMax)
+                           ' With no file selected there is no point to fit.
+                           Frm.lstFiles.ClearSelected()
+                           Frm.cmdSlopeCalc.PerformClick()
+                           Assert.Contains("Insufficient number of data points.", Messages)
                        Finally
                            CloseForms()
                        End Try
@@ -864,6 +879,11 @@ Public Class AnalysisTests
                            Maths(Frm, Frm.optAverage)
                            Assert.Contains("Average file included in file selection.", Log())
                            Assert.False(File.Exists("T.003"))
+                           ' With no file selected nothing is averaged and no file is written.
+                           Frm.lstFiles.ClearSelected()
+                           Maths(Frm, Frm.optAverage)
+                           Assert.False(File.Exists("T.003"))
+                           Assert.Contains("Error in calculating average file.", Log())
                        Finally
                            CloseForms()
                        End Try
@@ -1130,6 +1150,31 @@ Public Class AnalysisTests
                            Assert.False(Data.Visible)
                            Frm.cmdPlot.PerformClick()
                            Assert.False(Plot0.Visible)
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
+    ' The data window's summary of several files: a file whose value is not a number is left out
+    ' of the average.
+    <Fact>
+    Public Sub DataWindowSummaryAveragesTheNumericValuesOnly()
+        Behind.Run(Sub()
+                       Try
+                           NewTest()
+                           Dim H() As String = {"2", "4", " "}
+                           For f As Integer = 0 To 2
+                               Dim Rows = Indentation(9, 70, 0.5)
+                               Rows(10)(14) = H(f)
+                               WriteDataFile("T.00" & f, Rows)
+                           Next
+                           Dim Frm = OpenAnalysis()
+                           Frm.cmdSelectAll.PerformClick()
+                           Frm.cmdTabResults.PerformClick()
+                           Frm.cmdData.PerformClick()
+                           Frm.cmdHvsh.PerformClick()
+                           Near(3, ValueAfter(Global.IBIS2.My.MyProject.Forms.frmData.txtData.Text, "Average Y: "), 0.001)
                        Finally
                            CloseForms()
                        End Try
