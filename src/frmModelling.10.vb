@@ -429,7 +429,7 @@ Partial Friend Class frmModelling
                                 ' must match the name given to St7NewTable above. That table is
                                 ' only created when SpecimenStrain1 and SpecimenStress1 are both
                                 ' nonzero.
-                                iErr = St7GetTableID(State.FEModelNumber, PropertyString, 4, TableID)
+                                If iErr = 0 Then iErr = St7GetTableID(State.FEModelNumber, PropertyString, 4, TableID)
                                 If iErr = 0 Then
                                     iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
                                 Else
@@ -443,12 +443,12 @@ Partial Friend Class frmModelling
                                 If Test.SpecimenYieldStress = 0 And optElasticPlastic.Checked = True Then
                                     LogActivity("Warning: Y=0 setting specimen to elastic response.", False, False, True, Color.Red)
                                     iErr = St7SetPlateNonlinearType(State.FEModelNumber, PropertyType, 0, 0)
-                                    iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
+                                    If iErr = 0 Then iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
                                 End If
                             End If
                             If optElastic.Checked Then
                                 iErr = St7SetPlateNonlinearType(State.FEModelNumber, PropertyType, 0, 0)
-                                iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
+                                If iErr = 0 Then iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
                             End If
                         End If
                     End If
@@ -471,7 +471,7 @@ Partial Friend Class frmModelling
                             iErr = St7SetPlateNonlinearType(State.FEModelNumber, PropertyType, 1, 0)
                             ' "Film" must match the film table name. That table is only created
                             ' when FilmStrain1 and FilmStrain2 are both nonzero.
-                            iErr = St7GetTableID(State.FEModelNumber, PropertyString, 4, TableID)
+                            If iErr = 0 Then iErr = St7GetTableID(State.FEModelNumber, PropertyString, 4, TableID)
                             If iErr = 0 Then
                                 iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
                             Else
@@ -483,12 +483,12 @@ Partial Friend Class frmModelling
                             If Test.FilmYieldStress = 0 And optElasticPlastic.Checked = True Then
                                 LogActivity("Warning: Y=0 setting film to elastic response.", False, False, True, Color.Red)
                                 iErr = St7SetPlateNonlinearType(State.FEModelNumber, PropertyType, 0, 0)
-                                iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
+                                If iErr = 0 Then iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
                             End If
 
                             If optElastic.Checked Then
                                 iErr = St7SetPlateNonlinearType(State.FEModelNumber, PropertyType, 0, 0)
-                                iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
+                                If iErr = 0 Then iErr = St7SetPropertyTable(State.FEModelNumber, 2007, PropertyType, TableID)
                             End If
                         End If
 
