@@ -108,11 +108,11 @@ Partial Friend Class frmModelling
                                     N3 = Plates(6, i)
                                     N4 = Plates(7, i)
                                     For j = 1 To UBound(Nodes, 2)
-                                        ' Plates whose fourth node is 0 never get a pressure load.
+                                        ' A fourth node of 0 is not matched, so three-node plates use their first three.
                                         ' A plate qualifies when one of its nodes lies on y = 0
                                         ' with x no larger than FEIndenterAngle, which acts as a
                                         ' radius for the pressure probe.
-                                        If (N1 = Nodes(0, j) Or N2 = Nodes(0, j) Or N3 = Nodes(0, j) Or N4 = Nodes(0, j)) And N4 <> 0 Then
+                                        If N1 = Nodes(0, j) Or N2 = Nodes(0, j) Or N3 = Nodes(0, j) Or (N4 = Nodes(0, j) And N4 <> 0) Then
                                             If Abs(Nodes(2, j)) = 0 And Nodes(1, j) <= Test.FEIndenterAngle Then
                                                 If iErr = 0 Then iErr = St7SetPlateEdgePressure1(State.FEModelNumber, nPlateNumber, nPressureLoad, 3, LoadDoubles(0)) 'Set the plate pressure load
                                                 If Nodes(1, j) > IndenterContactRadius Then
