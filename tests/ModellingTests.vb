@@ -458,4 +458,67 @@ Public Class ModellingTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub BuildingTheSameModelAgainKeepsItsLoadSteps()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       Dim F = OpenModelling("FEA")
+                       Files.Enqueue(Path.Combine(Folder, "Model.FEA"))
+                       F.cmdBuild.PerformClick()
+                       ' Built again over itself: the model's own script copy is the script.
+                       Messages.Clear()
+                       Files.Enqueue(Path.Combine(Folder, "Model.FEA"))
+                       F.cmdBuild.PerformClick()
+                       Assert.Empty(Messages)
+                       Assert.Equal("6", F.txtLoadCaseFinish.Text)
+                       CloseModelling(F)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ThreeNodePlateWithinTheFilmIsFilm()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       For Each Extension In {"FEA", "MTR", "NOD"}
+                           File.Copy(AppFolder & "FEA/Default." & Extension, Path.Combine(Folder, "Mesh." & Extension))
+                       Next
+                       ' Plate 1 as a triangle on the surface: its fourth node entry is 0.
+                       File.WriteAllLines(Path.Combine(Folder, "Mesh.PLT"), File.ReadAllLines(AppFolder & "FEA/Default.PLT").Select(Function(L) If(L = "4,1,1,2,6,7,2,1,0", "4,1,1,2,6,7,2,0,0", L)))
+                       Dim F = OpenModelling("FEA")
+                       Files.Enqueue(Path.Combine(Folder, "Mesh.FEA"))
+                       F.cmdOpen.PerformClick()
+                       F.txtFilmThickness.Text = "0.5"
+                       F.txtFilmElasticModulus.Text = "400"
+                       F.txtFilmPoissonsRatio.Text = "0.2"
+                       Files.Enqueue(Path.Combine(Folder, "Model.FEA"))
+                       F.cmdBuild.PerformClick()
+                       Dim Plates = Table(F, "Plates")
+                       Assert.Equal("0", Record(Plates, 1, 7))
+                       Assert.Equal(3, CInt(Plates(3, 1)))
+                       CloseModelling(F)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AxisResultsGoToTextWithinTheLoadCases()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       Dim F = BuildSt7(Folder)
+                       F.chkCreateResults.Checked = True
+                       Solve(F)
+                       F.chksr.Checked = True
+                       ' IBIS takes only the P-h curve: along the axis the output falls back to text.
+                       F.optPh.Checked = True
+                       F.optIBIS.Checked = True
+                       F.optAxis.Checked = True
+                       Assert.True(F.optText.Checked)
+                       ' A start past the last load case reads the last one alone.
+                       F.txtLoadCaseStart.Text = "9"
+                       Files.Enqueue(Path.Combine(Folder, "Axis.txt"))
+                       F.cmdCreateResult.PerformClick()
+                       Assert.Equal("  z,SR", File.ReadAllLines(Path.Combine(Folder, "Axis.txt"))(0))
+                       CloseModelling(F)
+                   End Sub)
+    End Sub
+
 End Class
