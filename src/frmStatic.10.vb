@@ -373,11 +373,10 @@ Partial Friend Class frmStatic
 	Private Sub txtScratchTraverse_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtScratchTraverse.TextChanged
         If Not IsInitializing Then
             If txtScratchTraverse.Text <> "" Then
-                ' The traverse is stored only while a nonzero velocity is entered, so the hold
-                ' time below can never divide by zero. With the velocity blank,
-                ' Test.ScratchTraverse keeps its old value.
+                ' The hold time below is worked out only while a nonzero velocity is entered, so
+                ' it can never divide by zero.
+                Test.ScratchTraverse = Val(txtScratchTraverse.Text)
                 If Val(txtScratchVelocity.Text) <> 0 Then
-                    Test.ScratchTraverse = Val(txtScratchTraverse.Text)
                     If Test.ScratchTraverse <> 0 Then
                         If Test.ScratchEnable = True Then
                             ' Same rule as on enabling scratch: traverse 100 and velocity 8 give
