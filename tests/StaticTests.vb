@@ -94,6 +94,15 @@ Public Class StaticTests
                        Assert.Contains("Writing Run.000", Log)
                        Assert.Contains("Writing Run.001", Log)
                        Assert.Contains("Completed at", Log)
+                       ' Appended after Run.998, the first point takes the last number, 999; the second
+                       ' point would need a 1000th file, so it is not indented at all.
+                       File.WriteAllText(Folder & "Run.998", "")
+                       Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
+                       Answers.Enqueue("cmdYes")
+                       Frm.cmdStaticTest.PerformClick()
+                       Assert.True(File.Exists(Folder & "Run.999"))
+                       Assert.Contains("File limit exceeded", Messages)
+                       Assert.DoesNotContain("Indentation No.: 2", Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text)
                        Frm.Close()
                    End Sub)
     End Sub
@@ -273,6 +282,8 @@ Public Class StaticTests
                        Frm.cmdReview.PerformClick()
                        Assert.StartsWith("Stage position is not zero.", Messages(0))
                        Assert.StartsWith("About to move stage according to Map", Messages(1))
+                       ' The prompt names the next point by its X, Y and Z, not its force.
+                       Assert.Contains("Next position is: (20,0,0)", Messages(2))
                        Assert.Equal("Review Map completed. ", Messages.Last())
                        Assert.Equal(20.0!, State.CurrentX, 1)
                        Assert.Equal(40.0!, State.CurrentY, 1)

@@ -266,6 +266,10 @@ Public Class TheoryTests
                                       ' pm (about 3 GPa) is below the hardness: no plastic contact.
                                       Assert.Equal("", frm.txtPlastica.Text)
                                       Assert.Equal("", frm.lblPlasticpm.Text)
+                                      ' No hardness given: no plastic contact either.
+                                      frm.txtSpecimenHardness.Text = "0"
+                                      frm.cmdElastic.PerformClick()
+                                      Assert.Equal("", frm.txtPlastica.Text)
                                   End Sub)
                    End Sub)
     End Sub
