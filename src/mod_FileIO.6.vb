@@ -101,9 +101,9 @@ Partial Module mod_FileIO
 
 Err_Handler:
         ios = mod_Utilities.ProcessError(Err.Number, Err.Description, Err.Source, m_ModuleName & ": Stage Controller Settings")
-        ' On Ignore, execution resumes after the failing statement. Any other reply leaves the
-        ' routine.
-        If ios = vbIgnore Then Resume Next
+        ' On Ignore, execution resumes after the failing statement, unless the file could not be
+        ' opened and there is no writer. Any other reply leaves the routine.
+        If ios = vbIgnore And Not objFileIO Is Nothing Then Resume Next
     End Sub
 
     '*********************************************************************************************
@@ -212,7 +212,7 @@ Err_Handler:
         Exit Sub
 Err_Handler:
         ios = mod_Utilities.ProcessError(Err.Number, Err.Description, Err.Source, "Saving plot data")
-        If ios = vbIgnore Then Resume Next
+        If ios = vbIgnore And Not iosWrite Is Nothing Then Resume Next
         If Not iosWrite Is Nothing Then iosWrite.Close()
     End Sub
 
