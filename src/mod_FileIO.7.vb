@@ -235,6 +235,7 @@ ErrorHandler:
         Dim FieldCount As Integer
         Dim i As Integer
         Dim TmpString As String
+        Dim fh As StreamWriter
         SaveArray1ToFile = False
         On Error GoTo ErrorHandler
         FieldCount = UBound(ArrayName, 1)
@@ -242,7 +243,6 @@ ErrorHandler:
         ' An upper bound of 0 counts as no records, so a one-element array is not written.
         If FieldCount <> 0 Then
             'open the file for writing
-            Dim fh As StreamWriter
             If My.Computer.FileSystem.FileExists(SaveFile) Then
                 ' Append False replaces any existing content. Both branches open the file the same
                 ' way.
@@ -267,6 +267,7 @@ ErrorHandler:
         Exit Function
 ErrorHandler:
         If ProcessError(Err.Number, Err.Description, Err.Source, "saving file") = 5 Then
+            If fh Is Nothing Then Exit Function
             Resume Next
         End If
         Resume
@@ -317,6 +318,7 @@ ErrorHandler:
         Exit Function
 ErrorHandler:
         If ProcessError(Err.Number, Err.Description, Err.Source, "saving file") = 5 Then
+            If fh Is Nothing Then Exit Function
             Resume Next
         End If
         Resume
@@ -333,6 +335,7 @@ ErrorHandler:
         Dim FieldCount As Object
         Dim i, j, k, LayerCount, VariableCount As Object
         Dim TmpString As Object
+        Dim fh As StreamWriter
         SaveArray3ToFile = False
         On Error GoTo ErrorHandler
         LayerCount = UBound(ArrayName, 3)
@@ -341,7 +344,6 @@ ErrorHandler:
         TmpString = ""
         If FieldCount <> 0 Then
             'open the file for writing
-            Dim fh As StreamWriter
             If My.Computer.FileSystem.FileExists(SaveFile) Then
                 fh = My.Computer.FileSystem.OpenTextFileWriter(SaveFile, False)
             Else
@@ -375,6 +377,7 @@ ErrorHandler:
         Exit Function
 ErrorHandler:
         If ProcessError(Err.Number, Err.Description, Err.Source, "saving file") = 5 Then
+            If fh Is Nothing Then Exit Function
             Resume Next
         End If
         Resume
