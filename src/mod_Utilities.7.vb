@@ -675,6 +675,10 @@ Local_Error:
 
         End With
 
+        ' The bold and regular fonts may both stay with the text box; the unused italic one is
+        ' released.
+        FontItalic.Dispose()
+
         'all done
         Exit Sub
 
