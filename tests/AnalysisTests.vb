@@ -828,6 +828,15 @@ Public Class AnalysisTests
                            WriteAreaFile(Folder & "Tip.afn", hc, Array.ConvertAll(hc, Function(x) 1.6 * 0.5 ^ x), Slope)
                            Fit("Exponential")
                            Near(1.6 * 0.5 ^ 0.3, garrAreaFunction(3, 3), 0.001)
+                           ' A point at hc = 0 counts like any other.
+                           WriteAreaFile(Folder & "Tip.afn", {0, 0.1, 0.2, 0.3}, Array.ConvertAll({0, 0.1, 0.2, 0.3}, Function(x) 1.6 * 0.5 ^ x), Slope)
+                           Fit("Exponential")
+                           Near(1.6 * 0.5 ^ 0.3, garrAreaFunction(3, 4), 0.001)
+                           ' A spline through the points fits without an error.
+                           Messages.Clear()
+                           Answers.Enqueue("cmdIgnore")
+                           Fit("Spline")
+                           Assert.Empty(Messages)
                            ' Multilinear for a pyramid: C1·hc² + C2·hc + …, with the number of terms entered.
                            WriteAreaFile(Folder & "Tip.afn", hc, Array.ConvertAll(hc, Function(x) 0.8 * x * x + 1.2 * x), Slope)
                            Inputs.Enqueue("2")

@@ -388,6 +388,28 @@ Public Class DynamicTests
     End Sub
 
     <Fact>
+    Public Sub CancelledOpenKeepsTheScanInTheWindow()
+        Behind.Run(Sub()
+                       Dim Folder = NewFolder()
+                       WriteScan(Path.Combine(Folder, "s_000.scn"), "Random", 7, Function(Point) {1, 1, 1, 0})
+                       Try
+                           ' The scan was taken under depth control (licence DC).
+                           Setup.SoftwareLicence = "DC N"
+                           Dim frm = OpenWindow()
+                           Files.Enqueue(Path.Combine(Folder, "s_000.scn"))
+                           frm.cmdOpen.PerformClick()
+                           garrScanData(16, 1) = "9"
+                           Messages.Clear()
+                           frm.cmdOpen.PerformClick()
+                           Assert.Empty(Messages)
+                           Assert.Equal("9", garrScanData(16, 1))
+                       Finally
+                           CloseWindows()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PlotFollowsTheChosenQuantityAndTheReference()
         Behind.Run(Sub()
                        Dim Folder = NewFolder()

@@ -371,6 +371,19 @@ Public Class MainMenuTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ParameterFileThatCannotBeOpenedIsReportedOnceOnIgnore()
+        Job(Sub()
+                Dim Folder As String = NewFolder() & "Gone/"
+                For Each Answer In Enumerable.Repeat("cmdIgnore", 300)
+                    Answers.Enqueue(Answer)
+                Next
+                SaveTestParameters(Folder & "Run.tst", False)
+                Assert.Single(Messages)
+                Assert.False(File.Exists(Folder & "Run.tst"))
+            End Sub)
+    End Sub
+
     ' Exit ends the process (the handler ends with End), so it runs in a runner of its own: this
     ' test starts itself again with IBIS2_EXIT naming the registration key, and the child presses
     ' Exit. The parent then reads the Ibis.ini the child left.
