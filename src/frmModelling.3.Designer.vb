@@ -2093,7 +2093,7 @@ Partial Class frmModelling
         '
         'frmModelling
         '
-        Me.AcceptButton = Me.cmdClose
+        Me.AcceptButton = Nothing
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window

@@ -521,7 +521,7 @@
         '
         'frmPlot
         '
-        Me.AcceptButton = Me.cmdClose
+        Me.AcceptButton = Nothing
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(234, 234, 234)

@@ -169,7 +169,7 @@ Partial Class frmStatic
         Me.lblCaption.Size = New System.Drawing.Size(550, 19)
         Me.lblCaption.TabIndex = 97
         Me.lblCaption.Text = "Scheduled Test"
-        Me.AcceptButton = Me.cmdClose
+        Me.AcceptButton = Nothing
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window
