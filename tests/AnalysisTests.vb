@@ -146,7 +146,7 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
-    '==================== J22 unload analysis ====================
+    '==================== unload analysis ====================
 
     <Fact>
     Public Sub UnloadAnalysisGivesTheHardnessAndModulusTheCurveWasBuiltFrom()
@@ -312,7 +312,7 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
-    '==================== J23 calibration, corrections, creep, adjust, clear, comment, Cf, slope ====================
+    '==================== calibration, corrections, creep, adjust, clear, comment, Cf, slope ====================
 
     <Fact>
     Public Sub CalibrationAnalysisFitsTheCalibratorAgainstTheSensor()
@@ -357,7 +357,7 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
-    ' Issue 6: the drift rate and compliance land in the header fields that DriftApply, the
+    ' The drift rate and compliance land in the header fields that DriftApply, the
     ' reports and the data window read (TestFieldNames).
     <Fact>
     Public Sub CorrectionsWriteDriftAndComplianceWhereTheReadersFindThem()
@@ -651,7 +651,7 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
-    '==================== J24 area function ====================
+    '==================== area function ====================
 
     <Fact>
     Public Sub AreaFunctionCreatedFromAnalysedFilesSavedPlottedAndReported()
@@ -855,7 +855,7 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
-    '==================== J25 file maths ====================
+    '==================== file maths ====================
 
     Private Shared Sub Maths(ByVal Frm As frmAnalysis, ByVal Choice As RadioButton)
         Frm.cmdTabOther.PerformClick()
@@ -1048,7 +1048,7 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
-    '==================== J26 reports and plots ====================
+    '==================== reports and plots ====================
 
     <Fact>
     Public Sub ReportsIntoTheTmpFile()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Batch lists and batch runs on frmBatch (job J19), behind the registration check, in the
+''' Batch lists and batch runs on frmBatch, behind the registration check, in the
 ''' program's simulation.
 ''' </summary>
 Public Class BatchTests

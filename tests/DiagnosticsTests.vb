@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports NationalInstruments.DAQmx
 
 ''' <summary>
-''' Diagnostics (J32) and motion diagnostics (J33) on the NI6221 stand-in: the hardware is brought up
+''' Diagnostics and motion diagnostics on the NI6221 stand-in: the hardware is brought up
 ''' by the program's own InitialiseHardware, the forms open from their buttons, and what reached the
 ''' card is read back from its terminals as a second instrument wired to them would.
 ''' </summary>

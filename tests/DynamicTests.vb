@@ -2,7 +2,7 @@ Imports System.Linq
 
 ''' <summary>
 ''' Dynamic (oscillatory) testing on frmDynamic, behind the registration check, in simulation:
-''' the scan (J20) and the scan files (J21), with manual head control from the same window.
+''' the scan and the scan files, with manual head control from the same window.
 ''' </summary>
 Public Class DynamicTests
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Finite-element modelling (frmModelling), opened from the main menu's Finite Element button with the FE licences
-''' granted as Ibis.ini would grant them: open and build models in each format (J29), solve and post-process (J30).
+''' granted as Ibis.ini would grant them: open and build models in each format, solve and post-process.
 ''' </summary>
 Public Class ModellingTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Static indentation testing on frmStatic (jobs J14-J18), behind the registration check, in the
+''' Static indentation testing on frmStatic, behind the registration check, in the
 ''' program's simulation under force control.
 ''' </summary>
 Public Class StaticTests

@@ -2,7 +2,7 @@ Imports System.Linq
 
 ''' <summary>
 ''' The Theory window (frmTheory), opened from the main menu's Theoretical button: the analytic
-''' stress field written by Create (J27), elastic and plastic contact and eta (J28).
+''' stress field written by Create, elastic and plastic contact and eta.
 ''' </summary>
 Public Class TheoryTests
 
