@@ -243,13 +243,13 @@ Partial Friend Class frmModelling
 		Dim iFile As Integer
 		Dim iStep As Integer
 		Dim i As Integer
-		Dim iRStram As TextReader
+		Dim iRStream As TextReader
 		Dim iDStream As TextReader
 		
 		Dim iError As Integer
 		Dim TestForce As Single
 		Dim TestStress As Single
-		Dim TestStram As StreamReader
+		Dim TestStream As StreamReader
 		Dim TestLine As String
 		Dim ScriptLine As String
 		Dim TestDisp As Single
@@ -393,7 +393,7 @@ Partial Friend Class frmModelling
 			' Header row for the depth (h) and load (P) columns.
 			oStream.WriteLine("h,P")
 			'  Now open the results PVH file
-			TestStram = My.Computer.FileSystem.OpenTextFileReader(TestFName)
+			TestStream = My.Computer.FileSystem.OpenTextFileReader(TestFName)
 			DStream = My.Computer.FileSystem.OpenTextFileReader(Test.FEScriptFile)
 			' Skips the script header line, as in the first pass.
 			TestLine = DStream.ReadLine()
@@ -421,7 +421,7 @@ Partial Friend Class frmModelling
 					' Reads one .PVH line per Loading, Unloading or Maximum script line, so the
 					' n-th such line is paired with the n-th stored increment. The order of both
 					' files must match.
-					TestLine = TestStram.ReadLine()
+					TestLine = TestStream.ReadLine()
 					TestDisp = Val(TestLine)
 					oStream.WriteLine(VB6.Format(VB6.Format(TestDisp, "0.00000E+00"), "@@@@@@@@@@@@") & "," & VB6.Format(VB6.Format(TestStress, "0.00000E+00"), "@@@@@@@@@@@@"))
 					
@@ -429,7 +429,7 @@ Partial Friend Class frmModelling
 				
 			Loop 
 			DStream.Close()
-			TestStram.Close()
+			TestStream.Close()
 			
 			oStream.Close()
 			

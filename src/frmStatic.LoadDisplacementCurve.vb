@@ -13,14 +13,14 @@ Partial Friend Class frmStatic
         If IsInitializing Then Exit Function
         ' The table and the sensor maxima are overwritten, so projection runs only while idle.
         If State.SoftwareCurrentActivity <> "Idle" Then Exit Function
-        Dim CurveControlValue As Single, GotoForcePrev As Single
-        Dim scaleFac As Single
+        Dim CurveControlValue As Single, ProjectedForce As Single
+        Dim ProjectedDepth As Single
         Dim k As Integer
         Dim InstrumentHardwareFittedPrev As Boolean
         Dim DepthCorrectionPrev As Single, ForceCorrectionPrev As Single
         InstrumentHardwareFittedPrev = False
         CurveControlValue = 0
-        scaleFac = 0
+        ProjectedDepth = 0
         ' Val returns 0 for empty or non-numeric text, so nothing is projected unless both fields
         ' hold non-zero numbers.
         If Val(txtAcquisitionMaximum.Text) <> 0 And Val(txtAcquisitionNumberOfIncrements.Text) <> 0 Then
@@ -48,19 +48,19 @@ Partial Friend Class frmStatic
                         ' Twenty pre-contact rows ramp force evenly up to the contact force, e.g.
                         ' 1 mN gives 0.05, 0.10 … 1.0.
                         For index = 1 To 20
-                            GotoForcePrev = Val(txtAcquisitionInitialContactForce.Text) * index / 20
-                            scaleFac = DepthSensor.ReadSensorValue("IC", GotoForcePrev)
+                            ProjectedForce = Val(txtAcquisitionInitialContactForce.Text) * index / 20
+                            ProjectedDepth = DepthSensor.ReadSensorValue("IC", ProjectedForce)
                             ReDim Preserve garrReadData(30, UBound(garrReadData, 2) + 1)
                             ' Row 8 holds depth and row 7 force in every data column.
-                            garrReadData(8, UBound(garrReadData, 2)) = scaleFac
-                            garrReadData(7, UBound(garrReadData, 2)) = GotoForcePrev
+                            garrReadData(8, UBound(garrReadData, 2)) = ProjectedDepth
+                            garrReadData(7, UBound(garrReadData, 2)) = ProjectedForce
                         Next index
                     End If
-                    GotoForcePrev = 0
-                    scaleFac = 0
+                    ProjectedForce = 0
+                    ProjectedDepth = 0
                     ReDim Preserve garrReadData(30, UBound(garrReadData, 2) + 1)
-                    garrReadData(8, UBound(garrReadData, 2)) = scaleFac
-                    garrReadData(7, UBound(garrReadData, 2)) = GotoForcePrev
+                    garrReadData(8, UBound(garrReadData, 2)) = ProjectedDepth
+                    garrReadData(7, UBound(garrReadData, 2)) = ProjectedForce
                 Else
                     If CalculatedNumber <= Val(txtAcquisitionNumberOfIncrements.Text) Then
                         ReDim Preserve garrReadData(30, UBound(garrReadData, 2) + 1)
@@ -83,22 +83,22 @@ Partial Friend Class frmStatic
                         If cmbAcquisitionControlMethod.Text = "Force" Then
                             ' The fraction spans only the range above the initial contact force,
                             ' e.g. max 10, contact 1, fraction 0.5 gives 5.5.
-                            GotoForcePrev = CurveControlValue * (Val(txtAcquisitionMaximum.Text) - Val(txtAcquisitionInitialContactForce.Text)) + Test.AcquisitionInitialContactForce
+                            ProjectedForce = CurveControlValue * (Val(txtAcquisitionMaximum.Text) - Val(txtAcquisitionInitialContactForce.Text)) + Test.AcquisitionInitialContactForce
                             ' ValueMaximum follows each loading step, so after the last step it
                             ' holds the projected peak used for unloading, the label and the plot
                             ' axes.
-                            ForceSensor.ValueMaximum = GotoForcePrev
-                            scaleFac = DepthSensor.ReadSensorValue(garrReadData(0, UBound(garrReadData, 2)), GotoForcePrev)
-                            DepthSensor.ValueMaximum = scaleFac
+                            ForceSensor.ValueMaximum = ProjectedForce
+                            ProjectedDepth = DepthSensor.ReadSensorValue(garrReadData(0, UBound(garrReadData, 2)), ProjectedForce)
+                            DepthSensor.ValueMaximum = ProjectedDepth
                         End If
                         If cmbAcquisitionControlMethod.Text = "Depth" Then
-                            scaleFac = CurveControlValue * Val(txtAcquisitionMaximum.Text)
-                            DepthSensor.ValueMaximum = scaleFac
-                            GotoForcePrev = ForceSensor.ReadSensorValue(garrReadData(0, UBound(garrReadData, 2)), scaleFac)
-                            ForceSensor.ValueMaximum = GotoForcePrev
+                            ProjectedDepth = CurveControlValue * Val(txtAcquisitionMaximum.Text)
+                            DepthSensor.ValueMaximum = ProjectedDepth
+                            ProjectedForce = ForceSensor.ReadSensorValue(garrReadData(0, UBound(garrReadData, 2)), ProjectedDepth)
+                            ForceSensor.ValueMaximum = ProjectedForce
                         End If
-                        garrReadData(8, UBound(garrReadData, 2)) = scaleFac
-                        garrReadData(7, UBound(garrReadData, 2)) = GotoForcePrev
+                        garrReadData(8, UBound(garrReadData, 2)) = ProjectedDepth
+                        garrReadData(7, UBound(garrReadData, 2)) = ProjectedForce
                     End If
                     ' Unloading rows follow every increment when the box is checked, otherwise
                     ' only the final "Maximum" step.
@@ -117,16 +117,16 @@ Partial Friend Class frmStatic
                             If cmbAcquisitionControlMethod.Text = "Force" Then
                                 ' Unloading is scaled from the ValueMaximum set by the latest
                                 ' loading step, not from the text box maximum.
-                                GotoForcePrev = CurveControlValueDecrement * (ForceSensor.ValueMaximum - Test.AcquisitionInitialContactForce) + Test.AcquisitionInitialContactForce
-                                scaleFac = DepthSensor.ReadSensorValue("Unloading", GotoForcePrev)
+                                ProjectedForce = CurveControlValueDecrement * (ForceSensor.ValueMaximum - Test.AcquisitionInitialContactForce) + Test.AcquisitionInitialContactForce
+                                ProjectedDepth = DepthSensor.ReadSensorValue("Unloading", ProjectedForce)
                             End If
                             If cmbAcquisitionControlMethod.Text = "Depth" Then
-                                scaleFac = CurveControlValueDecrement * DepthSensor.ValueMaximum
-                                GotoForcePrev = ForceSensor.ReadSensorValue("Unloading", scaleFac)
+                                ProjectedDepth = CurveControlValueDecrement * DepthSensor.ValueMaximum
+                                ProjectedForce = ForceSensor.ReadSensorValue("Unloading", ProjectedDepth)
                             End If
                             garrReadData(0, UBound(garrReadData, 2)) = "Unloading"
-                            garrReadData(8, UBound(garrReadData, 2)) = scaleFac
-                            garrReadData(7, UBound(garrReadData, 2)) = GotoForcePrev
+                            garrReadData(8, UBound(garrReadData, 2)) = ProjectedDepth
+                            garrReadData(7, UBound(garrReadData, 2)) = ProjectedForce
                         Next k
                     End If
                 End If
@@ -136,8 +136,8 @@ Partial Friend Class frmStatic
                 ForceSensor.VoltsFilteredZero = ForceCorrectionPrev
                 DepthSensor.VoltsFilteredZero = DepthCorrectionPrev
             Else
-                GotoForcePrev = 0
-                scaleFac = 0
+                ProjectedForce = 0
+                ProjectedDepth = 0
             End If
             If cmbAcquisitionControlMethod.Text = "Force" Then
                 ' The label shows the quantity that is not controlled: depth under force control,
@@ -166,8 +166,8 @@ ErrorHandler:
             ForceSensor.VoltsFilteredZero = ForceCorrectionPrev
             DepthSensor.VoltsFilteredZero = DepthCorrectionPrev
         Else
-            GotoForcePrev = 0
-            scaleFac = 0
+            ProjectedForce = 0
+            ProjectedDepth = 0
         End If
         CalculateLoadDisplacementCurve = False
         Exit Function

@@ -21,16 +21,16 @@ Partial Friend Class frmStatic
 
         Dim iDataPointsSingle As Integer = 0
         Dim iDataPoints As Integer = 0
-        Dim iDeltaUnloadAccumulated As Single = 0
-        Dim iTropoPostAccumulated As Single = 0
+        Dim StartDelaySeconds As Single = 0
+        Dim StartDelaySecondsLeft As Single = 0
         Dim iCountHardInitialise As Integer = 0
         Dim iDataFilesMultiple As Integer = 0
         Dim iChoice As String = 7
         Dim sSensorCheck As Single = 0
         Dim iCountContactInitialise As Integer = 0
         Dim sSensorInitial As Single = 0
-        Dim lFileCount As Integer = 0
-        Dim iLineCount As Integer = 0
+        Dim LastDataFileNumber As Integer = 0
+        Dim ExistingDataFileCount As Integer = 0
 
         ' Per-run values are cleared before any step can cancel. This stops a return code or
         ' maximum from a previous run carrying over.
@@ -147,18 +147,18 @@ Partial Friend Class frmStatic
 
         If gblProcessCancelled = False Then
 
-            iLineCount = 0
+            ExistingDataFileCount = 0
 
             State.TestDataFile = GetBaseName(State.TestParameterFile, ".") & "." & VB6.Format(iDataFilesMultiple, "000")
             State.TestLogFile = GetBaseName(State.TestParameterFile, ".") & ".log"
-            iLineCount = CountTestDataFile(State.TestParameterFile, lFileCount)
-            If iLineCount > 0 Then
+            ExistingDataFileCount = CountTestDataFile(State.TestParameterFile, LastDataFileNumber)
+            If ExistingDataFileCount > 0 Then
                 If State.TestBatchMode Then
                     ' Batch mode always appends and never deletes existing data files.
                     iChoice = MsgBoxResult.Yes
                 Else
-                    ' iLineCount is shown here as the number of data files already present.
-                    iChoice = DisplayMessage(VB6.Format(iLineCount, "##0") & " Data files already exist." & vbCrLf & _
+                    ' ExistingDataFileCount is shown here as the number of data files already present.
+                    iChoice = DisplayMessage(VB6.Format(ExistingDataFileCount, "##0") & " Data files already exist." & vbCrLf & _
                         "Yes to append, No to overwrite, or Cancel.", MsgBoxStyle.YesNoCancel, "Attention")
                 End If
 
@@ -172,12 +172,12 @@ Partial Friend Class frmStatic
                         End If
                         ' After deletion, numbering restarts so the next file is ".000". This is
                         ' set even when deletion fails, but that case is already cancelled.
-                        lFileCount = -1
+                        LastDataFileNumber = -1
                     Case MsgBoxResult.Yes
                         LogActivity("Appending data files...", False, True, False, State.LogTextColour)
                         ' The extension is formatted to three digits, so appending stops once
-                        ' lFileCount reaches 999. With 998 the next file is ".999".
-                        If Not lFileCount < 999 Then
+                        ' LastDataFileNumber reaches 999. With 998 the next file is ".999".
+                        If Not LastDataFileNumber < 999 Then
                             Call DisplayMessage("Data file 999 already exists.", MsgBoxStyle.OkOnly, "Error")
                             State.TestReturnCode = "Cancelled by user."
                             gblProcessCancelled = True
@@ -189,12 +189,12 @@ Partial Friend Class frmStatic
                 End Select
             Else
                 LogActivity("Creating new data files...", False, True, False, State.LogTextColour)
-                lFileCount = -1
+                LastDataFileNumber = -1
             End If
-            ' GetBaseName drops the ".000" set earlier and numbers the file one past lFileCount.
-            ' For example, appending with lFileCount 4 gives ".005", while a new or overwritten
-            ' set (lFileCount -1) gives ".000".
-            State.TestDataFile = GetBaseName(State.TestDataFile, ".") & "." & VB6.Format(lFileCount + 1, "000")
+            ' GetBaseName drops the ".000" set earlier and numbers the file one past LastDataFileNumber.
+            ' For example, appending with LastDataFileNumber 4 gives ".005", while a new or overwritten
+            ' set (LastDataFileNumber -1) gives ".000".
+            State.TestDataFile = GetBaseName(State.TestDataFile, ".") & "." & VB6.Format(LastDataFileNumber + 1, "000")
         End If
 
         'error if file doesn't open
@@ -357,19 +357,19 @@ Partial Friend Class frmStatic
                 LogActivity("Waiting for start delay time " & Test.AcquisitionStartDelay & " to expire...", False, True, False, State.LogTextColour)
                 ' The start delay is an "hh:mm:ss" string converted to whole seconds. For example,
                 ' "01:02:03" gives 3600 + 120 + 3 = 3723. The same value is kept as the total for
-                ' the progress bar, and iTropoPostAccumulated counts it down.
-                iDeltaUnloadAccumulated = Hour(TimeValue(Test.AcquisitionStartDelay)) * 60 * 60 + Minute(TimeValue(Test.AcquisitionStartDelay)) * 60 + Second(TimeValue(Test.AcquisitionStartDelay))
-                iTropoPostAccumulated = iDeltaUnloadAccumulated
-                If iDeltaUnloadAccumulated <> 0 Then
+                ' the progress bar, and StartDelaySecondsLeft counts it down.
+                StartDelaySeconds = Hour(TimeValue(Test.AcquisitionStartDelay)) * 60 * 60 + Minute(TimeValue(Test.AcquisitionStartDelay)) * 60 + Second(TimeValue(Test.AcquisitionStartDelay))
+                StartDelaySecondsLeft = StartDelaySeconds
+                If StartDelaySeconds <> 0 Then
                     InstrumentTimer("Disabled")
-                    ShowProgress(0, iTropoPostAccumulated, iDeltaUnloadAccumulated, 0, 0, "Start Delay", "Waiting for start delay time : " & Test.AcquisitionStartDelay, "", False)
+                    ShowProgress(0, StartDelaySecondsLeft, StartDelaySeconds, 0, 0, "Start Delay", "Waiting for start delay time : " & Test.AcquisitionStartDelay, "", False)
                     ' This loop counts down one second per Wait(1). DoEvents keeps the form
                     ' responsive so a cancel can set the flags checked below. The real wait is the
                     ' delay plus the loop's own overhead.
-                    Do While iTropoPostAccumulated > 0
+                    Do While StartDelaySecondsLeft > 0
                         Wait(1)
-                        iTropoPostAccumulated = iTropoPostAccumulated - 1
-                        ShowProgress(0, iTropoPostAccumulated, iDeltaUnloadAccumulated, 0, 0, "Start Delay", "Time to wait : " & hms(iTropoPostAccumulated), "", False)
+                        StartDelaySecondsLeft = StartDelaySecondsLeft - 1
+                        ShowProgress(0, StartDelaySecondsLeft, StartDelaySeconds, 0, 0, "Start Delay", "Time to wait : " & hms(StartDelaySecondsLeft), "", False)
                         Application.DoEvents()
                         If gblProcessCancelled Or gblUserCancelled = True Then
                             LogActivity("Start Delay Interrupted.", False, True, False, State.LogTextColour)

@@ -9,7 +9,7 @@ Partial Friend Class frmTheory
         ' failure.
         On Error GoTo ErrorHandler
 
-        Dim Shooppr As Single
+        Dim HoopStressValue As Single
         Dim Tmax As Single
         Dim Hydrostatic As Single
         Dim SigmaQValue As Single
@@ -26,7 +26,7 @@ Partial Friend Class frmTheory
 
         ' Val turns empty or non-numeric load text into 0.
         Sigmar = RadialStress(IndenterType, rVal, zVal, Test.SpecimenPoissonsRatio, CSng(Val(txtIndenterLoad.Text)))
-        Shooppr = HoopStress(IndenterType, rVal, zVal, Test.SpecimenPoissonsRatio, CSng(Val(txtIndenterLoad.Text)))
+        HoopStressValue = HoopStress(IndenterType, rVal, zVal, Test.SpecimenPoissonsRatio, CSng(Val(txtIndenterLoad.Text)))
         Sigmaz = NormalStress(IndenterType, rVal, zVal, Test.SpecimenPoissonsRatio, CSng(Val(txtIndenterLoad.Text)))
         TauRz = ShearStress(IndenterType, rVal, zVal, Test.SpecimenPoissonsRatio, CSng(Val(txtIndenterLoad.Text)))
 
@@ -34,13 +34,13 @@ Partial Friend Class frmTheory
         ' von Mises and octahedral columns depend on them.
         S1 = PrincipalStress1(Sigmar, Sigmaz, TauRz)
         ' S2 comes from the hoop stress alone.
-        S2 = PrincipalStress2(Shooppr)
+        S2 = PrincipalStress2(HoopStressValue)
         S3 = PrincipalStress3(Sigmar, Sigmaz, TauRz)
 
         ' The order of these appends fixes the column order of the comma-separated line. Every
         ' column, the last included, ends with a comma.
         If chksr.Checked Then ResultString = ResultString & Sigmar & ","
-        If chkshoop.Checked Then ResultString = ResultString & Shooppr & ","
+        If chkshoop.Checked Then ResultString = ResultString & HoopStressValue & ","
         If chksz.Checked Then ResultString = ResultString & Sigmaz & ","
         If chktrz.Checked Then ResultString = ResultString & TauRz & ","
         If chkalpha.Checked Then ResultString = ResultString & StressAngle(Sigmar, Sigmaz, TauRz) & ","

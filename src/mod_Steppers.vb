@@ -23,9 +23,9 @@ Module mod_Steppers
         Dim msg As String
         Dim ErrorNumber As Integer
         Dim Caption As String
-        Dim Status As Boolean
-        Dim StatusTwo As Boolean
-        Dim StatusTree As Boolean
+        Dim ClearFirst As Boolean
+        Dim WriteToFile As Boolean
+        Dim BoldText As Boolean
         If State.StageError Then
             'report a problem
             msg = "Stage motion controller error."
@@ -36,16 +36,15 @@ Module mod_Steppers
             'record hardware error to the Programme log
             State.StageErrorString = "Motion controller initialisation"
             msg = "STE Motion Controller error: " & State.StageErrorString
-            Status = False : StatusTwo = False : StatusTree = False
-            LogActivity(msg, Status, StatusTwo, StatusTree, Color.Red)
+            ClearFirst = False : WriteToFile = False : BoldText = False
+            LogActivity(msg, ClearFirst, WriteToFile, BoldText, Color.Red)
 
         Else
             'all is good .. report it to the user via the log
             msg = "STE Virtual Stepper Motion Controller.  passed."
-            ' The flags are listed in a different order from the error branch, but all are False,
-            ' so LogActivity gets the same values.
-            StatusTree = False : StatusTwo = False : Status = False
-            LogActivity(msg, StatusTree, StatusTwo, Status, State.LogTextColour)
+            ' All three flags are False, as in the error branch.
+            BoldText = False : WriteToFile = False : ClearFirst = False
+            LogActivity(msg, ClearFirst, WriteToFile, BoldText, State.LogTextColour)
             ReturnValue = True
             ' The error string is cleared only on the success path.
             State.StageErrorString = ""
@@ -128,9 +127,9 @@ Module mod_Steppers
 
             'log motion error on programme activity log
             Dim msg As String = "Motion pre-existing error: " & State.StageErrorString
-            ' The three status flags are passed to LogActivity at their default of False.
-            Dim Status, StatusTwo, StatusThree As Boolean
-            LogActivity(msg, Status, StatusTwo, StatusThree, Color.Red)
+            ' The three flags are passed to LogActivity at their default of False.
+            Dim ClearFirst, WriteToFile, BoldText As Boolean
+            LogActivity(msg, ClearFirst, WriteToFile, BoldText, Color.Red)
 
         End If
 
