@@ -36,7 +36,7 @@ Partial Friend Class frmAnalysis
         cmbhiRegression.Items.Add("Log")
         cmbhiRegression.Items.Add("PreContact")
         cmbhiRegression.Items.Add("(None)")
-        cmbhiRegression.Text = CStr(Test.Analysis_hiMethod)
+        cmbhiRegression.Text = Test.Analysis_hiMethod
 		
 		'''Compliance (Cf) and related analysis parameters
 		chkCompliance.Checked = Test.Analysis_CfEnable
@@ -130,7 +130,7 @@ Partial Friend Class frmAnalysis
                 cmbhpRegression.Items.Add("Power")
                 cmbhpRegression.Items.Add("Single")
         End Select
-        cmbhpRegression.Text = CStr(Test.Analysis_UnloadMethod)
+        cmbhpRegression.Text = Test.Analysis_UnloadMethod
         ' The power fit options appear only when the text is exactly "Power", for advanced users
         ' in a Static analysis.
         If cmbhpRegression.Text = "Power" And Setup.InstrumentAdvancedUser And Test.Analysis_Type = "Static" Then
@@ -209,7 +209,7 @@ Partial Friend Class frmAnalysis
 		cmbCreepModel.Items.Add("Voigt-3")
 		cmbCreepModel.Items.Add("Voigt-4")
 		cmbCreepModel.Items.Add("Maxwell")
-		cmbCreepModel.Text = CStr(Test.CreepModel)
+		cmbCreepModel.Text = Test.CreepModel
 		' A test with no creep model stored falls back to Maxwell.
 		If cmbCreepModel.Text = "" Then
 			cmbCreepModel.Text = "Maxwell"

@@ -25,15 +25,15 @@ Partial Friend Class frmDiagnostics
                 If ForceSensor.ValuePresent > 1 * 1000 Then
                     lblCurrentForce.Text = VB6.Format(VB6.Format(CSng(ForceSensor.ValuePresent / 1000), "###0.000"), "@@@@@@@@@") & " N "
                 Else
-                    lblCurrentForce.Text = VB6.Format(VB6.Format(CSng(ForceSensor.ValuePresent), "###0.0000"), "@@@@@@@@@") & " mN "
+                    lblCurrentForce.Text = VB6.Format(VB6.Format(ForceSensor.ValuePresent, "###0.0000"), "@@@@@@@@@") & " mN "
                 End If
             End If
 
             ' Fewer decimals are shown once the depth exceeds the sensor range.
             If DepthSensor.ValuePresent > DepthSensor.SensorRange Then
-                lblCurrentDepth.Text = VB6.Format(VB6.Format(CSng(DepthSensor.ValuePresent), "###0.00"), "@@@@@@@@@") & " um "
+                lblCurrentDepth.Text = VB6.Format(VB6.Format(DepthSensor.ValuePresent, "###0.00"), "@@@@@@@@@") & " um "
             Else
-                lblCurrentDepth.Text = VB6.Format(VB6.Format(CSng(DepthSensor.ValuePresent), "###0.0000"), "@@@@@@@@@") & " um "
+                lblCurrentDepth.Text = VB6.Format(VB6.Format(DepthSensor.ValuePresent, "###0.0000"), "@@@@@@@@@") & " um "
             End If
 
             If Setup.SoftwareApplication = "IBIS" Or Setup.SoftwareApplication = "MFR" Then
@@ -168,19 +168,19 @@ Partial Friend Class frmDiagnostics
 
                 ' The DAC labels map to different sources on UMIS than on the other applications.
                 If Setup.SoftwareApplication = "UMIS" Then
-                    lblDAC0Volts.Text = VB6.Format(CSng(Actuator.DACWveSetVolts), "##0.00000V")
-                    lblDAC1Volts.Text = VB6.Format(CSng(Actuator.DACRstSetVolts), "##0.00000V")
-                    lblDAC4Volts.Text = VB6.Format(CSng(ForceSensor.DACOffsetSetVolts), "##0.00000V")
-                    lblDAC5Volts.Text = VB6.Format(CSng(DepthSensor.DACOffsetSetVolts), "##0.00000V")
-                    lblDAC6Volts.Text = VB6.Format(CSng(Actuator.DACRefSetVolts), "##0.00000V")
-                    lblDAC7Volts.Text = VB6.Format(CSng(Actuator.DACDrvSetVolts), "##0.00000V")
+                    lblDAC0Volts.Text = VB6.Format(Actuator.DACWveSetVolts, "##0.00000V")
+                    lblDAC1Volts.Text = VB6.Format(Actuator.DACRstSetVolts, "##0.00000V")
+                    lblDAC4Volts.Text = VB6.Format(ForceSensor.DACOffsetSetVolts, "##0.00000V")
+                    lblDAC5Volts.Text = VB6.Format(DepthSensor.DACOffsetSetVolts, "##0.00000V")
+                    lblDAC6Volts.Text = VB6.Format(Actuator.DACRefSetVolts, "##0.00000V")
+                    lblDAC7Volts.Text = VB6.Format(Actuator.DACDrvSetVolts, "##0.00000V")
                 Else
-                    lblDAC0Volts.Text = VB6.Format(CSng(Actuator.DACWveSetVolts), "##0.00000V")
-                    lblDAC1Volts.Text = VB6.Format(CSng(Actuator.DACRstSetVolts), "##0.00000V")
-                    lblDAC4Volts.Text = VB6.Format(CSng(Actuator.DACRefSetVolts), "##0.00000V")
-                    lblDAC5Volts.Text = VB6.Format(CSng(ForceSensor.DACOffsetSetVolts), "##0.00000V")
-                    lblDAC6Volts.Text = VB6.Format(CSng(DepthSensor.DACOffsetSetVolts), "##0.00000V")
-                    lblDAC7Volts.Text = VB6.Format(CSng(OptionSensor.DACOffsetSetVolts), "##0.00000V")
+                    lblDAC0Volts.Text = VB6.Format(Actuator.DACWveSetVolts, "##0.00000V")
+                    lblDAC1Volts.Text = VB6.Format(Actuator.DACRstSetVolts, "##0.00000V")
+                    lblDAC4Volts.Text = VB6.Format(Actuator.DACRefSetVolts, "##0.00000V")
+                    lblDAC5Volts.Text = VB6.Format(ForceSensor.DACOffsetSetVolts, "##0.00000V")
+                    lblDAC6Volts.Text = VB6.Format(DepthSensor.DACOffsetSetVolts, "##0.00000V")
+                    lblDAC7Volts.Text = VB6.Format(OptionSensor.DACOffsetSetVolts, "##0.00000V")
                 End If
 
                 If State.IndenterPosition <> "Approach" Then

@@ -132,11 +132,11 @@ Partial Friend Class frmModelling
 
             ' Just log this stuff
             LogActivity("Model :" & Test.DetailTitle, False, False, False, State.LogTextColour)
-            LogActivity("Total Nodes :" & CStr(Str(nNode)), False, False, False, State.LogTextColour)
-            LogActivity("Total Beams :" & CStr(Str(nBeam)), False, False, False, State.LogTextColour)
-            LogActivity("Total Plates:" & CStr(Str(nPlate)), False, False, False, State.LogTextColour)
-            LogActivity("Total Links:" & CStr(Str(nLink)), False, False, False, State.LogTextColour)
-            LogActivity("Film thickness:" & CStr(Str(Test.FilmThickness)), False, False, False, State.LogTextColour)
+            LogActivity("Total Nodes :" & Str(nNode), False, False, False, State.LogTextColour)
+            LogActivity("Total Beams :" & Str(nBeam), False, False, False, State.LogTextColour)
+            LogActivity("Total Plates:" & Str(nPlate), False, False, False, State.LogTextColour)
+            LogActivity("Total Links:" & Str(nLink), False, False, False, State.LogTextColour)
+            LogActivity("Film thickness:" & Str(Test.FilmThickness), False, False, False, State.LogTextColour)
             LogActivity("Model size:" & Str(rExtent) & "," & Str(zExtent), False, False, False, State.LogTextColour)
 
             If nNode > 0 Then

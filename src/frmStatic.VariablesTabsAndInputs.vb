@@ -158,7 +158,7 @@ Partial Friend Class frmStatic
 			' Capture is released first so the label stops holding the mouse. The caption hit-test
 			' message then lets the form be dragged by the label like a title bar.
 			ReleaseCapture()
-			res = SendMessage(CInt(Me.Handle.ToInt32), WM_NCLBUTTONDOWN, HTCAPTION, 0)
+			res = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
 		End If
 	End Sub
 	

@@ -24,7 +24,7 @@ Partial Module mod_Analysis
 
             StringTemp = ReadRecord(garrReadData(0, 0), 2, ";")
             ' Val gives 0 for text that is not numeric, which leaves the depths unchanged.
-            Temp = CDbl(Val(ReadRecord(garrReadData(0, 0), 4, ";")))
+            Temp = Val(ReadRecord(garrReadData(0, 0), 4, ";"))
             Test.Analysis_hi = Temp
             For l = 1 To UBound(garrReadData, 2)
                 ' With an offset of 5 and a factor of 1, each depth rises by 5. A factor of -1
@@ -149,7 +149,7 @@ Error_Handler:
             StringTemp = ReadRecord(garrReadData(0, 0), 2, ";")
             ' Reads the truncation from field 5 of the area function header, where the
             ' Truncation fit stores it, not from the test file.
-            Temp = CDbl(Val(ReadRecord(garrAreaFunction(0, 0), 5, ";")))
+            Temp = Val(ReadRecord(garrAreaFunction(0, 0), 5, ";"))
 
             Test.Analysis_AonAi = Temp
 

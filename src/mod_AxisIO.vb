@@ -780,16 +780,16 @@ Module mod_AxisIO
                     ' FLEX-S and STN-R axes report no limit bits and return 0.
                     Case "FLEX-S"
                     Case "FLEX-N", "FLEX-J", "FLEX-IDC", "FLEX-IPZ", "FLEX-C"
-                        LimitSwitches = CType(CheckMotion_FLEX(AxisA), Byte)
+                        LimitSwitches = CheckMotion_FLEX(AxisA)
                     Case "Serial"
-                        LimitSwitches = CType(CheckMotion_Serial(AxisA), Byte)
+                        LimitSwitches = CheckMotion_Serial(AxisA)
                     Case "STN-R"
                     Case "STP"
-                        LimitSwitches = CType(CheckMotion_STE(AxisA), Byte)
+                        LimitSwitches = CheckMotion_STE(AxisA)
                     Case "STE"
-                        LimitSwitches = CType(CheckMotion_STE(AxisA), Byte)
+                        LimitSwitches = CheckMotion_STE(AxisA)
                     Case "PI"
-                        LimitSwitches = CType(CheckMotion_PI(AxisA), Byte)
+                        LimitSwitches = CheckMotion_PI(AxisA)
                 End Select
 
                 ' light up red

@@ -1609,16 +1609,16 @@ Module mod_IOtech
     WaveFreq = CInt(Frequency * (UBound(garrWaveFormVB6) + 1))
     Status = VBdaqDacSetOutputMode(IHandle, DaqTypeAnalogLocal, DACSpec, 1)
     ' The sample count passed is the full copied length, UBound+1.
-    Status = VBdaqDacWaveSetBuffer(IHandle, DaqTypeAnalogLocal, CInt(DACSpec), garrWaveFormVB6, UBound(garrWaveFormVB6) + 1, 0)
-    Status = VBdaqDacWaveSetUserWave(IHandle, DaqTypeAnalogLocal, CInt(DACSpec))
+    Status = VBdaqDacWaveSetBuffer(IHandle, DaqTypeAnalogLocal, DACSpec, garrWaveFormVB6, UBound(garrWaveFormVB6) + 1, 0)
+    Status = VBdaqDacWaveSetUserWave(IHandle, DaqTypeAnalogLocal, DACSpec)
     ' The match is exact and case-sensitive. Any other string leaves the buffer and user wave
     ' loaded but the output unarmed, and the function still returns True.
     Select Case TriggerMethod
       Case "Immediate"
-        Status = VBdaqDacWaveSetClockSource(IHandle, DaqTypeAnalogLocal, CInt(DACSpec), 4096)
-        Status = VBdaqDacWaveSetFreq(IHandle, DaqTypeAnalogLocal, CInt(DACSpec), WaveFreq)
-        Status = VBdaqDacWaveSetMode(IHandle, DaqTypeAnalogLocal, CInt(DACSpec), 2, 0)
-        Status = VBdaqDacWaveSetTrig(IHandle, DaqTypeAnalogLocal, CInt(DACSpec), 0, 0)
+        Status = VBdaqDacWaveSetClockSource(IHandle, DaqTypeAnalogLocal, DACSpec, 4096)
+        Status = VBdaqDacWaveSetFreq(IHandle, DaqTypeAnalogLocal, DACSpec, WaveFreq)
+        Status = VBdaqDacWaveSetMode(IHandle, DaqTypeAnalogLocal, DACSpec, 2, 0)
+        Status = VBdaqDacWaveSetTrig(IHandle, DaqTypeAnalogLocal, DACSpec, 0, 0)
         Status = VBdaqDacWaveArm(IHandle, DaqTypeAnalogLocal)
       Case "Synchronised"
         Status = VBdaqDacWaveSetClockSource(IHandle, DaqTypeAnalogLocal, DACSpec, 2)
