@@ -11,8 +11,7 @@ RETRY:
         If My.Computer.FileSystem.FileExists(strFile) = True Then
             swFile = My.Computer.FileSystem.OpenTextFileReader(strFile)
             Do While swFile.EndOfStream = False
-                Dim strLine = swFile.ReadLine
-                LogActivity(strLine)
+                LogActivity(swFile.ReadLine)
             Loop
             swFile.Close()
             swFile = Nothing

@@ -30,14 +30,12 @@ Friend Class frmSplash
             ' Each line becomes its own log entry in the standard log colour, and blank lines are
             ' included.
             While Not readFile.EndOfStream
-                Dim sLogEntry As String = readFile.ReadLine
-                LogActivity(sLogEntry, False, False, False, State.LogTextColour)
+                LogActivity(readFile.ReadLine, False, False, False, State.LogTextColour)
             End While
             readFile.Close()
             readFile = Nothing
         Else
-            Dim sMessage As String = "Acknowledgements file not found."
-            DisplayMessage(sMessage, 0, "Attention")
+            DisplayMessage("Acknowledgements file not found.", 0, "Attention")
         End If
     End Sub
 
@@ -52,14 +50,12 @@ Friend Class frmSplash
         If My.Computer.FileSystem.FileExists(FileName) Then
             Dim readFile As System.IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader(FileName)
             While Not readFile.EndOfStream
-                Dim sLogEntry As String = readFile.ReadLine
-                LogActivity(sLogEntry, False, False, False, State.LogTextColour)
+                LogActivity(readFile.ReadLine, False, False, False, State.LogTextColour)
             End While
             readFile.Close()
             readFile = Nothing
         Else
-            Dim sMessage As String = "Licence file not found."
-            DisplayMessage(sMessage, 0, "Attention")
+            DisplayMessage("Licence file not found.", 0, "Attention")
         End If
     End Sub
 

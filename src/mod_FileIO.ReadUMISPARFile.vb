@@ -157,8 +157,7 @@ Partial Module mod_FileIO
             ReadFile = Mid$(ReadFile, 1, Len(ReadFile) - 3) + "tst"
         Else
             If ErrorMessages Then
-                Dim string1 As String = "File does not exist " & ReadFile
-                DisplayMessage(string1, 0, "Attention")
+                DisplayMessage("File does not exist " & ReadFile, 0, "Attention")
             End If
         End If
 

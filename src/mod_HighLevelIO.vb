@@ -90,8 +90,7 @@ Module mod_HighLevelIO
         ' motion-controller message; the DAC error is always logged.
         If Setup.InstrumentHardwareFitted Then
             If InitialiseHardwareInterface() Then
-                Dim Access As Boolean = InitialiseStageMotion()
-                If Access Then
+                If InitialiseStageMotion() Then
                     InitialiseHardware = True
                     State.LogTextColour = Color.Black
                     Call LogActivity("Hardware passed.", False, False, False, State.LogTextColour)

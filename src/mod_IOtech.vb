@@ -1658,17 +1658,14 @@ Module mod_IOtech
   End Function
   Public Function IOTechReadCounter(ByVal CounterNumber As Integer) As Integer
     'Read  the  current  content  of  the  counter
-    Dim ReturnVal As Integer
     'CounterNumber indicates which channel to read from the
     'daq card (see manual section 3-51 for channel/port assignments)
     Dim value As Integer = 0
-    ReturnVal = 0
     ' CounterNumber selects the counter on the P3 local 16-bit counter port. VBdaqIORead zeroes
     ' value before the call, so a read that sets nothing returns 0. The call's status is not
     ' checked.
     Call VBdaqIORead(IHandle, DiodtP3LocalCtr16, DiodpP3LocalCtr16, CounterNumber, DioepP3, value)
-    ReturnVal = CInt(value)
-    Return ReturnVal
+    Return value
   End Function
   Public Function IOTechStopCounter(ByVal CounterNumber As Integer) As Boolean
     'Initial Stop  state  counters

@@ -336,7 +336,6 @@ Module mod_Steppers
 
     Public Function ReadPosition_STP(ByVal Axis As Short) As Integer
 
-        Dim ReturnValue As Integer = 0
         Dim Status As Integer
         ' An Axis outside 0 to 3 returns 0, which cannot be told apart from a real position of 0,
         ' and no error is reported.
@@ -347,14 +346,12 @@ Module mod_Steppers
             Case 3 : Status = Stepper3.STP_ReadPosition()
         End Select
 
-        ReturnValue = Status
-        Return ReturnValue
+        Return Status
 
     End Function
 
     Public Function ReadVelocity_STP(ByVal Axis As Short) As Single
 
-        Dim ReturnValue As Single = 0
         Dim Status As Single
         ' An Axis outside 0 to 3 returns 0 without any error report.
         Select Case Axis
@@ -364,8 +361,7 @@ Module mod_Steppers
             Case 3 : Status = Stepper3.STP_ReadVelocity()
         End Select
 
-        ReturnValue = Status
-        Return ReturnValue
+        Return Status
 
     End Function
 
@@ -378,7 +374,6 @@ Module mod_Steppers
         ' this is a spring loaded emergency stop
         'check STE limit (speed) switchs for raster and mazu motors
 
-        Dim ReturnValue As Boolean = False
         Dim Status As Boolean
         ' Only axis 2 under UMIS reads the emergency stop; every other axis and application
         ' returns False.
@@ -398,8 +393,7 @@ Module mod_Steppers
         End Select
 
         'pass back
-        ReturnValue = Status
-        Return ReturnValue
+        Return Status
 
     End Function
 

@@ -287,7 +287,6 @@ Partial Module mod_Utilities
 
         Dim sTemp As String
         Dim Nibble As String
-        Dim Temp As String = ""
         Dim HexNum As String
         Dim HexEnd As Single
         Dim count As Integer
@@ -341,9 +340,7 @@ Partial Module mod_Utilities
             End Select
 
         Next count
-        Temp = sTemp
-
-        DecToBin = Temp
+        DecToBin = sTemp
     End Function
 
     Public Sub Wait(ByVal SecondsToWait As Single)

@@ -290,7 +290,6 @@ ErrorHandler:
 
         'returns the beam deflection
         Dim singI As Single = 0
-        Dim singDeflection As Single = 0
 
         'calculate moment of inertia
         Select Case CrossSection
@@ -304,8 +303,7 @@ ErrorHandler:
                 singI = 1
         End Select
 
-        singDeflection = (Load * ((Length) ^ 3)) / (3 * Modulus * singI)
-        BeamDeflection = singDeflection
+        BeamDeflection = (Load * ((Length) ^ 3)) / (3 * Modulus * singI)
 
     End Function
 
@@ -319,7 +317,6 @@ ErrorHandler:
 
         'returns the beam force
         Dim singI As Single = 0
-        Dim singForce As Single = 0
 
         'calculate moment of inertia
         Select Case CrossSection
@@ -333,8 +330,7 @@ ErrorHandler:
                 singI = 1
         End Select
 
-        singForce = Deflection / ((Length) ^ 3 / (3 * Modulus * singI))
-        BeamForce = singForce
+        BeamForce = Deflection / ((Length) ^ 3 / (3 * Modulus * singI))
 
     End Function
 
