@@ -503,7 +503,7 @@ cmdSelectAllError:
             ReleaseCapture()
             ' Win32 WM_NCLBUTTONDOWN with HTCAPTION makes a drag on the label move the borderless
             ' form.
-            sendResult = SendMessage(Me.Handle.ToInt32, &HA1, 2, 0)
+            sendResult = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
         End If
 
     End Sub

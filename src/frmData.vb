@@ -69,7 +69,7 @@ Friend Class frmData
             ' Releasing the label's mouse capture and sending WM_NCLBUTTONDOWN with HTCAPTION lets
             ' Windows drag this borderless form.
             ReleaseCapture()
-            Temp = SendMessage(Me.Handle.ToInt32, &HA1, 2, 0)
+            Temp = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
         End If
     End Sub
 End Class

@@ -407,7 +407,7 @@ Partial Friend Class frmDynamic
 			' Releasing capture and sending WM_NCLBUTTONDOWN (&HA1) with HTCAPTION (2) lets a drag
 			' on the caption label move the window.
 			ReleaseCapture()
-			lngReturn = SendMessage(Me.Handle.ToInt32, &HA1, 2, 0)
+			lngReturn = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
 		End If
 	End Sub
 

@@ -238,7 +238,7 @@ Partial Public Class frmInstrument
             ReleaseCapture()
             ' &HA1 is WM_NCLBUTTONDOWN and 2 is HTCAPTION; after ReleaseCapture this makes Windows
             ' drag the form as if the caption bar were pressed.
-            errCode = SendMessage(Me.Handle.ToInt32, &HA1, 2, 0)
+            errCode = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
         End If
     End Sub
     Private Sub cmdAutoSurfaceFind_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAutoSurfaceFind.Click

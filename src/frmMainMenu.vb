@@ -474,7 +474,7 @@ Trouble:
             ' capture and sending WM_NCLBUTTONDOWN (&HA1) with HTCAPTION (2) lets Windows drag the
             ' window.
             Call ReleaseCapture()
-            Dim Ret As Integer = SendMessage(Handle.ToInt32, &HA1, 2, 0)
+            Dim Ret As Integer = SendMessage(Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
         End If
 
     End Sub

@@ -231,7 +231,7 @@ Partial Friend Class frmModelling
 			' Releasing the capture and sending WM_NCLBUTTONDOWN (&HA1) with HTCAPTION (2) lets
 			' Windows drag the form by this label.
 			ReleaseCapture()
-			lngReturnValue = SendMessage(Me.Handle.ToInt32, &HA1, 2, 0)
+			lngReturnValue = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
 		End If
 	End Sub
 	Private Sub cmdOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOpen.Click

@@ -278,7 +278,7 @@ Public Class frmPlot
         ' the window. Capture is released before the message is sent.
         If button = 1 Then
             ReleaseCapture()
-            mRet = SendMessage(Me.Handle.ToInt32, 161, 2, 0)
+            mRet = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
         End If
     End Sub
 

@@ -185,7 +185,7 @@ localErr:
 			' Mouse capture is released first so the WM_NCLBUTTONDOWN/HTCAPTION message is taken
 			' as a drag on the title bar, letting the caption label move the form.
 			ReleaseCapture()
-			H = SendMessage(Me.Handle.ToInt32, &HA1, 2, 0)
+			H = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
 		End If
 	End Sub
 

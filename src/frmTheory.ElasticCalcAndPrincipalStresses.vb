@@ -247,7 +247,7 @@ ErrorHandler:
 			ReleaseCapture()
 			' Capture is released first. Sending WM_NCLBUTTONDOWN with HTCAPTION then lets a drag
 			' on the caption label move the whole window.
-			Ret = SendMessage(Me.Handle.ToInt32, &HA1, 2, 0)
+			Ret = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
 		End If
 	End Sub
 	
