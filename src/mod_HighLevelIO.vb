@@ -1543,7 +1543,7 @@ ErrorHandler:
         End If
         ForceSensor.ChannelFiltered = ADC_CH7
         ForceSensor.ChannelAmpGain = 5
-        ForceSensor.DACOffsetID = 4
+        ForceSensor.DACOffsetID = DAC_4
         ForceSensor.DACOffTargetFactor = 0.95
         DepthSensor.ChannelCoarse = ADC_CH4
         DepthSensor.ChannelSensor = ADC_CH2
@@ -1551,15 +1551,15 @@ ErrorHandler:
         DepthSensor.ChannelFiltered = ADC_CH0
         'Depth OFfset DAC connected to DAC 5 which is an unused input so that DB2000 +10/-10 volts depth can be preserved by incrementing the range switch
         'No problems changing range with 1771 because gain is not changed just the offset value
-        DepthSensor.DACOffsetID = 5
+        DepthSensor.DACOffsetID = DAC_5
         DepthSensor.DACOffTargetFactor = 0.95
         OptionSensor.ChannelUnfiltered = ADC_CH15
         OptionSensor.ChannelFiltered = ADC_CH15
         ' The comparator reads the same channel as filtered force, so force control follows the
         ' filtered signal.
         Actuator.ComparatorInputChannel = ADC_CH7
-        Actuator.DACReferenceID = 6
-        Actuator.DACDriverID = 7
+        Actuator.DACReferenceID = DAC_6
+        Actuator.DACDriverID = DAC_7
 
     End Sub
     Sub UpdateWindowCaptions()
