@@ -750,7 +750,7 @@ Module mod_LowLevel
                 ' On IBIS and MFR, bit 1 of port A drives the ramp. DriverCommandLogic sets its
                 ' polarity, and StopAnalogRamp writes the opposite level.
                 If Actuator.DriverCommandLogic = True Then
-                    mbytPortA = mbytPortA Or 2
+                    mbytPortA = mbytPortA Or I1_RAMPON
                 Else
                     mbytPortA = mbytPortA And &HFD
                 End If
@@ -772,7 +772,7 @@ Module mod_LowLevel
                 Call SetReedSwitches("ON")
             Case "IBIS", "MFR"
                 If Actuator.DriverCommandLogic = True Then
-                    mbytPortA = mbytPortA And &HFD
+                    mbytPortA = mbytPortA And I1_RAMPOFF
                 Else
                     mbytPortA = mbytPortA Or 2
 
@@ -794,11 +794,11 @@ Module mod_LowLevel
         Select Case Setup.SoftwareApplication
             Case "UMIS"
                 If SpeedSetting = "High" Then
-                    mbytPortC = mbytPortC And 127 'sets high pass filter to 0.5Hz removing low freq cutoff
+                    mbytPortC = mbytPortC And SPEED_HI 'sets high pass filter to 0.5Hz removing low freq cutoff
                     Call DigitalOut(PIO_C, mbytPortC)   'Sets ramp speed to high
                     State.UMISRampSpeed = 1
                 Else
-                    mbytPortC = mbytPortC Or 128 'sets high pass filter to 50mHz
+                    mbytPortC = mbytPortC Or SPEED_LO 'sets high pass filter to 50mHz
                     Call DigitalOut(PIO_C, mbytPortC)  'Sets ramp speed to low
                     State.UMISRampSpeed = 0
                 End If
@@ -821,12 +821,12 @@ Module mod_LowLevel
         If ChannelType = "Force" Then
             'DAQ card outputs ff to select multiplier A of 20 for force
             If RangeSetting = ForceSensor.RangeMultiplierA Then
-                mbytPortC = mbytPortC And &HFE  'yes so change only bit 0 thus preserve other bits
+                mbytPortC = mbytPortC And I1_FORCERANGEA  'yes so change only bit 0 thus preserve other bits
                 Call DigitalOut(PIO_C, mbytPortC)  'Set range to 20
             End If
             'DAC card outputs 0 to select multiplier B of 1 for force
             If RangeSetting = ForceSensor.RangeMultiplierB Then
-                mbytPortC = mbytPortC Or &H1  'yes so change only bit 0 thus preserve other bits
+                mbytPortC = mbytPortC Or I1_FORCERANGEB  'yes so change only bit 0 thus preserve other bits
                 Call DigitalOut(PIO_C, mbytPortC)  'Set range to 20
             End If
         End If
@@ -834,12 +834,12 @@ Module mod_LowLevel
         If ChannelType = "Depth" Then
             'DAQ card outputs ff to select multiplier A of 20 for depth
             If RangeSetting = DepthSensor.RangeMultiplierA Then
-                mbytPortC = mbytPortC And &HEF  'yes so change only bit 4 thus preserve other bits
+                mbytPortC = mbytPortC And I1_DEPTHRANGEA  'yes so change only bit 4 thus preserve other bits
                 Call DigitalOut(PIO_C, mbytPortC)  'Set range to 20
             End If
             'DAC card outputs 16 to select multiplier B of 1 for depth
             If RangeSetting = DepthSensor.RangeMultiplierB Then
-                mbytPortC = mbytPortC Or &H10  'yes so change only bit 4 thus preserve other bits
+                mbytPortC = mbytPortC Or I1_DEPTHRANGEB  'yes so change only bit 4 thus preserve other bits
                 Call DigitalOut(PIO_C, mbytPortC)  'Set range to 20
             End If
         End If
@@ -847,11 +847,11 @@ Module mod_LowLevel
         If ChannelType = "Option" Then
             ' Port A bit 3 is the same bit that ReedOn(8) and ReedOff(247) drive on UMIS.
             If RangeSetting = OptionSensor.RangeMultiplierA Then
-                mbytPortA = mbytPortA And &HF7
+                mbytPortA = mbytPortA And I1_LATERALRANGEA
                 Call DigitalOut(PIO_A, mbytPortA)  'Set range to 20
             End If
             If RangeSetting = OptionSensor.RangeMultiplierB Then
-                mbytPortA = mbytPortA Or &H8
+                mbytPortA = mbytPortA Or I1_LATERALRANGEB
                 Call DigitalOut(PIO_A, mbytPortA)  'Set range to 20
             End If
         End If
@@ -885,12 +885,12 @@ Module mod_LowLevel
             Case "IBIS", "MFR"
                 Select Case MethodOfControl
                     Case "Force"
-                        mbytPortA = mbytPortA And &HFE
+                        mbytPortA = mbytPortA And I1_FORCECONTROL
                         Call DigitalOut(PIO_A, mbytPortA)
                         Actuator.ComparatorInputChannel = ForceSensor.ChannelFiltered
                     ' MEMS and Rheology use depth control on IBIS and MFR but are ignored on UMIS.
                     Case "Depth", "MEMS", "Rheology"
-                        mbytPortA = mbytPortA Or 1
+                        mbytPortA = mbytPortA Or I1_DEPTHCONTROL
                         Call DigitalOut(PIO_A, mbytPortA)
                         Actuator.ComparatorInputChannel = DepthSensor.ChannelFiltered
                 End Select
@@ -1035,20 +1035,20 @@ Module mod_LowLevel
                                     mbytPortDH = mbytPortDH And &HFB 'clear bit2
                                     Call DigitalOut(PIO_DH, mbytPortDH)
                                     Call LoadUMISDAC(intByte, 4)  'set last 4 bits with bit 2 low
-                                    mbytPortDH = mbytPortDH Or 4 'set bit 2
+                                    mbytPortDH = mbytPortDH Or DAC_NLE 'set bit 2
                                     Call DigitalOut(PIO_DH, mbytPortDH)
                                     ' Four more clock pulses go out on bit 1 after the 20 data
                                     ' bits; each pulse is two separate writes.
                                     For intCycleCount = 1 To 4
-                                        mbytPortDH = mbytPortDH Or 2 'set bit 1
+                                        mbytPortDH = mbytPortDH Or DAC_CLK 'set bit 1
                                         Call DigitalOut(PIO_DH, mbytPortDH)
-                                        mbytPortDH = mbytPortDH Xor 2 'clear bit 1
+                                        mbytPortDH = mbytPortDH Xor DAC_CLK 'clear bit 1
                                         Call DigitalOut(PIO_DH, mbytPortDH)
                                     Next intCycleCount
                                 Case "IBIS", "MFR"
                                     'For IBIS and MFR gate board interface set
                                     'Set digital output port A line 2 for writing to DAC gate, UMIS not suitable for this gateboard
-                                    mbytPortA = mbytPortA Or 4 'set bit 2 low for register access
+                                    mbytPortA = mbytPortA Or I1_DAC_LE 'set bit 2 low for register access
                                     ' Or 4 sets bit 2 of port A high before any data bit is
                                     ' shifted.
                                     Call DigitalOut(PIO_A, mbytPortA)
@@ -1068,9 +1068,9 @@ Module mod_LowLevel
 
                                     ' Four more clock pulses go out on bit 5 after the data bits.
                                     For intCycleCount = 1 To 4
-                                        mbytPortA = mbytPortA Or 32 'set bit 5 
+                                        mbytPortA = mbytPortA Or I1_DAC_CLK 'set bit 5 
                                         Call DigitalOut(PIO_A, mbytPortA)
-                                        mbytPortA = mbytPortA Xor 32 'clear bit 5
+                                        mbytPortA = mbytPortA Xor I1_DAC_CLK 'clear bit 5
                                         Call DigitalOut(PIO_A, mbytPortA)
                                     Next intCycleCount
                             End Select
@@ -1096,15 +1096,15 @@ Module mod_LowLevel
 
         For intCycleCount3 = 1 To bits
             If DACbyte Mod 256 >= 128 Then
-                mbytPortDH = mbytPortDH Or CByte(1)
+                mbytPortDH = mbytPortDH Or DAC_DATA
             Else
                 mbytPortDH = mbytPortDH And CByte((&HFE))
             End If
             Call DigitalOut(PIO_DH, mbytPortDH)
-            mbytPortDH = mbytPortDH Or CByte((2))  'set clock bit logic high
+            mbytPortDH = mbytPortDH Or DAC_CLK  'set clock bit logic high
             Call DigitalOut(PIO_DH, mbytPortDH)
             ' The Xor clears bit 1 only because the line above has just set it.
-            mbytPortDH = mbytPortDH Xor CByte((2)) 'clear clock bit logic low
+            mbytPortDH = mbytPortDH Xor DAC_CLK 'clear clock bit logic low
             Call DigitalOut(PIO_DH, mbytPortDH)
             DACbyte = DACbyte * 2
         Next
@@ -1119,14 +1119,14 @@ Module mod_LowLevel
 
         For intCycleCount3 = 1 To bits
             If DACbyte Mod 256 >= 128 Then
-                mbytPortA = mbytPortA Or 16
+                mbytPortA = mbytPortA Or I1_DAC_DATA
             Else
                 mbytPortA = mbytPortA And &HEF
             End If
             Call DigitalOut(PIO_A, mbytPortA)
-            mbytPortA = mbytPortA Or 32
+            mbytPortA = mbytPortA Or I1_DAC_CLK
             Call DigitalOut(PIO_A, mbytPortA)
-            mbytPortA = mbytPortA Xor 32
+            mbytPortA = mbytPortA Xor I1_DAC_CLK
             Call DigitalOut(PIO_A, mbytPortA)
             DACbyte = DACbyte * 2
         Next
