@@ -358,7 +358,7 @@ Partial Friend Class frmDiagnostics
 		' do nothing. ReedOn takes a single bit and ReedOff takes its complement: 32 here and 255
 		' - 32 = 223 to clear it.
 		If chkAbortLine.Checked And State.UMISAbortLine = 0 Then
-			ReedOn(32)
+			ReedOn(ABORT)
 		End If
 		If Not chkAbortLine.Checked And State.UMISAbortLine = 1 Then 
 			ReedOff(223)
@@ -372,7 +372,7 @@ Partial Friend Class frmDiagnostics
 		
 		If chkCancelLine.Checked And State.UMISCancelLine = 0 Then
 			' Bit 16 is set with ReedOn(16) and cleared with ReedOff(255 - 16 = 239).
-			ReedOn(16)
+			ReedOn(CANCEL)
 		End If
 		If Not chkCancelLine.Checked And State.UMISCancelLine = 1 Then 
 			ReedOff(239)
@@ -389,12 +389,12 @@ Partial Friend Class frmDiagnostics
 		If chkCaptureLed.Checked And State.UMISCaptureLED = 0 Then
 			
 			' Bit 128 is set with ReedOn(128) and cleared with ReedOff(255 - 128 = 127).
-			ReedOn(128)
+			ReedOn(CAPTURE_HI)
 			
 		End If
 		If Not chkCaptureLed.Checked And State.UMISCaptureLED = 1 Then 
 			
-			ReedOff(127)
+			ReedOff(CAPTURE_LO)
 			
 		End If
 		
@@ -503,7 +503,7 @@ Partial Friend Class frmDiagnostics
 		
 		If chkStartLine.Checked And State.UMISStartLine = 0 Then
 			' Bit 8 is set with ReedOn(8) and cleared with ReedOff(255 - 8 = 247).
-			ReedOn(8)
+			ReedOn(START)
 		End If
 		If Not chkStartLine.Checked And State.UMISStartLine = 1 Then 
 			ReedOff(247)

@@ -648,7 +648,7 @@ Module mod_LowLevel
                 Call ReedOff(SWITCH_1_OFF)
             End If
             ' Mask 127 clears bit 7 of port A on every brand.
-            Call ReedOff(127)  'Capture LED off
+            Call ReedOff(CAPTURE_LO)  'Capture LED off
         End If
 
     End Function
