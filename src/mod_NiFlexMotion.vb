@@ -795,28 +795,28 @@ MotionError:
                         ' This overwrites the shared mbytPortM1, which CheckPanicN_FLEX and
                         ' CheckRemote_FLEX also write.
                         mbytPortM1 = DigitalIn_Motion(Axis, status)
-                        If (mbytPortM1 And &H10) = &H10 Then
+                        If (mbytPortM1 And X_REVERSE_LIMIT) = X_REVERSE_LIMIT Then
                             Masking = Masking Or AxisParameters(Axis).LimitSwitchReverse
                         End If
-                        If (mbytPortM1 And &H8) = &H8 Then
+                        If (mbytPortM1 And X_FORWARD_LIMIT) = X_FORWARD_LIMIT Then
                             Masking = Masking Or AxisParameters(Axis).LimitSwitchForward
                         End If
                     Case 2
                         status = 2
                         mbytPortM2 = DigitalIn_Motion(Axis, status)
-                        If (mbytPortM2 And &H20) = &H20 Then
+                        If (mbytPortM2 And Y_REVERSE_LIMIT) = Y_REVERSE_LIMIT Then
                             Masking = Masking Or AxisParameters(Axis).LimitSwitchReverse
                         End If
-                        If (mbytPortM2 And &H40) = &H40 Then
+                        If (mbytPortM2 And Y_FORWARD_LIMIT) = Y_FORWARD_LIMIT Then
                             Masking = Masking Or AxisParameters(Axis).LimitSwitchForward
                         End If
                     Case 0
                         status = 1
                         mbytPortM1 = DigitalIn_Motion(Axis, status)
-                        If (mbytPortM1 And &H20) = &H20 Then
+                        If (mbytPortM1 And Z_REVERSE_LIMIT) = Z_REVERSE_LIMIT Then
                             Masking = Masking Or AxisParameters(Axis).LimitSwitchReverse
                         End If
-                        If (mbytPortM1 And &H40) = &H40 Then
+                        If (mbytPortM1 And Z_FORWARD_LIMIT) = Z_FORWARD_LIMIT Then
                             Masking = Masking Or AxisParameters(Axis).LimitSwitchForward
                         End If
 
@@ -838,26 +838,26 @@ MotionError:
                             ' forward; for axis 1 these are &H4 and &H8.
                             mbytPortB = Not DigitalIn(PIO_B)
 
-                            If (mbytPortB And &H1) = &H1 Then
+                            If (mbytPortB And I_X_REVERSELIMIT) = I_X_REVERSELIMIT Then
                                 Masking = Masking Or AxisParameters(Axis).LimitSwitchReverse
                             End If
-                            If (mbytPortB And &H2) = &H2 Then
+                            If (mbytPortB And I_X_FORWARDLIMIT) = I_X_FORWARDLIMIT Then
                                 Masking = Masking Or AxisParameters(Axis).LimitSwitchForward
                             End If
                         Case 1
                             mbytPortB = Not DigitalIn(PIO_B)
-                            If (mbytPortB And &H4) = &H4 Then
+                            If (mbytPortB And I_Y_REVERSELIMIT) = I_Y_REVERSELIMIT Then
                                 Masking = Masking Or AxisParameters(Axis).LimitSwitchReverse
                             End If
-                            If (mbytPortB And &H8) = &H8 Then
+                            If (mbytPortB And I_Y_FORWARDLIMIT) = I_Y_FORWARDLIMIT Then
                                 Masking = Masking Or AxisParameters(Axis).LimitSwitchForward
                             End If
                         Case 2
                             mbytPortB = Not DigitalIn(PIO_B)
-                            If (mbytPortB And &H10) = &H10 Then
+                            If (mbytPortB And I_Z_REVERSELIMIT) = I_Z_REVERSELIMIT Then
                                 Masking = Masking Or AxisParameters(Axis).LimitSwitchReverse
                             End If
-                            If (mbytPortB And &H20) = &H20 Then
+                            If (mbytPortB And I_Z_FORWARDLIMIT) = I_Z_FORWARDLIMIT Then
                                 Masking = Masking Or AxisParameters(Axis).LimitSwitchForward
                             End If
 
@@ -934,7 +934,7 @@ MotionError:
         
         mbytPortM1 = DigitalIn_Motion(Port, Bit)
 
-        If (mbytPortM1 And &H1S) = &H1S Then
+        If (mbytPortM1 And M_PANICSWITCH) = M_PANICSWITCH Then
             CheckPanicN_FLEX = True
         Else
             CheckPanicN_FLEX = False
@@ -977,10 +977,10 @@ MotionError:
 				
 				mbytPortM2 = DigitalIn_Motion(Port, Bit)
 				
-				If (mbytPortM2 And &H8) = &H8 Then
+				If (mbytPortM2 And X_MOTOR_RIGHT_BUTTON) = X_MOTOR_RIGHT_BUTTON Then
 					CheckRemote_FLEX = "XRIGHT"
 				End If
-				If (mbytPortM2 And &H10) = &H10 Then
+				If (mbytPortM2 And X_MOTOR_LEFT_BUTTON) = X_MOTOR_LEFT_BUTTON Then
 					CheckRemote_FLEX = "XLEFT"
 				End If
 			Case "Y"
@@ -989,10 +989,10 @@ MotionError:
 				
 				mbytPortM2 = DigitalIn_Motion(Port, Bit)
 				
-				If (mbytPortM2 And &H2) = &H2 Then
+				If (mbytPortM2 And Y_MOTOR_FORWARD_BUTTON) = Y_MOTOR_FORWARD_BUTTON Then
 					CheckRemote_FLEX = "YFORWARD"
 				End If
-				If (mbytPortM2 And &H4) = &H4 Then
+				If (mbytPortM2 And Y_MOTOR_BACK_BUTTON) = Y_MOTOR_BACK_BUTTON Then
 					CheckRemote_FLEX = "YBACK"
 				End If
 			Case "Z"
@@ -1003,7 +1003,7 @@ MotionError:
 				' second.
 				mbytPortM1 = DigitalIn_Motion(Port, Bit)
 				
-				If (mbytPortM1 And &H80) = &H80 Then
+				If (mbytPortM1 And Z_MOTOR_DOWN_BUTTON) = Z_MOTOR_DOWN_BUTTON Then
 					CheckRemote_FLEX = "ZDOWN"
 				End If
 				
@@ -1012,7 +1012,7 @@ MotionError:
 				
 				mbytPortM2 = DigitalIn_Motion(Port, Bit)
 				
-				If (mbytPortM2 And &H1) = &H1 Then
+				If (mbytPortM2 And Z_MOTOR_UP_BUTTON) = Z_MOTOR_UP_BUTTON Then
 					CheckRemote_FLEX = "ZUP"
 				End If
 		End Select
