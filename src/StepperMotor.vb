@@ -54,75 +54,75 @@ Public Class StepperMotor
                         ' UMIS medial-lateral axis
                         DirectionPort = PIO_DH
                         DirectionByte = mbytPortDH
-                        DirectionForward = &HEF
-                        DirectionReverse = &H10
+                        DirectionForward = STP_X_FORWARD
+                        DirectionReverse = STP_X_REVERSE
                         InputPort = PIO_B
                         ReverseLimit = &H0
                         ForwardLimit = &H0
                         LimitLogic = &H0
                         StartPort = PIO_DH
                         StartByte = mbytPortDH
-                        MotorOn = &H20
-                        MotorOff = &HDF
+                        MotorOn = STP_X_STEPPER_ON
+                        MotorOff = STP_X_STEPPER_OFF
                         StepPort = PIO_DH
                         StepByte = mbytPortDH
-                        StepHi = &H8
-                        StepLo = &HF7
+                        StepHi = STP_X_STEP_HI
+                        StepLo = STP_X_STEP_LO
                     Case 1
                         ' UMIS anterior posterior axis
                         DirectionPort = PIO_DH
                         DirectionByte = mbytPortDH
-                        DirectionForward = &HEF
-                        DirectionReverse = &H10
+                        DirectionForward = STP_Y_FORWARD
+                        DirectionReverse = STP_Y_REVERSE
                         InputPort = PIO_B
                         ReverseLimit = &H0
                         ForwardLimit = &H0
                         LimitLogic = &H0
                         StartPort = PIO_DH
                         StartByte = mbytPortDH
-                        MotorOn = &H20
-                        MotorOff = &HDF
+                        MotorOn = STP_Y_STEPPER_ON
+                        MotorOff = STP_Y_STEPPER_OFF
                         StepPort = PIO_C
                         StepByte = mbytPortC
-                        StepHi = &H8
-                        StepLo = &HF7
+                        StepHi = STP_Y_STEP_HI
+                        StepLo = STP_Y_STEP_LO
                     Case 2
                         ' UMIS rotational axis
                         DirectionPort = PIO_C
                         DirectionByte = mbytPortC
-                        DirectionForward = &HFD        ' Set FWD direction to allow detection of lost steps
-                        DirectionReverse = &H2         ' Detect this direction - get right indentation
+                        DirectionForward = STP_Z_FORWARD        ' Set FWD direction to allow detection of lost steps
+                        DirectionReverse = STP_Z_REVERSE         ' Detect this direction - get right indentation
                         InputPort = PIO_B
-                        ReverseLimit = &H4
-                        ForwardLimit = &H2
+                        ReverseLimit = STP_Z_REVERSELIMIT
+                        ForwardLimit = STP_Z_FORWARDLIMIT
                         LimitLogic = &H0
                         StartPort = PIO_C
                         StartByte = mbytPortC
-                        MotorOn = &H4
-                        MotorOff = &HFB
+                        MotorOn = STP_Z_STEPPER_ON
+                        MotorOff = STP_Z_STEPPER_OFF
                         StepPort = PIO_C
                         StepByte = mbytPortC
-                        StepHi = &H1
-                        StepLo = &HFE
+                        StepHi = STP_Z_STEP_HI
+                        StepLo = STP_Z_STEP_LO
                     Case 3
                         ' UMIS impact impulse axis
                         DirectionPort = PIO_C
                         DirectionByte = mbytPortC
-                        DirectionForward = &HDF
-                        DirectionReverse = &H20
+                        DirectionForward = STP_T_FORWARD
+                        DirectionReverse = STP_T_REVERSE
                         InputPort = PIO_B
                         ' INDEX side
-                        ReverseLimit = &H10
-                        ForwardLimit = &H8
+                        ReverseLimit = STP_T_REVERSELIMIT
+                        ForwardLimit = STP_T_FORWARDLIMIT
                         LimitLogic = &H1
                         StartPort = PIO_C
                         StartByte = mbytPortC
-                        MotorOn = &H40
-                        MotorOff = &HBF
+                        MotorOn = STP_T_STEPPER_ON
+                        MotorOff = STP_T_STEPPER_OFF
                         StepPort = PIO_C
                         StepByte = mbytPortC
-                        StepHi = &H10
-                        StepLo = &HEF
+                        StepHi = STP_T_STEP_HI
+                        StepLo = STP_T_STEP_LO
                 End Select
 
             Case "IBIS", "MFR"
@@ -133,54 +133,54 @@ Public Class StepperMotor
                     Case 0
                         DirectionPort = PIO_C
                         DirectionByte = mbytPortC
-                        DirectionForward = &HFB
-                        DirectionReverse = &H4
+                        DirectionForward = I_X_FORWARD
+                        DirectionReverse = I_X_REVERSE
                         InputPort = PIO_B
-                        ReverseLimit = &H1
-                        ForwardLimit = &H2
+                        ReverseLimit = I_X_REVERSELIMIT
+                        ForwardLimit = I_X_FORWARDLIMIT
                         LimitLogic = &H1
                         StartPort = PIO_C
                         StartByte = mbytPortC
-                        MotorOn = &H80
-                        MotorOff = &H7F
+                        MotorOn = I_X_STEPPER_ON
+                        MotorOff = I_X_STEPPER_OFF
                         StepPort = PIO_C
                         StepByte = mbytPortC
-                        StepHi = &H2
-                        StepLo = &HFD
+                        StepHi = I_X_STEP_HI
+                        StepLo = I_X_STEP_LO
                     Case 1
                         DirectionPort = PIO_C
                         DirectionByte = mbytPortC
-                        DirectionForward = &HFB
-                        DirectionReverse = &H4
+                        DirectionForward = I_Y_FORWARD
+                        DirectionReverse = I_Y_REVERSE
                         InputPort = PIO_B
-                        ReverseLimit = &H4
-                        ForwardLimit = &H8
+                        ReverseLimit = I_Y_REVERSELIMIT
+                        ForwardLimit = I_Y_FORWARDLIMIT
                         LimitLogic = &H1
                         StartPort = PIO_C
                         StartByte = mbytPortC
-                        MotorOn = &H80
-                        MotorOff = &H7F
+                        MotorOn = I_Y_STEPPER_ON
+                        MotorOff = I_Y_STEPPER_OFF
                         StepPort = PIO_C
                         StepByte = mbytPortC
-                        StepHi = &H8
-                        StepLo = &HF7
+                        StepHi = I_Y_STEP_HI
+                        StepLo = I_Y_STEP_LO
                     Case 2
                         DirectionPort = PIO_C
                         DirectionByte = mbytPortC
-                        DirectionForward = &HFB
-                        DirectionReverse = &H4
+                        DirectionForward = I_Z_FORWARD
+                        DirectionReverse = I_Z_REVERSE
                         InputPort = PIO_B
-                        ReverseLimit = &H10
-                        ForwardLimit = &H20
+                        ReverseLimit = I_Z_REVERSELIMIT
+                        ForwardLimit = I_Z_FORWARDLIMIT
                         LimitLogic = &H1
                         StartPort = PIO_C
                         StartByte = mbytPortC
-                        MotorOn = &H40
-                        MotorOff = &HBF
+                        MotorOn = I_Z_STEPPER_ON
+                        MotorOff = I_Z_STEPPER_OFF
                         StepPort = PIO_C
                         StepByte = mbytPortC
-                        StepHi = &H20
-                        StepLo = &HDF
+                        StepHi = I_Z_STEP_HI
+                        StepLo = I_Z_STEP_LO
                 End Select
 
         End Select
