@@ -186,8 +186,7 @@ PROC_ERR:
     Private Sub optAxis_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optAxis.CheckedChanged
         If IsInitializing Then Return
         If eventSender.Checked Then
-            If optSurfer.Checked Then optText.Checked = True
-            If optIBIS.Checked Then optText.Checked = True
+            If optSurfer.Checked Or optIBIS.Checked Then optText.Checked = True
             optSurfer.Enabled = False
             optGrapher.Enabled = True
             optIBIS.Enabled = False
@@ -236,8 +235,7 @@ PROC_ERR:
 
         If IsInitializing Then Return
         If eventSender.Checked Then
-            If optSurfer.Checked Then optText.Checked = True
-            If optIBIS.Checked Then optText.Checked = True
+            If optSurfer.Checked Or optIBIS.Checked Then optText.Checked = True
             optGrapher.Enabled = True
             optPlotWindow.Enabled = True
             optIBIS.Enabled = False
@@ -289,8 +287,7 @@ PROC_ERR:
         If IsInitializing Then Return
         If IsInitializing Then Return
         If eventSender.Checked Then
-            If optSurfer.Checked Then optText.Checked = True
-            If optIBIS.Checked Then optText.Checked = True
+            If optSurfer.Checked Or optIBIS.Checked Then optText.Checked = True
             optSurfer.Enabled = False
             optGrapher.Enabled = True
             optIBIS.Enabled = False

@@ -46,8 +46,7 @@ Partial Friend Class frmModelling
         ofile = Nothing
         Try
             ofile = My.Computer.FileSystem.OpenTextFileReader(State.FEModelFile)
-        Catch ex As Exception
-            ofile = Nothing
+        Catch
         End Try
         If iErr = 0 AndAlso ofile IsNot Nothing Then                                        'OK
             Try

@@ -245,11 +245,7 @@ localErr:
                 tmpDepth = DepthSensor.ControlMethodAdjustment * (Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts)) * Val(txtDepthRange.Text) / Actuator.ComparatorGain * 1000
                 ' Depth is appended to the force text, so force must be written first. With a zero
                 ' force gain the depth text stands alone.
-                If ForceSensor.ChannelAmpGain <> 0 Then
-                    lblComparatorWindow.Text = lblComparatorWindow.Text & " " & VB6.Format(tmpDepth, "+-#0.000") & " nm"
-                Else
-                    lblComparatorWindow.Text = VB6.Format(tmpDepth, "+-#0.000") & " nm"
-                End If
+                lblComparatorWindow.Text = If(ForceSensor.ChannelAmpGain <> 0, lblComparatorWindow.Text & " ", "") & VB6.Format(tmpDepth, "+-#0.000") & " nm"
             End If
         End If
 
@@ -313,11 +309,7 @@ localErr:
 
             If DepthSensor.ChannelAmpGain <> 0 Then
                 tmpDepth = DepthSensor.ControlMethodAdjustment * (Val(txtSensorComparatorWindow.Text) / (2 * Setup.IORefVolts)) * Val(txtDepthRange.Text) / Actuator.ComparatorGain * 1000
-                If ForceSensor.ChannelAmpGain <> 0 Then
-                    lblComparatorWindow.Text = lblComparatorWindow.Text & " " & VB6.Format(tmpDepth, "+-#0.000") & " nm"
-                Else
-                    lblComparatorWindow.Text = VB6.Format(tmpDepth, "+-#0.000") & " nm"
-                End If
+                lblComparatorWindow.Text = If(ForceSensor.ChannelAmpGain <> 0, lblComparatorWindow.Text & " ", "") & VB6.Format(tmpDepth, "+-#0.000") & " nm"
             End If
         End If
     End Sub

@@ -46,11 +46,9 @@ Partial Module mod_Utilities
     Public Function StopWatch(ByRef action As String) As Single
 
         Dim ElapsedTime As Single
-        Dim MaxSeconds As Single
 
         'stopwatch, accurate to + or - 10mS. reads the windows tickcount
         ElapsedTime = 0
-        MaxSeconds = 60 * 60 * 24
 
         'process request
         Select Case action

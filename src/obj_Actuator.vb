@@ -586,7 +586,7 @@ Public Class obj_Actuator
                                 ' peak 2 and amplitude 0.5 give a factor of 8191.75, so a sample
                                 ' of 2 becomes 16384. Samples whose scaled value passes
                                 ' ±32767 are clamped.
-                                garrWaveForm(lngLoop) = ConvertShortToVBUnsigned(CShort(garrWaveForm(lngLoop) * (AmplitudeValue * 32767 / flSignMultiplier)), 16)
+                                garrWaveForm(lngLoop) = ConvertShortToVBUnsigned(CShort(flScaled), 16)
                             ElseIf flScaled <= -32767 Then
                                 garrWaveForm(lngLoop) = ConvertShortToVBUnsigned(-32767, 16)
                             Else
