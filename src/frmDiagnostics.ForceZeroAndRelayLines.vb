@@ -405,7 +405,7 @@ Partial Friend Class frmDiagnostics
 		
 		Dim TempSetDigitalVoltage As Single
 		
-		If IsInitializing Then Exit Sub
+		If IsInitializing Or Not chkCS0.Checked Then Exit Sub
 		
 		
 		Select Case Setup.SoftwareApplication
