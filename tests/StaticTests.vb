@@ -168,6 +168,10 @@ Public Class StaticTests
                        Frm.chkForceRangeHigh.CheckState = CheckState.Checked
                        Frm.optArea.Checked = True
                        Frm.cmbPositionRecordedPosition.Text = "Accumulated"
+                       ' A scratch traverse typed before any velocity is kept.
+                       Frm.txtScratchVelocity.Text = ""
+                       Frm.txtScratchTraverse.Text = "250"
+                       Assert.Equal(250!, Test.ScratchTraverse)
                        SaveAs(Frm, Folder & "A.tst")
                        Assert.Equal(Folder & "A.tst", State.TestParameterFile)
                        Assert.True(File.Exists(Folder & "A.tst"))
