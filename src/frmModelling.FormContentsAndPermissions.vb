@@ -39,6 +39,8 @@ Partial Friend Class frmModelling
 		txtFEScriptFile.Enabled = False
 		
 		txtIndenterLoad.Text = VB6.Format(Test.FEMaxLoad, "#####0.0###")
+		' The form is filled again each time a model is opened, so the list starts empty.
+		cmbFEIndenterType.Items.Clear()
 		cmbFEIndenterType.Items.Add("Sphere")
 		cmbFEIndenterType.Items.Add("Cone")
 		cmbFEIndenterType.Items.Add("Punch")

@@ -83,6 +83,8 @@ Public Class ModellingTests
         Files.Enqueue(Path.Combine(Folder, "Model." & Program))
         Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Clear()
         F.cmdOpen.PerformClick()
+        ' Opening a model lists the indenter choices once.
+        Assert.Equal(4, F.cmbFEIndenterType.Items.Count)
         ' The node table's record 0 is its heading: the log counts the nodes alone.
         Assert.Contains("Total Nodes after reading: 25", Global.IBIS2.My.MyProject.Forms.frmMainMenu.txtActivityLog.Text)
         Assert.Equal(Path.Combine(Folder, "Model." & Program), State.FEModelFile)
