@@ -178,11 +178,12 @@ Partial Friend Class frmModelling
 						Do While Not DStream.EndOfStream
 							
 							TestLine = DStream.ReadLine()
-							' The first 8 characters hold the node number. Only the first line
-							' matching ForceNode is used, then the scan stops.
+							' The first 8 characters hold the node number and characters 22-33
+							' the Y displacement. Only the first line matching ForceNode is used,
+							' then the scan stops.
 							If ForceNode = Val(Mid(TestLine, 1, 8)) Then
 								
-								TestDisp = -1 * Val(Mid(TestLine, 1, 1))
+								TestDisp = -1 * Val(Mid(TestLine, 22, 12))
 								' Each value is formatted as 0.00000E+00 and then right-aligned to
 								' 12 characters. For example, 50 becomes " 5.00000E+01".
 								oStream.WriteLine(VB6.Format(VB6.Format(TestDisp, "0.00000E+00"), "@@@@@@@@@@@@") & "," & VB6.Format(VB6.Format(TestStress, "0.00000E+00"), "@@@@@@@@@@@@"))
