@@ -438,10 +438,14 @@ Partial Friend Class frmTheory
 										
 										SimulationFile.WriteLine(Textstring)
 										
+										' A crack path is not traced: its seed's one row is all.
+										If optCrackPath.Checked = True Then Exit Do
+										
 										' And binds tighter than Or. The trace stops as soon as
 										' either coordinate leaves the span between 0 and its
 										' limit, on whichever side the limit lies. Apart from
-										' cancellation this is the only exit from the Do loop.
+										' cancellation and the crack path this is the only exit
+										' from the Do loop.
 										If za < 0 And za_Temp > 0 Or za < 0 And za_Temp < za Or za > 0 And za_Temp < 0 Or za > 0 And za_Temp > za Then
 											Exit Do
 										End If

@@ -136,6 +136,23 @@ Public Class TheoryTests
     End Sub
 
     <Fact>
+    Public Sub CrackPathWritesARowPerSurfaceSeedWhateverTheDepthLimit()
+        Behind.Run(Sub()
+                       WithTheory(Sub(frm, Folder)
+                                      frm.optCrackPath.Checked = True
+                                      ' Seeds at r/a = 0, 0.25 ... 1; a run that never ends is stopped after two seconds.
+                                      For Each za In {"-1", "0", "1"}
+                                          Choose(frm, "Trajectories", "Cone", "1", za, "4")
+                                          Using Watchdog As New Threading.Timer(Sub(s) gblProcessCancelled = True, Nothing, 2000, -1)
+                                              Create(frm, Folder & "crack.txt")
+                                          End Using
+                                          Assert.Equal(6, File.ReadAllLines(Folder & "crack.txt").Length)
+                                      Next
+                                  End Sub)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SurferAndGrapherFilesAreMadeBesideTheText()
         Behind.Run(Sub()
                        WithTheory(Sub(frm, Folder)
