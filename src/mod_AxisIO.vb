@@ -23,6 +23,7 @@ Module mod_AxisIO
         Dim IndentersUsed() As Integer
         Dim I As Integer
 
+        LayoutFileMove = True
         State.SoftwareCurrentActivity = "LayoutMove"
 
         ' The head is raised by the clearance amount before any lateral travel.
@@ -111,7 +112,6 @@ Module mod_AxisIO
 
         State.SoftwareCurrentActivity = "Idle"
 
-        LayoutFileMove = True
     End Function
 
     ''' <summary>

@@ -348,6 +348,23 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub ALayoutMoveWhoseSurfaceFindFailsReportsFailure()
+        Job(Sub()
+                Try
+                    ' On the stand-in card the find reads no sensors and fails.
+                    Setup.InstrumentHardwareFitted = True
+                    Setup.InstrumentHardwareFitted = InitialiseHardware(True)
+                    ReDim garrLayout(5, 1)
+                    garrLayout(3, 1) = 0
+                    Assert.False(LayoutFileMove(1, 0, 0, 0, True, False))
+                    Assert.Equal("Idle", State.SoftwareCurrentActivity)
+                Finally
+                    Setup.InstrumentHardwareFitted = False
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MotionToolsAreForFittedHardwareOnly()
         Job(Sub()
                 Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()
