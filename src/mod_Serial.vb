@@ -254,7 +254,7 @@ Module mod_Serial
         SerialCommand(CStr(Axis + 1) & "," & SerialMotion.SI & "," & CStr(Integral))  '  ' KI
         SerialCommand(CStr(Axis + 1) & "," & SerialMotion.SD & "," & CStr(Diff)) '   ' KD
         SerialCommand(CStr(Axis + 1) & "," & SerialMotion.SL & "," & CStr(IntegralLimit)) '   ' Integral limit
-        SerialCommand(CStr(Axis + 1) & "," & SerialMotion.SB & "," & CStr(IntegralLimit))   ' SB time base
+        SerialCommand(CStr(Axis + 1) & "," & SerialMotion.SB & "," & CStr(AxisParameters(Axis).td))   ' SB time base
 
     End Function
 
