@@ -1043,8 +1043,8 @@ ErrorHandler:
                             Call LogActivity("Over range on " & Actuator.DriverType & " expansion", False, True, False, Color.Red)
                             If Setup.StageLocation = "Indenter" Then
                                 If AxisParameters(StageToAxis("Z")).StageController <> "(None)" And _
-                                AxisParameters(StageToAxis("X")).StageController <> "Z axis" And _
-                                AxisParameters(StageToAxis("Y")).StageController <> "Z axis" And _
+                                AxisParameters(StageToAxis("X")).StageController <> "Z Axis" And _
+                                AxisParameters(StageToAxis("Y")).StageController <> "Z Axis" And _
                                 Test.PositionMethod <> "Map" Then
                                     If Index = 0 Then
                                         Call LogActivity("Executing Autofind operation... ", False, True, False, State.LogTextColour)
