@@ -925,9 +925,8 @@ ErrorHandler:
                         SurfaceApproach = False
                         Exit Do
                     Case "Time out"
-                        ' When a re-zero succeeds, Count is reset to 0, so every successful retry
-                        ' restarts the three-attempt count. Only the third consecutive time out
-                        ' without a reset ends the approach.
+                        ' A successful re-zero starts the next attempt; a time out on the third
+                        ' attempt ends the approach.
                         If Count = 3 Then
                             Call Actuator.RampStop()
                             Call PlaySound(My.Application.Info.DirectoryPath & "\CHORD.WAV")
@@ -938,9 +937,7 @@ ErrorHandler:
                             Call LogActivity("Time out during approach, trying again... ", False, False, False, State.LogTextColour)
                             Call Actuator.RampStop()
                             Call Wait(1)
-                            If Not (ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Failed") Then
-                                Count = 0
-                            Else
+                            If ForceSensor.Tare("DAC", Test.AcquisitionFReference, ForceSensor.TareTolerance, True) = "Failed" Then
                                 Call LogActivity("Could not re-zero the force sensor. ", False, True, False, State.LogTextColour)
                                 SurfaceApproach = False
                                 Exit Do
