@@ -686,14 +686,14 @@ ErrorHandler:
             'This is functionof by R(w) and H(w) also the hermitian or + conjugate or angle of P(w)
 
             'Get H(w)/P(w)
-            If Not singPReal = 0 Then
+            If Not singPReal = 0 And Not singPImag = 0 Then
                 singRealH_On_PCoherence = singHReal / singPImag
                 singImagH_On_PCoherence = singHImag / singPImag
                 'the coherence function
                 singCoherence = (singHReal ^ 2 + singHImag ^ 2) / (singPReal * singPImag)
             Else
-                ' When the real part of P is zero, all three values are stored as zero, so +5
-                ' becomes an empty string.
+                ' When either power spectrum (PSeries or PSeries + 1) is zero, all three values
+                ' are stored as zero, so +5 becomes an empty string.
                 singRealH_On_PCoherence = 0
                 singImagH_On_PCoherence = 0
                 singCoherence = 0

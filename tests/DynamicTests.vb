@@ -284,6 +284,13 @@ Public Class DynamicTests
                                Near(2, CSng(Mean(Point)(7)))
                                Near((3 + Point) / 4, CSng(Mean(Point)(8)))
                            Next
+
+                           ' Spectra whose depth holds nothing give a zero transfer function.
+                           WriteScan(Path.Combine(Folder, "b_000.scn"), "Random", 1, Function(Point) {4, 0, 0, 0})
+                           WriteScan(Path.Combine(Folder, "b_001.scn"), "Random", 1, Function(Point) {4, 0, 0, 0})
+                           Files.Enqueue("""" & Path.Combine(Folder, "b_000.scn") & """ """ & Path.Combine(Folder, "b_001.scn") & """")
+                           frm.cmdOpen.PerformClick()
+                           Assert.All(Columns(Path.Combine(Folder, "b_002.scn")).Skip(1), Sub(Line) Assert.Equal({"0", "0"}, {Line(7), Line(8)}))
                        Finally
                            CloseWindows()
                        End Try
