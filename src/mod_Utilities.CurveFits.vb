@@ -447,8 +447,9 @@ Partial Module mod_Utilities
                         For j = 0 To NumCoeff
                             ' The step for coefficient j is read from slot Position(j), then
                             ' scaled by Constraint(j) and Relaxation(j). A Relaxation of 1 takes
-                            ' the full step and smaller values damp it.
-                            Coefficients(j) += (Relaxation(j) * (CoeffValue(Position(j)) * Constraint(j)))
+                            ' the full step and smaller values damp it. A negative Position holds
+                            ' the coefficient where it is.
+                            If Position(j) >= 0 Then Coefficients(j) += (Relaxation(j) * (CoeffValue(Position(j)) * Constraint(j)))
                         Next j
                         'test convergence
                         HoldingVar = SumY / (Math.Abs(NumPoints + 1))

@@ -1189,4 +1189,19 @@ Public Class AnalysisTests
                        End Try
                    End Sub)
     End Sub
+
+    ' The curve fit y = C0 x + C1 x^0.5 with C1 held by a negative Position fits C0 alone.
+    <Fact>
+    Public Sub CurveFitKeepsACoefficientHeldByANegativePosition()
+        Behind.Run(Sub()
+                       Dim Data(2, 5) As Object
+                       For n As Integer = 1 To 5
+                           Data(0, n) = CSng(n) : Data(1, n) = CSng(2 * n + 3 * Math.Sqrt(n))
+                       Next
+                       Dim C() As Single = {1, 3}
+                       Assert.True(NonLinearRegression(Data, 3, C, {1, 1}, {0, -1}, {1, 1}, 0.001, 10, 0, "None", True))
+                       Near(2, C(0), 0.001)
+                       Assert.Equal(3, C(1))
+                   End Sub)
+    End Sub
 End Class
