@@ -256,8 +256,8 @@ Module mod_External
                 na.FileExit(1)
                 If Verbose Then
                     DisplayMessage(MapFullFileName & " saved.", 0, "Attention")
-                    CreateMap = True
                 End If
+                CreateMap = True
             End If
         Else
             na.FileExit(1)
