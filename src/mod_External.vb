@@ -341,7 +341,7 @@ ErrHandler:
 ' Reached only through an error, since the normal path returns above.
 ErrHandler:
         DisplayMessage("Cannot find Grapher software installed or Grapher error.", 0, "Error")
-        Return ReturnOK
+        Return False
     End Function
 
 End Module

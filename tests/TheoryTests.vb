@@ -176,8 +176,9 @@ Public Class TheoryTests
                                       Assert.EndsWith("map.srf saved.", Behind.Messages.Last())
                                       ' Each 2.5-inch map is placed 2.5 inches below the last, not overlapping it.
                                       Assert.Equal({"7.5", "5"}, File.ReadAllLines(Folder & "map.srf").Where(Function(L) L.StartsWith("TransformSel")).Select(Function(L) L.Split(vbTab)(3)).Distinct().ToArray())
-                                      ' Made without messages, a saved map still counts as made.
+                                      ' Made without messages, a saved map still counts as made; a graph of a missing text does not.
                                       Assert.True(CreateMap(Folder & "map.txt", "C", "", 0, 0, 1, 0, 0, -1, "Punch", "", "", False))
+                                      Assert.False(CreateGrapherFile(Folder & "none.txt", Folder & "none.grf", 1, 2, "r/a", "SR", 1, False, 1, "", False))
 
                                       ' Grapher draws contours along one axis only: z/a = 0 gives SR against r/a.
                                       frm.optGrapher.Checked = True
