@@ -142,7 +142,6 @@ Partial Module mod_FileIO
                 If Test.OscillateMinFrequency = 0 Then
                     Test.OscillateMinFrequency = 1
                 End If
-                Test.OscillateMinFrequency = 1
                 Test.OscillateResolution = Val(ReadRecord(Inp.ReadLine, 1, ","))
 
                 'line read and ignored

@@ -62,6 +62,7 @@ Public Class MainMenuTests
         Test.AcquisitionInitialContactForce = 0.25
         Test.AcquisitionForceRangeSwitch = ForceSensor.RangeMultiplierB
         Test.AcquisitionDepthRangeSwitch = DepthSensor.RangeMultiplierA
+        Test.OscillateMinFrequency = 0.5
         SaveTestParameters(FileName, False)
         ReadTestParameters(AppFolder & "Default.tst", True)
         Return FileName
@@ -82,6 +83,7 @@ Public Class MainMenuTests
                 Assert.Equal("Z", Instrument.cmbFReference.Text)
                 Assert.Equal("T", Instrument.cmbDReference.Text)
                 Assert.Equal("0.25", Instrument.txtSetForce.Text)
+                Assert.Equal(0.5!, Test.OscillateMinFrequency)
                 Assert.True(Menu.chkForceRangeHigh.Checked)
                 Assert.False(Menu.chkDepthRangeHigh.Checked)
                 Assert.Equal(ForceSensor.RangeMultiplierB, ForceSensor.PresentRangeSwitch)
