@@ -331,9 +331,9 @@ Partial Module mod_FileIO
                     NLoops = 0
                     Do While output.EndOfStream = False
                         LogString = output.ReadLine()
-                        ' Only lines starting with Loading or Maximum count as increments. IC,
-                        ' Partial Max and hold lines do not.
-                        If Mid(LogString, 1, 7) = "Loading" Or Mid(LogString, 1, 7) = "Maximum" Then
+                        ' Only lines starting with Loading, Partial Max or Maximum count as
+                        ' increments. IC and hold lines do not.
+                        If Mid(LogString, 1, 7) = "Loading" Or Mid(LogString, 1, 11) = "Partial Max" Or Mid(LogString, 1, 7) = "Maximum" Then
                             Test.AcquisitionNumberOfIncrements = Test.AcquisitionNumberOfIncrements + 1
                         End If
                         ' Only Unloading lines from the final unload count; Partial Unload and

@@ -397,6 +397,12 @@ Public Class StaticTests
                                      "Partial Hold,2,0.25,0", "Partial Max,0,0.25,0", "Partial Unload,0 ,0.125,0", "Partial Unload Hold,1,0.125,0",
                                      "Max Hold,2,1,0", "Maximum,0,1,0", "Unloading,0 ,0.5,0", "Unload Hold,1,0.5,0"}, Script)
                        Assert.Equal(10.0!, Lines)
+                       ' Read back as a chosen script, the partial maximum counts as an increment too.
+                       Dim Copy As String = NewFolder() & "partial.scp"
+                       File.Copy(AppFolder & "Ibis.scp", Copy)
+                       Assert.Equal(10.0!, LoadScriptFile(Copy))
+                       Assert.Equal(2, Test.AcquisitionNumberOfIncrements)
+                       Assert.Equal(1, Test.AcquisitionNumberOfDecrements)
                    End Sub)
     End Sub
 
