@@ -67,10 +67,15 @@ Partial Module mod_FileIO
                 ' From here on, a failing delete, copy, read or write is skipped and the loop
                 ' moves on to the next number. A partial copy therefore still returns True.
                 On Error Resume Next
-                ' Every file matching the target base name goes to the recycle bin before copying,
-                ' including its .tst, .log and numbered sample files. This way no file from a
-                ' longer target series can survive among the new copies.
-                My.Computer.FileSystem.DeleteFile(DeleteFilesWildCard, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
+                ' The target's numbered data files and their samples (base.004, base.004_012) go to
+                ' the recycle bin before copying. This way no file from a longer target series can
+                ' survive among the new copies. A target of the source's own base name keeps them,
+                ' as they are the files copied from.
+                If StrComp(GetBaseName(SourceSeries, "."), GetBaseName(TargetSeries, "."), CompareMethod.Text) <> 0 Then
+                    For Each OldFile As String In My.Computer.FileSystem.GetFiles(CurDir(), FileIO.SearchOption.SearchTopLevelOnly, DeleteFilesWildCard)
+                        If OldFile Like "*.###" Or OldFile Like "*.###_###" Then My.Computer.FileSystem.DeleteFile(OldFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
+                    Next
+                End If
 
                 n = 0
                 ' All numbers from 000 to 999 are probed, so gaps in the source series stay at the

@@ -140,13 +140,22 @@ Public Class MainMenuTests
                 Assert.False(CopyTestDataFile(Folder & "Run.tst", Folder & "New.tst", True))
                 Assert.True(gblProcessCancelled)
                 Assert.False(File.Exists(Folder & "New.000"))
+                ' Numbered files of a longer target series go; its other files stay.
+                File.WriteAllText(Folder & "New.003", "old")
+                File.WriteAllText(Folder & "New.002_005", "old")
+                File.WriteAllText(Folder & "New.AFN", "area")
                 Assert.True(CopyTestDataFile(Folder & "Run.tst", Folder & "New.tst", False))
                 Assert.True(File.Exists(Folder & "New.000"))
                 Assert.False(File.Exists(Folder & "New.001"))
+                Assert.False(File.Exists(Folder & "New.003") Or File.Exists(Folder & "New.002_005"))
+                Assert.True(File.Exists(Folder & "New.AFN"))
                 Dim Copy() As String = File.ReadAllLines(Folder & "New.002")
                 Assert.Equal("New.002", ReadRecord(ReadRecord(Copy(0), 1, ","), 2, ";"))
                 Assert.Equal("A,5", Copy(1).TrimEnd(","c))
                 Assert.Equal("sample", File.ReadAllText(Folder & "New.002_001"))
+                ' A target of the source's own base name keeps the files it copies from.
+                Assert.True(CopyTestDataFile(Folder & "Run.tst", Folder & "Run.par", False))
+                Assert.True(File.Exists(Folder & "Run.002") And File.Exists(Folder & "Run.002_001"))
                 ' With no data files there is nothing to ask.
                 Messages.Clear()
                 Assert.True(CopyTestDataFile(Folder & "None.tst", Folder & "Other.tst", True))
