@@ -47,12 +47,14 @@ Partial Friend Class frmAnalysis
 			chkScratchSlopeEnable.Visible = True
 			txtScratchSlope.Visible = True
 			lblScratchSlopeUnits.Visible = True
-			' In scratch tests the box shows the option sensor's compliance but Test.Analysis_Cf
-			' is left unchanged, and red text marks that the shown value did not come from the
-			' test.
+			' In scratch tests a zero Cf, or the Default.tst beside the program, shows the option
+			' sensor's compliance and leaves Test.Analysis_Cf unchanged; otherwise the test's own
+			' value is shown. Red text marks the scratch test's compliance.
 			If Test.Analysis_Cf = 0 Or State.TestParameterFile = (My.Application.Info.DirectoryPath & "\Default.tst") Then
 				'don't use test's value unless it's zero, which implies it's a new test
 				txtCf.Text = VB6.Format(OptionSensor.Compliance, "0.000000")
+			Else
+				txtCf.Text = VB6.Format(Test.Analysis_Cf, "0.000000")
 			End If
             txtCf.ForeColor = Color.Red
         Else

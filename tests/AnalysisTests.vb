@@ -625,7 +625,11 @@ Public Class AnalysisTests
                                Next
                                WriteDataFile("T.00" & f, Rows)
                            Next
+                           ' A scratch test's own stored compliance is shown.
+                           Test.ScratchEnable = True
+                           Test.Analysis_Cf = 0.00123
                            Dim Frm = OpenAnalysis()
+                           Assert.Equal("0.001230", Frm.txtCf.Text)
                            Frm.cmdSelectAll.PerformClick()
                            Frm.cmdTabOther.PerformClick()
                            Frm.txtCFDel.Text = "0"
