@@ -114,6 +114,7 @@ Partial Friend Class frmAnalysis
                                 garrReadData(9, UBound(garrReadData, 2)) = arrWorkingArray(9, j)
                                 garrReadData(15, UBound(garrReadData, 2)) = arrWorkingArray(15, j)
                                 garrReadData(16, UBound(garrReadData, 2)) = arrWorkingArray(16, j)
+                                garrReadData(26, UBound(garrReadData, 2)) = arrWorkingArray(26, j)
 
                             End If
 
@@ -140,7 +141,7 @@ Partial Friend Class frmAnalysis
 
                 For j = 1 To UBound(garrReadData, 2) ' Now process garrReadData
                     'Replace discontinuous displacement with the value in column 27.
-                    If garrReadData(26, j) <> 0 Then
+                    If Val(garrReadData(26, j)) <> 0 Then
                         garrReadData(8, j) = garrReadData(26, j)
                     Else
                         If MaxPreviousDisplacement <> 0 Then   'MaxPreviousDisplacement = 0 means that the file has not gone through the orientation change process

@@ -1022,6 +1022,13 @@ Public Class AnalysisTests
                            Dim A = ReadBack("T.000"), C = ReadBack("T.001")
                            Dim m As Integer = FindMax(A)
                            Near(A(26, m), C(8, m), 0.0001)
+                           ' A depth held in column 26 of any row replaces that row's depth.
+                           A(26, 5) = CSng(0.123)
+                           SaveArray2ToFile(A, "T.000", False)
+                           Frm.lstFiles.ClearSelected()
+                           Frm.lstFiles.SetSelected(0, True)
+                           Maths(Frm, Frm.optCreateCorrected)
+                           Near(0.123, ReadBack("T.002")(8, 5), 0.0001)
                        Finally
                            CloseForms()
                        End Try
