@@ -276,8 +276,8 @@ Partial Module mod_Analysis
                                             arrRegression(1) = sngMaxDisplacement
                                             arrRegression(2) = sngUnloadIndex
                                             arrRelaxation(0) = Test.Analysis_RlxA
-                                            arrRelaxation(1) = Test.Analysis_Rlxm
-                                            arrRelaxation(2) = Test.Analysis_Rlxhr
+                                            arrRelaxation(1) = Test.Analysis_Rlxhr
+                                            arrRelaxation(2) = Test.Analysis_Rlxm
                                             sngTempRegress(0) = 0
                                             sngTempRegress(1) = 1
                                             sngTempRegress(2) = 2

@@ -249,6 +249,17 @@ Public Class AnalysisTests
                            Assert.Equal("Poly2/30%", R(2))
                            Assert.Equal("Poly2", Frm.cmbhpRegression.Text)
                            Frm.chkInstrumentAutoAnalyse.Checked = False
+                           ' A power-law fit with the index's relaxation 0 keeps the index at its
+                           ' start, 2, on an unload of index 1.8.
+                           Dim Rows = Indentation(9, 70, 0.5)
+                           Dim hm As Double = Rows(10)(8), hf As Double = Rows(20)(8)
+                           For i As Integer = 11 To 20
+                               Rows(i)(7) = CSng(Rows(10)(7) * ((Rows(i)(8) - hf) / (hm - hf)) ^ 1.8)
+                           Next
+                           WriteDataFile("T.000", Rows)
+                           Frm.txtRlxm.Text = "0"
+                           Result("Power", "50")
+                           Assert.Equal(2.0, Val(Field(ReadBack("T.000"), 14)))
                        Finally
                            CloseForms()
                        End Try
