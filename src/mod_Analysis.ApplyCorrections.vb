@@ -11,8 +11,6 @@ Partial Module mod_Analysis
         Dim StringTemp As String
         Dim Temp As Single
 
-        ' Any error skips the failing statement and carries on with the next one. Nothing is
-        ' reported.
         On Error GoTo Error_Handler
 
         hiApply = False
@@ -42,7 +40,11 @@ Partial Module mod_Analysis
         Exit Function
 
 Error_Handler:
-        Resume Next
+        If ProcessError(Err.Number, Err.Description, Err.Source, "applying initial penetration correction") = 5 Then
+            Resume Next
+        Else
+            Resume
+        End If
     End Function
 
     Public Function CfApply(ByRef ApplyFactor As Single, ByRef Verbose As Boolean) As Boolean
@@ -172,7 +174,11 @@ Error_Handler:
         Exit Function
 
 Error_Handler:
-        Resume Next
+        If ProcessError(Err.Number, Err.Description, Err.Source, "applying truncation correction") = 5 Then
+            Resume Next
+        Else
+            Resume
+        End If
     End Function
 
 End Module

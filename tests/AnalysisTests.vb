@@ -462,6 +462,12 @@ Public Class AnalysisTests
                            For r As Integer = 1 To UBound(D, 2)
                                Near(CDbl(D(3, r)) + 0.02, D(8, r), 0.0001)
                            Next
+                           ' A row whose depth is not a number is reported, not passed over.
+                           D(3, UBound(D, 2)) = " " : D(8, UBound(D, 2)) = " "
+                           SaveArray2ToFile(D, "T.000", False)
+                           Answers.Enqueue("cmdIgnore")
+                           Frm.cmdCorrections.PerformClick()
+                           Assert.Contains(Messages, Function(M) M.Contains("applying initial penetration correction"))
                        Finally
                            CloseForms()
                        End Try
