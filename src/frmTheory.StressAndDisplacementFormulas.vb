@@ -341,9 +341,11 @@ Err_Handler:
 						' P/(πa²).
 						dz = -1 / CombinedModulus * meanStress * ContactRadius * PI / 2
 					Else
-						Acon = IndenterLoad / Hardness
-						H1 = Sqrt(Acon / (IndenterFactor("Cone") * Tan(IndenterAngle * 2 * PI / 360) ^ 2))
-						H2 = Sqrt(IndenterLoad) * (IndenterEta * Sqrt(Hardness * PI) / (2 * CombinedModulus))
+						' A flat punch bears on its whole face at any depth, so no depth is
+						' needed to reach a contact area, and the elastic term η·P/(2·E·a)
+						' takes the punch radius (IndenterAngle, as in CalculatedContactRadius).
+						H1 = 0
+						H2 = IndenterEta * IndenterLoad / (2 * CombinedModulus * IndenterAngle)
 						dz = -(H1 + H2)
 					End If
 					If rCoordinate <> 0 Then
