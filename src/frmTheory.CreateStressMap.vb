@@ -123,7 +123,8 @@ Partial Friend Class frmTheory
 			Test.SpecimenHardness = Val(txtSpecimenHardness.Text)
 			
 			' Step signs follow the limits so each For loop walks from 0 toward the limit. With
-			' Delta = 10 and za = -1, zstep = -0.1, giving 11 z values.
+			' Delta = 10 and za = -1, zstep = -0.1, giving 11 z values. The loops run on to half a
+			' step past the limit, so Single rounding in the summed steps cannot drop the last one.
 			If za < 0 Then
 				zstep = -1 / Delta
 			Else
@@ -352,7 +353,7 @@ Partial Friend Class frmTheory
 							
 							If Store_XY <> 0 Then
 								
-								For k = local_r_Start To local_r_Stop Step Store_XY
+								For k = local_r_Start To local_r_Stop + Store_XY / 2 Step Store_XY
 									
 									' Progress uses absolute values against the larger end, so
 									' descending seeds and negative limits still count up.
@@ -471,7 +472,7 @@ Partial Friend Class frmTheory
 						
 					Case "Displacements"
 						
-						For i = 0 To rat Step rat * rstep
+						For i = 0 To rat + rstep / 2 Step rstep
 							
 							ShowProgress(0, i, rat, 0, 0, "Calculating Quantities", "Please wait... " & VB6.Format(i / rat * 100, "##0.0") & "%", "", False)
 							System.Windows.Forms.Application.DoEvents()
@@ -513,12 +514,12 @@ Partial Friend Class frmTheory
 						' example, rat = 1, za = -1 and Delta = 10 gives 11 x 11 = 121 rows. The
 						' written coordinates are the raw grid values, while the stresses are
 						' evaluated at the CheckZero-adjusted point.
-						For i = 0 To rat Step rstep
+						For i = 0 To rat + rstep / 2 Step rstep
 							
 							ShowProgress(0, i, rat, 0, 0, "Calculating Quantities", "Please wait... " & VB6.Format(i / rat * 100, "##0.0") & "%", "", False)
 							System.Windows.Forms.Application.DoEvents()
 							
-							For j = 0 To za Step zstep
+							For j = 0 To za + zstep / 2 Step zstep
 								
 								Textstring = CStr(i) & "," & CStr(j) & ","
 								

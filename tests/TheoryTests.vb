@@ -81,6 +81,10 @@ Public Class TheoryTests
                                       Assert.Contains("Results written to text file: ", Behind.Messages.Last())
                                       Assert.True(frm.cmdCreate.Enabled)
                                       Assert.False(frm.cmdStop.Enabled)
+                                      ' Steps of 0.1 summed in Single still reach the limits: 11 x 11 points.
+                                      Choose(frm, "Contours", "Sphere", "1", "-1", "10")
+                                      Create(frm, Folder & "tenths.txt")
+                                      Assert.Equal(122, File.ReadAllLines(Folder & "tenths.txt").Length)
                                   End Sub)
                    End Sub)
     End Sub
@@ -100,6 +104,10 @@ Public Class TheoryTests
                                       Assert.All(Rows, Sub(V) Assert.Equal(3, V.Length))
                                       ' S1 seeds at z/a = 0, -0.25 ... -1: five traces.
                                       Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0}, Rows.Select(Function(V) V(2)).Distinct().ToArray())
+                                      ' Seeds 0.1 apart reach z/a = -1 too: eleven traces.
+                                      frm.txtDelta.Text = "10"
+                                      Create(frm, Folder & "paths.txt")
+                                      Assert.Equal(11, File.ReadAllLines(Folder & "paths.txt").Skip(1).Select(Function(L) Numbers(L)(2)).Distinct().Count())
 
                                       ' Displacements: surface points r with dr and dz; a sphere of R = 10 um
                                       ' under 10 mN sinks on the axis by the Hertz approach a^2/R.
@@ -115,22 +123,33 @@ Public Class TheoryTests
                                       Create(frm, Folder & "surface.txt")
                                       Lines = File.ReadAllLines(Folder & "surface.txt")
                                       Assert.Equal("r,dr,dz", Lines(0))
-                                      Assert.Equal(6, Lines.Length)
+                                      ' r in steps of 1/Delta, as on the stress maps.
+                                      Assert.Equal(10, Lines.Length)
                                       Dim EStar = 1 / ((1 - 0.17 ^ 2) / 72 + (1 - 0.07 ^ 2) / 1141)
                                       Dim a = (3 * 10 * 10 / (4 * EStar)) ^ (1 / 3)
-                                      For Row = 1 To 5
+                                      For Row = 1 To 9
                                           Dim Values = Numbers(Lines(Row))
                                           Assert.Equal(3, Values.Length)
-                                          Near((Row - 1) * 0.5, Values(0), 0.00001)
+                                          Near((Row - 1) * 0.25, Values(0), 0.00001)
                                       Next
                                       Assert.Equal(0, Numbers(Lines(1))(1))
                                       Near(-a ^ 2 / 10, Numbers(Lines(1))(2), 0.001)
                                       ' Hertz radial displacement at r = 0.5 inside the contact, with the specimen's ratio.
-                                      Near(-(1 - 2 * 0.17) * (1 + 0.17) / (3 * EStar) * 1.5 * 10 / (Math.PI * a ^ 2) * a ^ 2 / 0.5 * (1 - (1 - (0.5 / a) ^ 2) ^ 1.5), Numbers(Lines(2))(1), 0.001)
+                                      Near(-(1 - 2 * 0.17) * (1 + 0.17) / (3 * EStar) * 1.5 * 10 / (Math.PI * a ^ 2) * a ^ 2 / 0.5 * (1 - (1 - (0.5 / a) ^ 2) ^ 1.5), Numbers(Lines(3))(1), 0.001)
                                       ' A point load draws the surface in toward the axis too (Boussinesq), as the sphere does beyond its contact.
                                       Choose(frm, "Displacements", "Point", "2", "-1", "4")
                                       Create(frm, Folder & "point.txt")
-                                      Near(-(1 - 2 * 0.17) * (1 + 0.17) * 10 / (2 * Math.PI * EStar * 0.5), Numbers(File.ReadAllLines(Folder & "point.txt")(2))(1), 0.001)
+                                      Near(-(1 - 2 * 0.17) * (1 + 0.17) * 10 / (2 * Math.PI * EStar * 0.5), Numbers(File.ReadAllLines(Folder & "point.txt")(3))(1), 0.001)
+                                      ' A negative limit walks out to it, a zero one gives the axis alone; an endless run is stopped after two seconds.
+                                      For Each Limit In {"-2", "0"}
+                                          frm.txtra.Text = Limit
+                                          Using Watchdog As New Threading.Timer(Sub(s) gblProcessCancelled = True, Nothing, 2000, -1)
+                                              Create(frm, Folder & "point.txt")
+                                          End Using
+                                          Lines = File.ReadAllLines(Folder & "point.txt")
+                                          Assert.Equal(2 + 4 * CInt(Math.Abs(Val(Limit))), Lines.Length)
+                                          Assert.Equal(Limit, Lines.Last().Split(","c)(0))
+                                      Next
                                   End Sub)
                    End Sub)
     End Sub
