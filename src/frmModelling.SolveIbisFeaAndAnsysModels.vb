@@ -12,8 +12,9 @@ Partial Friend Class frmModelling
 	
 	
 	''' <summary>
-	''' Writes header-only .R and .D files for each script line, then builds the depth-versus-load
-	''' file from the .D files. Nothing is done if the script file is absent. Always returns 0.
+	''' Writes header-only .R and .D files for each Loading, Unloading or Maximum script line, then
+	''' builds the depth-versus-load file from the .D files. Nothing is done if the script file is
+	''' absent. Always returns 0.
 	''' </summary>
 	Function SolveModelFEA(ByVal Verbose As Boolean) As Integer
 		
@@ -90,8 +91,8 @@ Partial Friend Class frmModelling
 			ScriptStream = My.Computer.FileSystem.OpenTextFileReader(Test.FEScriptFile)
 			
 			LoadCaseNumber = 0
-			' The first script line is a header and is discarded. Every later line gets its own .R
-			' and .D file, whatever its application type.
+			' The first script line is a header and is discarded. Every later Loading, Unloading or
+			' Maximum line gets its own .R and .D file.
 			TestLine = ScriptStream.ReadLine()
 			
 			lblPleaseWait.Text = "Solver running. Please wait..."
@@ -101,11 +102,14 @@ Partial Friend Class frmModelling
 			
 			Do While Not ScriptStream.EndOfStream
 				
-				LoadCaseNumber = LoadCaseNumber + 1
-				
 				TestLine = ScriptStream.ReadLine()
 				'UPGRADE_WARNING: Couldn't resolve default property of object ReadRecord(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 				State.TestForceApplication = ReadRecord(TestLine, 1, ",")
+				' Only Loading, Unloading and Maximum lines are load cases, numbered as the second pass
+				' and NumberOfLoadCases count them.
+				If Not (State.TestForceApplication = "Loading" Or State.TestForceApplication = "Unloading" Or State.TestForceApplication = "Maximum") Then Continue Do
+				
+				LoadCaseNumber = LoadCaseNumber + 1
 				
 				' Case numbers are padded to three digits. For example, case 7 becomes .R007.
 				ResultsFile = GetAbsolutePathName(State.FEModelFile) & GetBaseName(State.FEModelFile, ".") & ".R" & VB6.Format(LoadCaseNumber, "000")

@@ -349,7 +349,10 @@ Public Class ModellingTests
                        Dim F = OpenModelling("FEA")
                        ' A load script chosen at a path longer than its box shows is the one the model is built from.
                        Dim Script = Path.Combine(Folder, "SevenLoadSteps.scp")
-                       File.WriteAllLines(Script, File.ReadAllLines(AppFolder & "FEA/LoadSteps.scp").Concat({"Unloading,0,0.05,0.05"}))
+                       ' A hold at the maximum is no load step of its own.
+                       Dim Steps = File.ReadAllLines(AppFolder & "FEA/LoadSteps.scp").ToList()
+                       Steps.Insert(5, "Max Hold,10,1,1")
+                       File.WriteAllLines(Script, Steps.Concat({"Unloading,0,0.05,0.05"}))
                        Files.Enqueue(Script)
                        F.cmdBrowseFEScriptFile.PerformClick()
                        Files.Enqueue(Path.Combine(Folder, "Model.FEA"))
@@ -360,6 +363,9 @@ Public Class ModellingTests
                        For Each Extension In {"R001", "D006", "DPH", "RSLT"}
                            Assert.True(File.Exists(Path.Combine(Folder, "Model." & Extension)), Extension)
                        Next
+                       ' Step files are numbered as the load steps are: step 5 is the first unloading.
+                       Assert.Equal("Load case result: 5, Unloading", File.ReadAllLines(Path.Combine(Folder, "Model.D005"))(2))
+                       Assert.False(File.Exists(Path.Combine(Folder, "Model.D008")))
                        Messages.Clear()
                        CreateResult(F, F.optPh, F.optText, Path.Combine(Folder, "Curve.txt"))
                        Assert.DoesNotContain("Writing results to file cancelled.", Messages)
