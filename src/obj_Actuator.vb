@@ -60,7 +60,7 @@ Public Class obj_Actuator
         DACWaveID = DAC_0
         DACRasterID = DAC_1
         DACRefCalFactor1 = 1
-        DACRefCalFactor0 = 1
+        DACRefCalFactor0 = 0
         DACRefSetVolts = 0
 
         ' Every requested reference voltage in RampApply is multiplied by this.
@@ -119,8 +119,8 @@ Public Class obj_Actuator
     Public Sub DACSetRef(ByVal SetVolts As Single)
 
         Dim flCommandVolts As Single = 0
-        ' This is a linear calibration. With the defaults (factor 1 = 1, factor 0 = 1), 2 V
-        ' requested drives 3 V. DACRefSetVolts keeps the uncalibrated value.
+        ' This is a linear calibration. With the defaults (factor 1 = 1, factor 0 = 0), 2 V
+        ' requested drives 2 V. DACRefSetVolts keeps the uncalibrated value.
         flCommandVolts = SetVolts * DACRefCalFactor1 + DACRefCalFactor0
 
         If Setup.InstrumentHardwareFitted = True Then
