@@ -499,11 +499,12 @@ ErrorHandler:
                 frmData.txtData.Text = frmData.txtData.Text & " R: " & VB6.Format(rSquared, "0.0###") & vbNewLine
             End If
 
-            CfCalc = True 'Return True if function performed
+            CfCalc = Not gblProcessCancelled 'Return True if function performed
 
         End If  '(list>0)
 
-        ' Reset on every normal exit, including after an insufficient-data abort.
+        ' Reset on every normal exit, including after an insufficient-data abort, which the
+        ' result above reports.
         gblProcessCancelled = False 'reset
         Exit Function
 

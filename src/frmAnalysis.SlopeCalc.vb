@@ -87,11 +87,10 @@ Partial Friend Class frmAnalysis
                 frmData.txtData.Text = frmData.txtData.Text & " " & VB6.Format(slope, "##000.0000") & "um/um" & vbCrLf
                 frmData.txtData.Text = frmData.txtData.Text & " R: " & VB6.Format(rr, "0.0###") & vbCrLf
             End If
-            ' This is reached whenever the list has files, even if too few points cancelled the
-            ' fit. False comes only from an empty list or an error raised before this line.
-            SlopeCalc = True 'if passes continue processing
+            ' False when too few points cancelled the fit, as for an empty list.
+            SlopeCalc = Not gblProcessCancelled 'if passes continue processing
         End If 'if list files >0
-        ' The flag is cleared on every normal exit, so callers never see it set.
+        ' Cleared so the next operation starts uncancelled; the result above reports a cancel.
         gblProcessCancelled = False
         Exit Function
 PROC_ERR:

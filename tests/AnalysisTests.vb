@@ -666,6 +666,9 @@ Public Class AnalysisTests
                            Frm.lstFiles.ClearSelected()
                            Frm.cmdSlopeCalc.PerformClick()
                            Assert.Contains("Insufficient number of data points.", Messages)
+                           Assert.Contains("Error in slope calculation.", State.Msg_AbortMessage)
+                           Frm.cmdCf.PerformClick()
+                           Assert.Contains("Error in compliance calculation.", State.Msg_AbortMessage)
                        Finally
                            CloseForms()
                        End Try
