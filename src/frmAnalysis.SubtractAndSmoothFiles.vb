@@ -132,20 +132,21 @@ Partial Friend Class frmAnalysis
                                         If DataRec <= UBound(garrTemp, 2) And DataRec <= UBound(garrReadData, 2) Then
 
                                             'does garrReadData hold pre/post data for multiple data readings
-                                            If garrReadData(0, DataRec) <> garrTemp(0, DataRec) And State.NumberOfFilesRead > 1 Then
+                                            If garrReadData(0, DataRec) <> garrTemp(0, DataRec) And DataRec > 0 Then
                                                 ' SampleCount is not reset between files, so
                                                 ' mismatched record labels add up across the whole
-                                                ' selection. The check is skipped for the first
-                                                ' counted file.
+                                                ' selection. Every counted file is checked against
+                                                ' the baseline; the header record is not compared.
                                                 SampleCount = SampleCount + 1
                                                 If SampleCount > 5 Then
                                                     If Verbose = True Then DisplayMessage("Files are not the same format. " & vbNewLine & "Loading sequences are different.", vbOKOnly, "Attention")
                                                     State.Msg_AbortMessage = "Warning, incompatible loading sequence. Line " & DataRec + 1
                                                     LogActivity(State.Msg_AbortMessage, False, True, False, Color.Red)
-                                                    ' Setting the flag does not leave either loop. Later
-                                                    ' records and files are still adjusted, but the save
-                                                    ' check below stops every further write.
+                                                    ' Leaves the record loop, and the file loop below,
+                                                    ' so the warning is given once and nothing more is
+                                                    ' adjusted or written.
                                                     gblProcessCancelled = True
+                                                    Exit For
                                                 Else
                                                 End If
                                             End If
@@ -167,11 +168,13 @@ Partial Friend Class frmAnalysis
 
                                     Next 'record in file
                                     ' Overwrites the file that was just read. Once any file
-                                    ' cancels, no later file is saved.
+                                    ' cancels, it is not saved and no later file is read.
                                     If Not gblProcessCancelled Then
                                         'Add point to final data file
                                         'no header in file after subtraction
                                         SaveArray2ToFile(garrReadData, State.TestDataFile, False)
+                                    Else
+                                        Exit For
                                     End If
                                 End If
                             End If
@@ -221,9 +224,8 @@ Partial Friend Class frmAnalysis
                 Else
 
                 End If
-            Else
-                ' The result depends only on Msg_ErrorsNoted, so a cancelled run with no noted
-                ' errors still returns True.
+            ElseIf Not gblProcessCancelled Then
+                ' A cancelled run returns False, as one with noted errors does.
                 SubtractDataFiles = True
             End If
 

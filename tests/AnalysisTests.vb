@@ -965,16 +965,51 @@ Public Class AnalysisTests
                            garrReadData = ReadBack("T.000")
                            garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), "Prescan", 13, ";")
                            SaveArray2ToFile(garrReadData, "T.000", False)
-                           WriteDataFile("T.001", Scan)
+                           ' Seven scans: their header records, unlike the prescan's, are no mismatch.
+                           For f As Integer = 1 To 7
+                               WriteDataFile("T.00" & f, Scan)
+                           Next
                            Dim Frm = OpenAnalysis()
                            Frm.cmdSelectAll.PerformClick()
                            Frm.chkAddProfile.Checked = False
                            Maths(Frm, Frm.optSubtract)
-                           Assert.Contains("1 files analysed.", Messages)
-                           Dim P = ReadBack("T.000"), D = ReadBack("T.001")
+                           Assert.Contains("7 files analysed.", Messages)
+                           Dim P = ReadBack("T.000"), D = ReadBack("T.007")
                            For r As Integer = 1 To 6
                                Near(0.01 * r, P(8, r), 0.0001)
                                Near(0.2 + 0.02 * r, D(8, r), 0.0001)
+                           Next
+                       Finally
+                           CloseForms()
+                       End Try
+                   End Sub)
+    End Sub
+
+    ' Scans whose loading sequence differs from the prescan's: one warning, none changed, False.
+    <Fact>
+    Public Sub SubtractStopsAtAnIncompatibleLoadingSequence()
+        Behind.Run(Sub()
+                       Try
+                           NewTest()
+                           Dim Profile As New List(Of Object()), Scan As New List(Of Object())
+                           For i As Integer = 1 To 6
+                               Profile.Add(Row("Loading", i, 1, 0.01 * i))
+                               Scan.Add(Row("Unloading", i, 5, 0.2 + 0.03 * i))
+                           Next
+                           WriteDataFile("T.000", Profile)
+                           garrReadData = ReadBack("T.000")
+                           garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), "Prescan", 13, ";")
+                           SaveArray2ToFile(garrReadData, "T.000", False)
+                           WriteDataFile("T.001", Scan)
+                           WriteDataFile("T.002", Scan)
+                           Dim Frm = OpenAnalysis()
+                           Frm.cmdSelectAll.PerformClick()
+                           Frm.chkAddProfile.Checked = False
+                           Maths(Frm, Frm.optSubtract)
+                           Assert.Equal(1, Messages.FindAll(Function(m) m.StartsWith("Files are not the same format.")).Count)
+                           Assert.Contains("Error in subtracting files.", Log())
+                           For f As Integer = 1 To 2
+                               Near(0.23, ReadBack("T.00" & f)(8, 1), 0.0001)
                            Next
                        Finally
                            CloseForms()
