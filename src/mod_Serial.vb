@@ -4,7 +4,7 @@ Module mod_Serial
     ''' <summary>
     ''' Reopens the serial port, loads or creates the command map in serial.ini, then asks the
     ''' controller for its version. It returns True only when that query completes with StageError
-    ''' still clear.
+    ''' still clear; a port that does not open, or a controller that does not answer, gives False.
     ''' </summary>
     Function InitialiseCard_Serial() As Boolean
 
@@ -57,11 +57,17 @@ Module mod_Serial
         frmMainMenu.SerialPort1.DtrEnable = False
         ' Both SerialCommand and SerialReport wait in a loop on ReadByte until the terminator
         ' arrives. With this timeout, a missing terminator makes ReadByte throw a TimeoutException
-        ' after 500 ms of silence instead of blocking forever.
+        ' after 500 ms of silence instead of blocking forever; both catch it as a failure.
         frmMainMenu.SerialPort1.ReadTimeout = 500
         frmMainMenu.SerialPort1.WriteTimeout = 500
 
-        frmMainMenu.SerialPort1.Open()
+        ' A port that does not open (absent or in use) sets StageError, so the version query is
+        ' skipped and the function returns False.
+        Try
+            frmMainMenu.SerialPort1.Open()
+        Catch
+            State.StageError = True
+        End Try
         '***********************************************************************************************
         'all following data retrieved from from .ini file - avoid using System.Register on startup because of compatibility issues with windows updates
         If My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\serial.ini") Then
@@ -319,7 +325,7 @@ Module mod_Serial
 
         Dim strReturn As String
 
-        strReturn = SerialReport(CStr(Axis + 1) & "TS")
+        strReturn = SerialReport(CStr(Axis + 1) & "," & SerialMotion.TS)
         ' CShort("") would throw, so an empty reply is read as status 0. A non-empty, non-numeric
         ' reply still throws.
         If strReturn = "" Then strReturn = "0"
@@ -334,14 +340,14 @@ Module mod_Serial
 
     End Function
 
-    Public Function ReadCommand_Serial(ByVal Axis As Short) As Short
+    Public Function ReadCommand_Serial(ByVal Axis As Short) As Integer
 
-        ReadCommand_Serial = Val(SerialReport(CStr(Axis + 1) & "TC"))
+        ReadCommand_Serial = Val(SerialReport(CStr(Axis + 1) & "," & SerialMotion.TC))
 
     End Function
-    Public Function ReadTarget_Serial(ByVal Axis As Short) As Short
+    Public Function ReadTarget_Serial(ByVal Axis As Short) As Integer
 
-        ReadTarget_Serial = Val(SerialReport(CStr(Axis + 1) & "TT"))
+        ReadTarget_Serial = Val(SerialReport(CStr(Axis + 1) & "," & SerialMotion.TT))
 
     End Function
     Public Function CheckMotion_Serial(ByVal Axis As Short) As Byte
@@ -372,8 +378,8 @@ Module mod_Serial
 
     ''' <summary>
     ''' Appends a carriage return, then reads and discards every reply byte up to and including the
-    ''' terminator code in SerialMotion.ST. It never returns False: it either sees the terminator
-    ''' and returns True, or ReadByte throws on timeout.
+    ''' terminator code in SerialMotion.ST. It returns True when it sees the terminator, and False
+    ''' when ReadByte times out first.
     ''' </summary>
     Function SerialCommand(ByVal WriteString As String) As Boolean
         Dim NeedChar As Byte
@@ -381,12 +387,16 @@ Module mod_Serial
 
         frmMainMenu.SerialPort1.Write(WriteString & Chr(13))
 
-        While True
-            NeedChar = frmMainMenu.SerialPort1.ReadByte
-            If NeedChar = SerialMotion.ST Then
-                Exit While
-            End If
-        End While
+        Try
+            While True
+                NeedChar = frmMainMenu.SerialPort1.ReadByte
+                If NeedChar = SerialMotion.ST Then
+                    Exit While
+                End If
+            End While
+        Catch ex As TimeoutException
+            Exit Function
+        End Try
         '//////////////////////////////////////////////////////////////
         SerialCommand = True
 
@@ -396,7 +406,7 @@ Module mod_Serial
     ''' <summary>
     ''' Collects reply bytes until the terminator. Carriage returns, line feeds and the terminator
     ''' itself are left out. For example, the bytes "1", "2", "0", CR and then the terminator give
-    ''' "120".
+    ''' "120". When ReadByte times out before the terminator, the reply is "" and StageError is set.
     ''' </summary>
     Function SerialReport(ByVal CommandString As String) As String
         Dim NeedChar As Byte
@@ -408,13 +418,18 @@ Module mod_Serial
 
         frmMainMenu.SerialPort1.Write(CommandString & Chr(13))
 
-        While True
-            NeedChar = frmMainMenu.SerialPort1.ReadByte
-            If NeedChar = SerialMotion.ST Then
-                Exit While
-            End If
-            If NeedChar <> 10 And NeedChar <> 13 Then Bin = Bin & Chr(NeedChar) '//remember most serial strings start with a "
-        End While
+        Try
+            While True
+                NeedChar = frmMainMenu.SerialPort1.ReadByte
+                If NeedChar = SerialMotion.ST Then
+                    Exit While
+                End If
+                If NeedChar <> 10 And NeedChar <> 13 Then Bin = Bin & Chr(NeedChar) '//remember most serial strings start with a "
+            End While
+        Catch ex As TimeoutException
+            Bin = ""
+            State.StageError = True
+        End Try
         '//////////////////////////////////////////////////////////////
 
         '************************************************************************

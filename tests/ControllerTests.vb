@@ -364,6 +364,43 @@ Public Class ControllerTests
             End Sub)
     End Sub
 
+    Private Declare Function FdWrite Lib "libc" Alias "write" (ByVal Fd As Integer, ByVal Buffer As Byte(), ByVal Count As IntPtr) As IntPtr
+
+    ' The serial controller answers on the far end of a pseudo-terminal line, a line ended by LF.
+    Private Shared Sub Reply(ByVal Near As Integer, ByVal Answer As String)
+        Dim Bytes = System.Text.Encoding.ASCII.GetBytes(Answer & vbLf)
+        FdWrite(Near, Bytes, New IntPtr(Bytes.Length))
+    End Sub
+
+    <Fact>
+    Public Sub SerialReadsSendTheMnemonicsOfSerialIniAndFailWhenNothingAnswers()
+        Job(Sub()
+                Dim Near = DiagnosticsTests.SerialLine()
+                Try
+                    Menu.SerialPort1.ReadTimeout = 500
+                    SerialMotion.ST = 10
+                    SerialMotion.TS = "QS" : SerialMotion.TC = "QC" : SerialMotion.TT = "QT"
+                    Reply(Near, "5") : Assert.Equal(5S, ReadAxisStatus_Serial(1))
+                    Reply(Near, "-40000") : Assert.Equal(-40000, ReadCommand_Serial(1))
+                    Reply(Near, "40000") : Assert.Equal(40000, ReadTarget_Serial(1))
+                    Dim Sent(4095) As Byte
+                    Dim Wire = System.Text.Encoding.ASCII.GetString(Sent, 0, DiagnosticsTests.FdRead(Near, Sent, New IntPtr(4096)).ToInt32())
+                    For Each Line In {"2,QS", "2,QC", "2,QT"}
+                        Assert.Contains(Line & vbCr, Wire)
+                    Next
+                    ' With no answer a read gives 0 and flags the stage, a command gives False.
+                    Assert.False(State.StageError)
+                    Assert.Equal(0, ReadTarget_Serial(1))
+                    Assert.True(State.StageError)
+                    Assert.False(SetMotionTarget_Serial(1, 10))
+                Finally
+                    State.StageError = False
+                    Menu.SerialPort1.Close()
+                    DiagnosticsTests.FdClose(Near)
+                End Try
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub MotionToolsAreForFittedHardwareOnly()
         Job(Sub()

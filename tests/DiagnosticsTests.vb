@@ -101,10 +101,10 @@ Public Class DiagnosticsTests
     Private Declare Function PtyUnlock Lib "libc" Alias "unlockpt" (ByVal Fd As Integer) As Integer
     Private Declare Function PtyName Lib "libc" Alias "ptsname" (ByVal Fd As Integer) As IntPtr
     Private Declare Function FdOpen Lib "libc" Alias "open" (ByVal Path As String, ByVal Flags As Integer) As Integer
-    Private Declare Function FdRead Lib "libc" Alias "read" (ByVal Fd As Integer, ByVal Buffer As Byte(), ByVal Count As IntPtr) As IntPtr
-    Private Declare Function FdClose Lib "libc" Alias "close" (ByVal Fd As Integer) As Integer
+    Friend Declare Function FdRead Lib "libc" Alias "read" (ByVal Fd As Integer, ByVal Buffer As Byte(), ByVal Count As IntPtr) As IntPtr
+    Friend Declare Function FdClose Lib "libc" Alias "close" (ByVal Fd As Integer) As Integer
 
-    Private Shared Function SerialLine() As Integer
+    Friend Shared Function SerialLine() As Integer
         Dim Near = PtyOpen(&H902) ' O_RDWR, O_NOCTTY, O_NONBLOCK
         PtyGrant(Near) : PtyUnlock(Near)
         Dim Port = Menu().SerialPort1
