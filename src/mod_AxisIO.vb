@@ -44,10 +44,10 @@ Module mod_AxisIO
             If garrLayout(3, I) < StartX Then StartX = garrLayout(3, I)
         Next I
 
-        ' Z moves when the row-3 values differ or the current Z is below the largest. The value is
-        ' passed as a relative distance.
+        ' Z moves to the largest height when the row-3 values differ or the current Z is below it.
+        ' MoveStage takes a relative distance, so the present Z is taken off the height.
         If StartY <> StartX Or State.CurrentZ < StartY Then
-            MoveStage("Z", StartY, AxisParameters(StageToAxis("Z")).ServoTime, False, True, AxisParameters(StageToAxis("Z")).ActiveFeedback, True)
+            MoveStage("Z", StartY - State.CurrentZ, AxisParameters(StageToAxis("Z")).ServoTime, False, True, AxisParameters(StageToAxis("Z")).ActiveFeedback, True)
         End If
 
         If gblProcessCancelled = False Then

@@ -402,6 +402,21 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub ALayoutMoveRaisesZToTheLargestMapHeight()
+        Job(Sub()
+                ' With X run as the Z axis the move to the point's own height is left out, so Z
+                ' stays at the largest height of the map.
+                AxisParameters(StageToAxis("X")).StageController = "Z Axis"
+                ReDim garrLayout(5, 2)
+                garrLayout(3, 1) = 10
+                garrLayout(3, 2) = 20
+                MoveStage("Z", 5, 0, False, True, False, True)
+                LayoutFileMove(1, 0, 0, 10, False, False)
+                Assert.Equal(20.0F, State.CurrentZ)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MotionToolsAreForFittedHardwareOnly()
         Job(Sub()
                 Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()
