@@ -99,14 +99,14 @@ Module mod_AxisIO
         Call StopStageMovement("Z", True, False)
 
         ' If y doesn't move as much as requested
-        If PercentChange(State.CurrentY, MapFileY) < 0.1 And PercentChange(State.PreviousY, MapFileY) > 0.1 Then
-            ' PreviousY was stored before the Y move, so this compares the positions after and
-            ' before the move with the map target.
+        If PercentChange(State.CurrentY - State.PreviousY, MapFileY - State.PreviousY) < -0.1 Then
+            ' PreviousY was stored before the Y move, so this compares the distance moved with the
+            ' distance to the map target. No move requested gives 999 and no warning.
             Call LogActivity("Warning, Y stage did not move as expected. ", False, False, False, Color.Red)
         End If
 
         ' If x doesn't move as much as requested
-        If PercentChange(State.CurrentX, MapFileX) < 0.1 And PercentChange(State.PreviousX, MapFileX) > 0.1 Then
+        If PercentChange(State.CurrentX - State.PreviousX, MapFileX - State.PreviousX) < -0.1 Then
             Call LogActivity("Warning, X stage did not move as expected. ", False, False, False, Color.Red)
         End If
 
@@ -836,11 +836,12 @@ Module mod_AxisIO
             End If
 
             ' A forward switch blocks only positive travel and a reverse switch only negative
-            ' travel, using the direction stored on the resolved axis.
+            ' travel. The switch bits are those of the resolved axis, as its card reports them,
+            ' and the direction is the one StartAxisMotion stored on Axis for this move.
             ValidAxisMotion = True
 
             ' If moving up and up limit then
-            If (LimitSwitchValue And AxisParameters(AxisA).LimitSwitchForward) = AxisParameters(AxisA).LimitSwitchForward And AxisParameters(AxisA).AxisCurrentDirection > 0 Then
+            If (LimitSwitchValue And AxisParameters(AxisA).LimitSwitchForward) = AxisParameters(AxisA).LimitSwitchForward And AxisParameters(Axis).AxisCurrentDirection > 0 Then
                 ValidAxisMotion = False
             End If
 

@@ -417,6 +417,34 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub ALayoutMoveWarnsOnlyOfAStageThatFellShort()
+        Job(Sub()
+                Try
+                    ReDim garrLayout(5, 1)
+                    garrLayout(3, 1) = 0
+                    MoveStage("X", 1000, 0, False, True, False, True)
+                    MoveStage("Y", 1000, 0, False, True, False, True)
+                    Click(Menu.cmdClear)
+                    LayoutFileMove(1, 500, 500, 0, False, False)
+                    Assert.Equal({500.0F, 500.0F}, {State.CurrentX, State.CurrentY})
+                    Assert.DoesNotContain(LogLines(), Function(Line) Line.Contains("did not move as expected"))
+                    ' On the stand-in card X's forward switch reads tripped, so X stays put.
+                    Setup.InstrumentHardwareFitted = True
+                    Setup.IOBrand = "(None)"
+                    Setup.InstrumentHardwareFitted = InitialiseHardware(True)
+                    ResetStageMovement("X") : ResetStageMovement("Y")
+                    Click(Menu.cmdClear)
+                    LayoutFileMove(1, -50, 0, 0, False, False)
+                    Assert.Equal(0.0F, State.CurrentX)
+                    Assert.Contains("Warning, X stage did not move as expected. ", LogLines())
+                    Assert.DoesNotContain("Warning, Y stage did not move as expected. ", LogLines())
+                Finally
+                    Setup.InstrumentHardwareFitted = False
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MotionToolsAreForFittedHardwareOnly()
         Job(Sub()
                 Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()
