@@ -846,7 +846,7 @@ Module mod_AxisIO
             End If
 
             ' If moving down and down limit then
-            If (LimitSwitchValue And AxisParameters(AxisA).LimitSwitchReverse) = AxisParameters(AxisA).LimitSwitchReverse And AxisParameters(AxisA).AxisCurrentDirection < 0 Then
+            If (LimitSwitchValue And AxisParameters(AxisA).LimitSwitchReverse) = AxisParameters(AxisA).LimitSwitchReverse And AxisParameters(Axis).AxisCurrentDirection < 0 Then
                 ValidAxisMotion = False
             End If
         End If
@@ -1581,7 +1581,7 @@ Module mod_AxisIO
                     JogTravelTimer = DateDiff(DateInterval.Second, StartTime, TimeNow)
 
                     ' Code that abserves the progress of motion
-                    PercentTravelDistance = (Math.Abs(AxisParameters(Axis).CurrentPosition - AxisParameters(Axis).StartPosition) / StepsToMove) * 100
+                    PercentTravelDistance = (Math.Abs(AxisParameters(Axis).CurrentPosition - AxisParameters(Axis).StartPosition) / Math.Abs(StepsToMove)) * 100
 
                     If Setup.StageIgnoreLimits = False Then
                         ' Check for limit switches

@@ -445,6 +445,26 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub ALimitStopsAStageRunOnAnotherStagesCard()
+        Job(Sub()
+                Try
+                    ' T runs on X's card, whose forward switch reads tripped on the stand-in.
+                    Setup.InstrumentHardwareFitted = True
+                    Setup.IOBrand = "(None)"
+                    AxisParameters(StageToAxis("T")).StageController = "X Axis"
+                    Setup.InstrumentHardwareFitted = InitialiseHardware(True)
+                    ' X moves away from the switch; T then moving towards it is stopped.
+                    Assert.Equal(5.0F, MoveStage("X", 5, 0, False, True, False, True))
+                    Click(Menu.cmdClear)
+                    Assert.Equal(0.0F, MoveStage("T", -5, 0, False, True, False, True))
+                    Assert.Contains("Warning, Limit switch. ", LogLines())
+                Finally
+                    Setup.InstrumentHardwareFitted = False
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MotionToolsAreForFittedHardwareOnly()
         Job(Sub()
                 Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()
