@@ -465,6 +465,34 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
+    Public Sub AMoveEitherWayAtTheScopeTestsForContactPast90Percent()
+        Job(Sub()
+                Dim Channel = ForceSensor.ChannelSensor, Volts = ForceSensor.VoltsSensor
+                Try
+                    Setup.InstrumentHardwareFitted = True
+                    Setup.InstrumentHardwareFitted = InitialiseHardware(True)
+                    Setup.StageIgnoreLimits = True
+                    Setup.StageLocation = "Scope"
+                    ' The force sensor is read on input 1, wired back from output 1: 2 V there
+                    ' against 0.1 V when each move starts is contact.
+                    ForceSensor.ChannelSensor = 1
+                    DiagnosticsTests.Signal(1, 2)
+                    For Each Distance In {50.0F, -50.0F}
+                        ForceSensor.VoltsSensor = 0.1
+                        Click(Menu.cmdClear)
+                        Dim Moved = MoveStage("X", Distance, 0, False, True, False, True)
+                        Assert.InRange(Math.Abs(Moved), 45.0F, 49.0F)
+                        Assert.Contains(LogLines(), Function(Line) Line.StartsWith("Warning, surface detected at"))
+                    Next
+                Finally
+                    DiagnosticsTests.Signal(1, 0)
+                    ForceSensor.ChannelSensor = Channel : ForceSensor.VoltsSensor = Volts
+                    Setup.InstrumentHardwareFitted = False
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MotionToolsAreForFittedHardwareOnly()
         Job(Sub()
                 Global.IBIS2.My.MyProject.Forms.frmInstrument.Close()

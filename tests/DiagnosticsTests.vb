@@ -74,7 +74,7 @@ Public Class DiagnosticsTests
     End Function
 
     ' A signal on an analog input of the card (inputs 0 and 1 are wired back from outputs 0 and 1).
-    Private Shared Sub Signal(Channel As Integer, Volts As Double)
+    Friend Shared Sub Signal(Channel As Integer, Volts As Double)
         Dim Source As New Task
         Source.AOChannels.CreateVoltageChannel("Dev2/ao" & Channel, "", -10, 10, AOVoltageUnits.Volts)
         Call New AnalogSingleChannelWriter(Source.Stream).WriteSingleSample(True, Volts)
