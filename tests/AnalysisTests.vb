@@ -950,29 +950,35 @@ Public Class AnalysisTests
                    End Sub)
     End Sub
 
+    ' A prescan T.000 and scans T.001 on, all six records in the phase given, subtracted with
+    ' every file selected.
+    Private Shared Sub SubtractScans(ByVal Phase As String, ByVal Scans As Integer)
+        Dim Profile As New List(Of Object()), Scan As New List(Of Object())
+        For i As Integer = 1 To 6
+            Profile.Add(Row("Loading", i, 1, 0.01 * i))
+            Scan.Add(Row(Phase, i, 5, 0.2 + 0.03 * i))
+        Next
+        WriteDataFile("T.000", Profile)
+        garrReadData = ReadBack("T.000")
+        garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), "Prescan", 13, ";")
+        SaveArray2ToFile(garrReadData, "T.000", False)
+        For f As Integer = 1 To Scans
+            WriteDataFile("T.00" & f, Scan)
+        Next
+        Dim Frm = OpenAnalysis()
+        Frm.cmdSelectAll.PerformClick()
+        Frm.chkAddProfile.Checked = False
+        Maths(Frm, Frm.optSubtract)
+    End Sub
+
     ' The prescan is the baseline: subtracted from the other files, and itself kept.
     <Fact>
     Public Sub PrescanIsSubtractedFromTheOtherFilesOnly()
         Behind.Run(Sub()
                        Try
                            NewTest()
-                           Dim Profile As New List(Of Object()), Scan As New List(Of Object())
-                           For i As Integer = 1 To 6
-                               Profile.Add(Row("Loading", i, 1, 0.01 * i))
-                               Scan.Add(Row("Loading", i, 5, 0.2 + 0.03 * i))
-                           Next
-                           WriteDataFile("T.000", Profile)
-                           garrReadData = ReadBack("T.000")
-                           garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), "Prescan", 13, ";")
-                           SaveArray2ToFile(garrReadData, "T.000", False)
                            ' Seven scans: their header records, unlike the prescan's, are no mismatch.
-                           For f As Integer = 1 To 7
-                               WriteDataFile("T.00" & f, Scan)
-                           Next
-                           Dim Frm = OpenAnalysis()
-                           Frm.cmdSelectAll.PerformClick()
-                           Frm.chkAddProfile.Checked = False
-                           Maths(Frm, Frm.optSubtract)
+                           SubtractScans("Loading", 7)
                            Assert.Contains("7 files analysed.", Messages)
                            Dim P = ReadBack("T.000"), D = ReadBack("T.007")
                            For r As Integer = 1 To 6
@@ -991,21 +997,7 @@ Public Class AnalysisTests
         Behind.Run(Sub()
                        Try
                            NewTest()
-                           Dim Profile As New List(Of Object()), Scan As New List(Of Object())
-                           For i As Integer = 1 To 6
-                               Profile.Add(Row("Loading", i, 1, 0.01 * i))
-                               Scan.Add(Row("Unloading", i, 5, 0.2 + 0.03 * i))
-                           Next
-                           WriteDataFile("T.000", Profile)
-                           garrReadData = ReadBack("T.000")
-                           garrReadData(0, 0) = WriteRecord(garrReadData(0, 0), "Prescan", 13, ";")
-                           SaveArray2ToFile(garrReadData, "T.000", False)
-                           WriteDataFile("T.001", Scan)
-                           WriteDataFile("T.002", Scan)
-                           Dim Frm = OpenAnalysis()
-                           Frm.cmdSelectAll.PerformClick()
-                           Frm.chkAddProfile.Checked = False
-                           Maths(Frm, Frm.optSubtract)
+                           SubtractScans("Unloading", 2)
                            Assert.Equal(1, Messages.FindAll(Function(m) m.StartsWith("Files are not the same format.")).Count)
                            Assert.Contains("Error in subtracting files.", Log())
                            For f As Integer = 1 To 2

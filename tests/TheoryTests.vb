@@ -330,25 +330,9 @@ Public Class TheoryTests
                                       ' H = P / (pi a^2) gives the plastic radius.
                                       Near(Math.Sqrt(10 / (2 * Math.PI)), Val(frm.txtPlastica.Text), 0.005)
                                       Assert.Equal("2", frm.lblPlasticpm.Text)
-                                  End Sub)
-                   End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub PlasticDepthOfAPunchTakesItsRadius()
-        Behind.Run(Sub()
-                       WithTheory(Sub(frm, Folder)
                                       ' A flat punch of radius 10 um keeps its face as the contact: the depth is the elastic eta P / (2 E a).
-                                      frm.SSTab1.SelectedIndex = 1
                                       frm.cmbIndenterType.Text = "Punch"
-                                      frm.txtIndenterAngle.Text = "10"
                                       frm.txtIndenterEta.Text = "0.75"
-                                      frm.txtLoad.Text = "10"
-                                      frm.txtSpecimenElasticModulus.Text = "72"
-                                      frm.txtSpecimenPoissonsRatio.Text = "0.17"
-                                      frm.txtIndenterModulus.Text = "1141"
-                                      frm.txtIndenterPoissonsRatio.Text = "0.07"
-                                      frm.txtSpecimenHardness.Text = "9"
                                       frm.cmdElastic.PerformClick()
                                       Dim EStar = 1 / ((1 - 0.17 ^ 2) / 72 + (1 - 0.07 ^ 2) / 1141)
                                       Near(-0.75 * 10 / (2 * EStar * 10), Val(frm.txtPlasticD.Text), 0.005)
